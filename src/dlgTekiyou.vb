@@ -1026,7 +1026,7 @@ Public Class dlgTekiyou
                 btnLogin.Text = "追加機能"
                 '   メニューを不表示
                 frmMain.tsmLogout.Visible = False
-                frmMain.tsmSep1.Visible = False
+                frmMain.LogoutSeparator.Visible = False
                 lblLogin.Visible = False
                 pnlLogin.Visible = False
 
@@ -1058,7 +1058,7 @@ Public Class dlgTekiyou
                 pnlLogin.Visible = True
                 'メニューを表示
                 frmMain.tsmLogout.Visible = True
-                frmMain.tsmSep1.Visible = True
+                frmMain.LogoutSeparator.Visible = True
             Else
 
             End If

@@ -465,6 +465,14 @@ Partial Public Class frmInpHari
         Call Show_dgvRing_All()
     End Function
 
+    Private Sub Do_Kentou()
+
+    End Sub
+
+    Private Sub Show_dgvRing_All()
+
+    End Sub
+
     ''' <summary>
     ''' Returns the 1-based index of the first entry whose sKeiT &amp; sEda equals the name, or 0
     ''' when none matches.

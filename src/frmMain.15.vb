@@ -195,7 +195,7 @@ Partial Public Class frmMain
         Call SaveAs_bSJ_CSV_New()
     End Sub
 
-    Private Sub tsmbSJ_Click(sender As Object, e As EventArgs) Handles tsmbSJ.Click
+    Private Sub tsmbSJ_Click(sender As Object, e As EventArgs) Handles SjMenuItem.Click
 
     End Sub
 

@@ -9,7 +9,7 @@ Partial Class frmShowRing
         Me.picM_Q = New System.Windows.Forms.PictureBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.ReadoutHr5Label = New System.Windows.Forms.Label()
-        Me.ReadoutRquLabel = New System.Windows.Forms.Label()
+        Me.ReadoutRqhuLabel = New System.Windows.Forms.Label()
         Me.Label28 = New System.Windows.Forms.Label()
         Me.Label29 = New System.Windows.Forms.Label()
         Me.Label30 = New System.Windows.Forms.Label()
@@ -193,7 +193,7 @@ Partial Class frmShowRing
         'GroupBox3
         '
         Me.GroupBox3.Controls.Add(Me.ReadoutHr5Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutRquLabel)
+        Me.GroupBox3.Controls.Add(Me.ReadoutRqhuLabel)
         Me.GroupBox3.Controls.Add(Me.Label28)
         Me.GroupBox3.Controls.Add(Me.Label29)
         Me.GroupBox3.Controls.Add(Me.Label30)
@@ -346,15 +346,15 @@ Partial Class frmShowRing
         Me.ReadoutHr5Label.Text = "λQhu"
         Me.ReadoutHr5Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutRquLabel
+        'ReadoutRqhuLabel
         '
-        Me.ReadoutRquLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutRquLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutRquLabel.Location = New System.Drawing.Point(397, 600)
-        Me.ReadoutRquLabel.Name = "ReadoutRquLabel"
-        Me.ReadoutRquLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutRquLabel.TabIndex = 207
-        Me.ReadoutRquLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ReadoutRqhuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ReadoutRqhuLabel.ForeColor = System.Drawing.Color.Magenta
+        Me.ReadoutRqhuLabel.Location = New System.Drawing.Point(397, 600)
+        Me.ReadoutRqhuLabel.Name = "ReadoutRqhuLabel"
+        Me.ReadoutRqhuLabel.Size = New System.Drawing.Size(89, 29)
+        Me.ReadoutRqhuLabel.TabIndex = 207
+        Me.ReadoutRqhuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label28
         '

@@ -1,9 +1,5 @@
 Partial Module mdlEGRing
 
-    Public Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" _
-                (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-
-
     ''' <summary>
     ''' Fills mZone(n) for ring size sDSizeNS. nNG ends as 1 when the ring does not fit the web or
     ''' section, otherwise as the Check_Zone result: 0 for at least one zone, -1 for none. Lengths

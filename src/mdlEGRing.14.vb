@@ -6,14 +6,6 @@ Imports Microsoft.VisualBasic.FileIO
 
 Partial Module mdlEGRing
 
-    ''' <summary>
-    ''' GetPrivateProfileString writes at most nSize characters, including the terminator, into the
-    ''' StringBuilder and returns the count copied. GetPrivateProfileInt returns nDefault when the
-    ''' key is missing and 0 when the value does not start with a number.
-    ''' </summary>
-    Public Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-    Public Declare Auto Function GetPrivateProfileInt Lib "KERNEL32.DLL" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
-
     '**************************************************************************************************
     '*　機能　節の番号を返す
     '*　戻り値  柱梁接合部 0  断面性能  1　接合部　２

@@ -3,11 +3,11 @@ Option Explicit On
 Imports Microsoft.Win32
 Partial Module mdlEGRing
     Public Structure typeDEFF
-        Dim ForceDefault() As Double 'リングＤ０
+        Dim F_DefF() As Double 'リングＤ０
         Dim ForceN1() As Double 'リング付属数１（溶射広＆バーリング穴数）
         Dim ForceN2() As Double 'リング付属数２
         Dim F_OutSize() As Double 'リング外郭・幅・ピッチ
-        Dim Force235Default() As Double 'リングＤ０
+        Dim F235_DefF() As Double 'リングＤ０
         Dim Force235N1() As Double 'リング付属数１（溶射広＆バーリング穴数）
         Dim Force235N2() As Double 'リング付属数２
         Dim F235_OutSize() As Double 'リング外郭・幅・ピッチ
@@ -16,25 +16,25 @@ Partial Module mdlEGRing
         ''' LoadForceTables resizes these arrays to 39, replacing this size.
         ''' </summary>
         Sub Initialize()
-            ReDim ForceDefault(32)
+            ReDim F_DefF(32)
             ReDim ForceN1(32)
             ReDim ForceN2(32)
             ReDim F_OutSize(32)
-            ReDim Force235Default(32)
+            ReDim F235_DefF(32)
             ReDim Force235N1(32)
             ReDim Force235N2(32)
             ReDim F235_OutSize(32)
         End Sub
     End Structure
     Public Structure typeRYOIKI
-        Dim ZoneCount As Short
+        Dim n As Short
         ''' <summary>
-        ''' VBFixedArray(5) means six elements, 0 to 5; Initialize must run before Zones is used.
+        ''' VBFixedArray(5) means six elements, 0 to 5; Initialize must run before mR is used.
         ''' </summary>
-        <VBFixedArray(5)> Dim Zones() As typeAD
+        <VBFixedArray(5)> Dim mR() As typeAD
 
         Sub Initialize()
-            ReDim Zones(5)
+            ReDim mR(5)
         End Sub
     End Structure
     Public Structure OK_OneZone
@@ -63,11 +63,11 @@ Partial Module mdlEGRing
         With ForceTableInstance
             ' Tables hold positions 1 to 39, the range Get_DNS returns; element 0 stays 0.
             ' sKatasiki must hold at least 40 entries.
-            ReDim .ForceDefault(39)
+            ReDim .F_DefF(39)
             ReDim .ForceN1(39)
             ReDim .ForceN2(39)
             ReDim .F_OutSize(39)
-            ReDim .Force235Default(39)
+            ReDim .F235_DefF(39)
             ReDim .Force235N1(39)
             ReDim .Force235N2(39)
             ReDim .F235_OutSize(39)
@@ -81,7 +81,7 @@ Partial Module mdlEGRing
                 .ForceN1(i) = Val(s2(0))
                 .ForceN2(i) = Val(s2(1))
                 .F_OutSize(i) = Val(s2(2))
-                .ForceDefault(i) = Val(s2(3))
+                .F_DefF(i) = Val(s2(3))
             Next
 
             For i = 1 To 39
@@ -93,7 +93,7 @@ Partial Module mdlEGRing
                 .Force235N1(i) = Val(s2(0))
                 .Force235N2(i) = Val(s2(1))
                 .F235_OutSize(i) = Val(s2(2))
-                .Force235Default(i) = Val(s2(3))
+                .F235_DefF(i) = Val(s2(3))
             Next
         End With
     End Sub
@@ -608,6 +608,32 @@ Partial Module mdlEGRing
                 Return "なし"
         End Select
     End Function
+    Function FN_dgvComboIndex(ByVal s As String) As Short
+
+        Select Case s
+            Case "S指定"
+                Return 1
+            Case "N指定"
+                Return 2
+            Case Else
+                Return 0
+        End Select
+    End Function
+    Public Enum enmSyubetu As Short
+        Hij = 0
+        YT = 1
+        YH = 2
+    End Enum
+    Public Enum enmSTG As Short
+        Tee_Ryo = 12
+        Tee_Ttu = 13
+        Tee_Rry = 14
+        Tee_Bry = 15
+    End Enum
+    Public Enum fOptMode As Short
+        iOFF = 0
+        iON = -1
+    End Enum
     Function FN_d_Φ(ByVal td As Double)
 
         If td = 0 Then

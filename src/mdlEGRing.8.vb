@@ -7,7 +7,7 @@ Partial Module mdlEGRing
 
     ''' <summary>
     ''' Checks special ring t_R in the beam t_H. It picks the governing section, derives design
-    ''' forces, then tries each ring type against each hole stage of mTList(t_R.nTokuListNo)
+    ''' forces, then tries each ring type against each hole stage of mTokuList.mTList(t_R.nTokuListNo)
     ''' until one ends with an empty code string. It writes codes, OE_ strengths, OH_ forces and
     ''' ratios into t_R, and also writes t_H.Mpx and t_H.inH.dTotalStress_01.
     ''' </summary>
@@ -213,11 +213,11 @@ Partial Module mdlEGRing
             strHantei2(3) = strHantei2(3) & " " & t_R.J09_P_NG
         End If
 
-        ' Only the listed diameters in mm pass, and only up to dd_600. Select Case compares
+        ' Only the listed diameters in mm pass, and only up to mTeki.dd_600. Select Case compares
         ' the Double exactly, so d × 1000 must equal a listed value with no residue.
         Select Case (t_R.d * 1000)
             Case 100, 125, 150, 175, 200, 225, 250, 275, 300, 350, 400, 450, 500, 550, 600, 650, 700, 750
-                If dd_600 < t_R.d * 1000 Then
+                If mTeki.dd_600 < t_R.d * 1000 Then
                     t_R.J04_H_NG = "H_NG"
                     nHTP = -1
                 Else
@@ -245,7 +245,7 @@ Partial Module mdlEGRing
         ' rounds halves to even.
         a_Hy1 = CLng((t_R.Lh - t_H.inH.offL0) * 10000) / 10000
 
-        If nchkNoWeb = 1 Then
+        If mTeki.nchkNoWeb = 1 Then
             tmp_D = t_H.D
             tmp_h = t_H.h
             tmp_B = t_H.B
@@ -408,7 +408,7 @@ Partial Module mdlEGRing
         nRingSide = 0
         ' nRingSide is 1 when the hole centre Lh (m) lies within iL5 mm of the left end, and 2
         ' when it lies at or beyond iLS − iL6 mm. The right test runs last, so it wins when
-        ' both apply. With nchkTugiteKaburi = 1, a hole whose edge crosses the boundary stays
+        ' both apply. With mTeki.nchkTugiteKaburi = 1, a hole whose edge crosses the boundary stays
         ' on side 0.
         Select Case t_H.inH.nSetugou
             Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
@@ -416,7 +416,7 @@ Partial Module mdlEGRing
                 If t_H.inH.nchkLTan = 1 Then
                     If t_R.Lh <= t_H.inH.iL5 / 1000 Then
                         '引張側、圧縮側両方被るときは、大きい方へ貼り付ける
-                        If nchkTugiteKaburi = 1 And t_R.Lh + t_R.d / 2 > t_H.inH.iL5 / 1000 Then
+                        If mTeki.nchkTugiteKaburi = 1 And t_R.Lh + t_R.d / 2 > t_H.inH.iL5 / 1000 Then
                         Else
                             nRingSide = 1
                         End If
@@ -429,7 +429,7 @@ Partial Module mdlEGRing
                 If t_H.inH.nchkRTan = 1 Then
                     If t_H.inH.iLS / 1000 - t_H.inH.iL6 / 1000 <= t_R.Lh Then
                         '引張側、圧縮側両方被るときは、大きい方へ貼り付ける
-                        If nchkTugiteKaburi = 1 And t_R.Lh - t_R.d / 2 < t_H.inH.iLS / 1000 - t_H.inH.iL6 / 1000 Then
+                        If mTeki.nchkTugiteKaburi = 1 And t_R.Lh - t_R.d / 2 < t_H.inH.iLS / 1000 - t_H.inH.iL6 / 1000 Then
                         Else
                             nRingSide = 2
                         End If
@@ -496,7 +496,7 @@ Partial Module mdlEGRing
             nSTP = 1
             ' nTTPMax is 1 when a second ring type is enabled. nRTPMax is the number of hole
             ' stages minus one, and nchkDSDan4 takes precedence over nchkDSDan3.
-            With mTList(t_R.nTokuListNo)
+            With mTokuList.mTList(t_R.nTokuListNo)
                 If .nchkRing2 = 1 Then
                     nTTPMax = 1
                 Else
@@ -522,7 +522,7 @@ Partial Module mdlEGRing
                     strHantei2(3) = strHantei0
 
                     For t_han As Integer = 0 To nRTPMax
-                        With mTList(t_R.nTokuListNo)
+                        With mTokuList.mTList(t_R.nTokuListNo)
                             ' With Option Strict Off these Double limits convert to Short
                             ' implicitly. Halves round to even, and values outside the Short
                             ' range throw OverflowException.
@@ -710,12 +710,12 @@ Partial Module mdlEGRing
                             t_R.OE_Mhtl = 2 / 3 * t_R.OE_Mhty
                             'Qhl
                             t_R.OE_Qhl = 2 / 3 * t_R.OE_Qhy
-                            ' Ultimate strengths are plastic strengths times dRingMu, so they
+                            ' Ultimate strengths are plastic strengths times mTeki.dRingMu, so they
                             ' keep the factor 1.1.
-                            t_R.OE_Qhu = t_R.OE_Qhp * dRingMu
-                            t_R.OE_Mhfu = t_R.OE_Mhfp * dRingMu
-                            t_R.OE_Mhu = t_R.OE_Mhp * dRingMu
-                            t_R.OE_Mhtu = t_R.OE_Mhtp * dRingMu
+                            t_R.OE_Qhu = t_R.OE_Qhp * mTeki.dRingMu
+                            t_R.OE_Mhfu = t_R.OE_Mhfp * mTeki.dRingMu
+                            t_R.OE_Mhu = t_R.OE_Mhp * mTeki.dRingMu
+                            t_R.OE_Mhtu = t_R.OE_Mhtp * mTeki.dRingMu
 
                             '必要強度
                             dML_KT(t_hai) = t_R.OE_Mhl
@@ -740,8 +740,8 @@ Partial Module mdlEGRing
                         t_R.sSignENS = "T"
 
                         '[J01_DD_NG]
-                        If dRD * 1000 > dD_1500 Then
-                            ' A depth in mm above dD_1500 fails this check.
+                        If dRD * 1000 > mTeki.dD_1500 Then
+                            ' A depth in mm above mTeki.dD_1500 fails this check.
                             t_R.J01_DD_NG = "DD_NG"
                             bFDD(t_hai) = 1
                             strHantei2(t_han) = strHantei2(t_han) & " " & t_R.J01_DD_NG
@@ -780,21 +780,21 @@ Partial Module mdlEGRing
                         Dim tmp_T1 As Double
                         ' Web ratio (D − 2tf)/tw is checked against 60, 65 and 71 × √(235/Fw).
                         ' For Fw 325 these are about 51.0, 55.3 and 60.4. The result is OK
-                        ' only if the flag for the band it falls in (nchkFA to nchkFD) is 1.
+                        ' only if the flag for the band it falls in (mTeki.nchkFA to mTeki.nchkFD) is 1.
                         ' This result feeds only bFHFT and adds nothing to strHantei2.
                         HBFTaku = (dRD - dRTf * 2) / dRTw
                         If HBFTaku <= 60 * Sqrt(235 / dFw) Then
                             tmp_T1 = 0
-                            If nchkFA = 1 Then t_R.J02_HFT_NG = "OK"
+                            If mTeki.nchkFA = 1 Then t_R.J02_HFT_NG = "OK"
                         ElseIf HBFTaku <= 65 * Sqrt(235 / dFw) Then
                             tmp_T1 = 1
-                            If nchkFB = 1 Then t_R.J02_HFT_NG = "OK"
+                            If mTeki.nchkFB = 1 Then t_R.J02_HFT_NG = "OK"
                         ElseIf HBFTaku <= 71 * Sqrt(235 / dFw) Then
                             tmp_T1 = 2
-                            If nchkFC = 1 Then t_R.J02_HFT_NG = "OK"
+                            If mTeki.nchkFC = 1 Then t_R.J02_HFT_NG = "OK"
                         Else
                             tmp_T1 = 3
-                            If nchkFD = 1 Then t_R.J02_HFT_NG = "OK"
+                            If mTeki.nchkFD = 1 Then t_R.J02_HFT_NG = "OK"
                         End If
 
                         '[J02_HFT_NG]
@@ -803,7 +803,7 @@ Partial Module mdlEGRing
                         End If
 
                         '[J03_RA_NG]
-                        If t_R.d * 1000 > dRD * 1000 * n2D / nD3 Then
+                        If t_R.d * 1000 > dRD * 1000 * mTeki.n2D / mTeki.nD3 Then
                             t_R.J03_RA_NG = "RA_NG"
                             strHantei2(t_han) = strHantei2(t_han) & " " & t_R.J03_RA_NG
                             nHTP = -1
@@ -868,17 +868,17 @@ Partial Module mdlEGRing
 
                         With t_H.inH
                             ' a_d1 and a_d2 are in mm: half of iLL1 or iLL2, plus 90, plus
-                            ' dPP_30.
-                            a_d1 = .iLL1 / 2 + 10 + 40 + 40 + dPP_30
-                            a_d2 = .iLL2 / 2 + 10 + 40 + 40 + dPP_30
+                            ' mTeki.dPP_30.
+                            a_d1 = .iLL1 / 2 + 10 + 40 + 40 + mTeki.dPP_30
+                            a_d2 = .iLL2 / 2 + 10 + 40 + 40 + mTeki.dPP_30
 
                             Select Case .nSetugou
                                 Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
                                     ' For these nSetugou, Lh must be at least hL1 + 250 mm
-                                    ' (depth ≤ dd_600) or hL1 + D/3, plus the hole radius.
+                                    ' (depth ≤ mTeki.dd_600) or hL1 + D/3, plus the hole radius.
                                     ' Example: hL1 300 and D 0.5 m give a minimum of 0.55 m +
                                     ' R.
-                                    If dRD * 1000 <= dd_600 Then
+                                    If dRD * 1000 <= mTeki.dd_600 Then
                                         If dLh < .hL1 / 1000 + 0.25 + t_R.d / 2 Then
                                             nLKTP = 1
                                         End If
@@ -888,20 +888,20 @@ Partial Module mdlEGRing
                                         End If
                                     End If
                                 ' These nSetugou need the ring's outer radius clear of a_d1
-                                ' mm, or of dPP_30 mm for 18 and 19. A shortfall gives kind 2.
+                                ' mm, or of mTeki.dPP_30 mm for 18 and 19. A shortfall gives kind 2.
                                 Case 8, 9, 10, 11, 12, 13, 14, 15
                                     If dLh < a_d1 / 1000 + t_R.dOutD / 2 Then
                                         nLKTP = 2
                                     End If
                                 Case 18, 19
-                                    If dLh < dPP_30 / 1000 + t_R.dOutD / 2 Then
+                                    If dLh < mTeki.dPP_30 / 1000 + t_R.dOutD / 2 Then
                                         nLKTP = 2
                                     End If
                             End Select
 
                             Select Case .nSetugou
                                 Case 0, 1, 2, 3, 8, 9, 10, 11, 18, 19
-                                    If dRD * 1000 <= dd_600 Then
+                                    If dRD * 1000 <= mTeki.dd_600 Then
                                         If dRh_Len < .hL2 / 1000 + 0.25 + t_R.d / 2 Then
                                             nRKTP = 1
                                         End If
@@ -915,7 +915,7 @@ Partial Module mdlEGRing
                                         nRKTP = 2
                                     End If
                                 Case 16, 17
-                                    If dRh_Len < dPP_30 / 1000 + t_R.dOutD / 2 Then
+                                    If dRh_Len < mTeki.dPP_30 / 1000 + t_R.dOutD / 2 Then
                                         nRKTP = 2
                                     End If
                             End Select
@@ -969,15 +969,15 @@ Partial Module mdlEGRing
 
                         nLTP = 0
 
-                        ' Tests overlap between a zone of ±(90 + dPP_30) mm around iL5 and the
+                        ' Tests overlap between a zone of ±(90 + mTeki.dPP_30) mm around iL5 and the
                         ' ring span Lh ± dOutD/2. Ends that only touch count as clear.
-                        ' Example: iL5 1000 and dPP_30 30 give a zone of 0.88 to 1.12 m.
+                        ' Example: iL5 1000 and mTeki.dPP_30 30 give a zone of 0.88 to 1.12 m.
                         Select Case t_H.inH.nSetugou
                             Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
                                 If t_H.inH.iL5 > 0 Then
                                     nLTP = 1
-                                    dLStA = (t_H.inH.iL5 - (90 + dPP_30)) / 1000 '(4) 左バース干渉範囲　始点
-                                    dLStE = (t_H.inH.iL5 + (90 + dPP_30)) / 1000 '(5) 左バース干渉範囲　終点
+                                    dLStA = (t_H.inH.iL5 - (90 + mTeki.dPP_30)) / 1000 '(4) 左バース干渉範囲　始点
+                                    dLStE = (t_H.inH.iL5 + (90 + mTeki.dPP_30)) / 1000 '(5) 左バース干渉範囲　終点
                                     dLRStA = t_R.Lh - t_R.dOutD / 2 '(6) 左リング配置範囲　始点
                                     dLRStE = t_R.Lh + t_R.dOutD / 2 '(7) 左リング配置範囲　終点
                                     If dLStA >= dLRStE Or dLStE <= dLRStA Then
@@ -994,8 +994,8 @@ Partial Module mdlEGRing
                                 Case 0, 1, 2, 3, 8, 9, 10, 11, 18, 19
                                     If t_H.inH.iL6 > 0 Then
                                         nLTP = 1
-                                        dLStA = t_H.inH.iLS / 1000 - (t_H.inH.iL6 + (90 + dPP_30)) / 1000 '(4) 右バース干渉範囲　始点
-                                        dLStE = t_H.inH.iLS / 1000 - (t_H.inH.iL6 - (90 + dPP_30)) / 1000 '(5) 右バース干渉範囲　終点
+                                        dLStA = t_H.inH.iLS / 1000 - (t_H.inH.iL6 + (90 + mTeki.dPP_30)) / 1000 '(4) 右バース干渉範囲　始点
+                                        dLStE = t_H.inH.iLS / 1000 - (t_H.inH.iL6 - (90 + mTeki.dPP_30)) / 1000 '(5) 右バース干渉範囲　終点
                                         dLRStA = t_R.Lh - t_R.dOutD / 2 '(6) リング配置範囲　始点
                                         dLRStE = t_R.Lh + t_R.dOutD / 2 '(7) リング配置範囲　終点
                                         If dLStA >= dLRStE Or dLStE <= dLRStA Then
@@ -1218,10 +1218,10 @@ Partial Module mdlEGRing
                                     bFMy_KT(t_hai) = 0
                             End Select
 
-                            ' Ultimate checks need indexSyubetu 0, nchkMp = 1 and nSetugou
+                            ' Ultimate checks need indexSyubetu 0, mTeki.nchkMp = 1 and nSetugou
                             ' 0–11.
                             If t_H.inH.indexSyubetu = 0 Then
-                                If nchkMp = 1 Then
+                                If mTeki.nchkMp = 1 Then
                                     Select Case t_H.inH.nSetugou
                                         Case 0 To 11
                                             If Calc_MQ(dMP_KT(t_hai), dMTP_KT(t_hai), dMFP_KT(t_hai), dQP_KT(t_hai), QPRE1, MpRE1) = 0 Then
@@ -1270,14 +1270,14 @@ Partial Module mdlEGRing
                                     bFMP_KT(t_hai) = 0
                             End Select
 
-                            ' With nchkSaidaiMu = 0 the second ultimate check is off and
+                            ' With mTeki.nchkSaidaiMu = 0 the second ultimate check is off and
                             ' bFMu_KT is left unchanged.
-                            If nchkSaidaiMu = 0 Then
+                            If mTeki.nchkSaidaiMu = 0 Then
                                 t_R.J15_U2_NG = "-"
                             Else
                                 Select Case t_H.inH.indexSyubetu
                                     Case 0
-                                        If nchkMp = 1 Then
+                                        If mTeki.nchkMp = 1 Then
                                             Select Case t_H.inH.nSetugou
                                                 Case 0 To 11
                                                     If Calc_MQ(dMu_KT(t_hai), dMTu_KT(t_hai), dMFu_KT(t_hai), dQu_KT(t_hai), QuRE1, MuRE1) = 0 Then

@@ -1,48 +1,6 @@
 Imports System.Runtime.InteropServices
 
 Partial Module mdlEGRing
-    ''' <summary>
-    ''' lpReturnedString must already hold at least nSize characters of capacity. The return value
-    ''' is the number of characters copied, and a longer value is cut short to fit.
-    ''' </summary>
-    <DllImport("KERNEL32.DLL", EntryPoint:="GetPrivateProfileString", CharSet:=CharSet.Auto)>
-    Public Function GetPrivateProfileString(ByVal lpAppName As String, _
-      ByVal lpKeyName As String, ByVal lpDefault As String, _
-      ByVal lpReturnedString As System.Text.StringBuilder, ByVal _
-      nSize As Integer, ByVal lpFileName As String) As Integer
-    End Function
-    <DllImport("KERNEL32.DLL", EntryPoint:="WritePrivateProfileString")>
-    Public Function WritePrivateProfileString(ByVal lpAppName As String, _
-         ByVal lpKeyName As String, ByVal lpString As String, _
-         ByVal lpFileName As String) As Integer
-    End Function
-    ''' <summary>
-    ''' Returns nDefault when the key or section is missing.
-    ''' </summary>
-    <DllImport("KERNEL32.DLL", EntryPoint:="GetPrivateProfileInt", CharSet:=CharSet.Auto)>
-    Public Function GetPrivateProfileInt(ByVal lpAppName As String, _
-    ByVal lpKeyName As String, ByVal nDefault As Integer, _
-    ByVal lpFileName As String) As Integer
-    End Function
-
-    Public Declare Function ScreenToClient Lib "user32" (ByVal hwnd As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function ClientToScreen Lib "user32" (ByVal hwnd As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function GetClientRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
-    Public Declare Function MapWindowPoints Lib "user32" (ByVal hwnd As Integer, ByVal hwndTo As Integer, ByRef lpPoint As POINTAPI, ByVal cPoints As Integer) As Integer
-
-    Public Declare Function pivoCryptMakeKey Lib "pivocrypt.dll" (ByVal Serial As String, ByVal Key As String) As Integer
-    Public Declare Function pivoCryptCheck Lib "pivocrypt.dll" (ByVal Section As String, ByVal Header As String) As Integer
-    Public Declare Function pivoCryptCheck_CU Lib "pivocrypt.dll" (ByVal Section As String, ByVal Header As String) As Integer
-    Public Declare Function pivoCryptCheckValue Lib "pivocrypt.dll" (ByVal Serial As String, ByVal ReleaseKey As String, ByVal Header As String) As Integer
-    ''' <summary>
-    ''' These bind the same entry points as the lines above, but to the 64-bit library through
-    ''' Alias. A process can only load the DLL that matches its own bitness.
-    ''' </summary>
-    Public Declare Function pivoCryptMakeKey64 Lib "pivocrypt64.dll" Alias "pivoCryptMakeKey" (ByVal Serial As String, ByVal Key As String) As Integer
-    Public Declare Function pivoCryptCheck64 Lib "pivocrypt64.dll" Alias "pivoCryptCheck" (ByVal Section As String, ByVal Header As String) As Integer
-    Public Declare Function pivoCryptCheck_CU64 Lib "pivocrypt64.dll" Alias "pivoCryptCheck_CU" (ByVal Section As String, ByVal Header As String) As Integer
-    Public Declare Function pivoCryptCheckValue64 Lib "pivocrypt64.dll" Alias "pivoCryptCheckValue" (ByVal Serial As String, ByVal ReleaseKey As String, ByVal Header As String) As Integer
-
     Public sEG_RING203_edb As String = "EG_RING203.edb"
     Public sEG_RING400203_edb As String = "EG_RING400203.edb"
     Public sEG_RING300_edb As String = "EG_RING300.edb"

@@ -1,0 +1,3 @@
+Public Class dlgLogin
+
+End Class

@@ -1,0 +1,3 @@
+Public Class dlgOption
+
+End Class

@@ -1,0 +1,3 @@
+Public Class dlgSelectPrinter
+
+End Class

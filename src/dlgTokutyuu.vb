@@ -1,0 +1,3 @@
+Public Class dlgTokutyuu
+
+End Class

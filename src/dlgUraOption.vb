@@ -1,0 +1,3 @@
+Public Class dlgUraOption
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmCalcSheet
+
+End Class

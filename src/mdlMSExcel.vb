@@ -1,0 +1,7 @@
+Module mdlMSExcel
+
+    Public Sub Excel_Out()
+
+    End Sub
+
+End Module

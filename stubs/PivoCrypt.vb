@@ -1,0 +1,13 @@
+' Stand-in for pivocrypt.dll / pivocrypt64.dll, the licence check, which can't be had here.
+' It always refuses: every check answers 0 (not licensed). It makes and accepts no key.
+Module PivoCrypt
+
+    Public Function pivoCryptCheck_CU(ByVal Section As String, ByVal Header As String) As Integer
+        Return 0
+    End Function
+
+    Public Function pivoCryptCheck_CU64(ByVal Section As String, ByVal Header As String) As Integer
+        Return 0
+    End Function
+
+End Module
