@@ -465,12 +465,198 @@ Partial Public Class frmInpHari
         Call Show_dgvRing_All()
     End Function
 
+    ''' <summary>
+    ''' The check of CurrentSection, the same steps Calc_AllHari runs for one beam: Calc_iH, the
+    ''' ring checks, the beam verdict and Calc_Zone.
+    ''' </summary>
     Private Sub Do_Kentou()
-
+        Dim j As Short
+        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
+        ReDim CurrentSection.mZone(39)
+        Calc_iH(CurrentSection)
+        With CurrentSection
+            .sAllHantei = "-"
+            If .nRing > 0 Then
+                .sAllHantei = "OK"
+                For j = 1 To .nRing
+                    ' Check_LHK_P sets these again after the ring checks; left from the last check,
+                    ' Check_Ring would count them a second time.
+                    .mRing(j).J08_LHK_NG = "" : .mRing(j).J09_P_NG = ""
+                    ' 空または EG 以外のリングは検討せず H_NG とする
+                    If .mRing(j).s_RingType = "" Or .mRing(j).s_RingType = "EG" Then
+                        Check_Ring(CurrentSection, .mRing(j))
+                    Else
+                        .mRing(j).sHantei = "H_NG"
+                    End If
+                Next
+                Check_LHK_P(CurrentSection)
+                Check_PP(CurrentSection)
+                For j = 1 To .nRing
+                    If .mRing(j).sHantei <> "OK" Then .sAllHantei = "NG" : Exit For
+                Next
+            End If
+        End With
+        Calc_Zone(CurrentSection)
+        Show_W()
     End Sub
 
+    ''' <summary>
+    ''' Rewrites the grid from CurrentSection.mRing: every column Get_Ring reads (0-6, 9-12, 15-30)
+    ''' in the same units, then the results through Show_dgvRing_Kekka.
+    ''' </summary>
     Private Sub Show_dgvRing_All()
+        Dim i, k As Integer
+        Dim s1, s30 As String
+        fCellValueChanged = 1
+        dgvRing.Rows.Clear()
+        For i = 1 To CurrentSection.nRing
+            With CurrentSection.mRing(i)
+                dgvRing.Rows.Add()
+                ' 孔径の表示は Get_Ring の並べ替え後と同じ
+                s1 = "適用外" : s30 = .s_RingType
+                If .s_RingType = "" Or .s_RingType = "EG" Then
+                    Select Case Check_D_OK(.d, CShort(.isToku))
+                        Case 2 : s1 = .sToku : s30 = CStr(.d_KAP * 1000)
+                        Case 1 : s1 = CStr(.d * 1000) : s30 = CStr(.d_KAP * 1000)
+                        Case -1, -2 : s30 = CStr(.d * 1000)
+                        Case Else : s30 = CStr(.d_KAP * 1000)
+                    End Select
+                End If
+                Set_Cell1(i - 1, s1)
+                With dgvRing.Rows(i - 1)
+                    .Cells(0).Value = CurrentSection.mRing(i).sRingNo
+                    .Cells(num_30_sRingType).Value = s30
+                    .Cells(2).Value = CurrentSection.mRing(i).pLh * 1000
+                    .Cells(3).Value = CurrentSection.mRing(i).Lh * 1000
+                    .Cells(4).Value = CurrentSection.mRing(i).E * 1000
+                    .Cells(5).Value = CurrentSection.mRing(i).F_w
+                    .Cells(11).Value = CurrentSection.mRing(i).nMuhoType
+                    .Cells(12).Value = CurrentSection.mRing(i).sMuhoZone
+                    .Cells(15).Value = If(CurrentSection.mRing(i).nInpStress = 1, "★", "-")
+                End With
+                If .n_OpE + .n_OpN + .n_OpS > 0 Then
+                    dgvRing.Rows(i - 1).Cells(6).Value = "..."
+                    dgvRing.Rows(i - 1).Cells(6).ToolTipText = .n_OpE & "|" & .n_OpN & "|" & .n_OpS
+                End If
+                If .nInpStress = 1 Then
+                    Dim v() As Double = {.inpMhl, .inpQhl, .inpMhy1, .inpQhy1, .inpMhy2, .inpQhy2, .inpMhp1, .inpQhp1, .inpMhp2, .inpQhp2, .inpMhu1, .inpQhu1, .inpMhu2, .inpQhu2}
+                    For k = 0 To 13
+                        dgvRing.Rows(i - 1).Cells(num_16_Mhl + k).Value = v(k) * 1000
+                    Next
+                End If
+            End With
+        Next
+        Show_dgvRing_Kekka()
+        fCellValueChanged = 0
+    End Sub
 
+    ''' <summary>
+    ''' The 孔径 cell is a combo cell, so a special-order name (dlgSetT) or another size joins its
+    ''' list before it is shown.
+    ''' </summary>
+    Private Sub Set_Cell1(ByVal r As Integer, ByVal s As String)
+        If Not Anakei.Items.Contains(s) Then Anakei.Items.Add(s)
+        dgvRing.Rows(r).Cells(1).Value = s
+    End Sub
+
+    Private Sub btnAddRing_Click(sender As Object, e As EventArgs) Handles btnAddRing.Click
+        Dim r As Integer = dgvRing.Rows.Add()
+        dgvRing.Rows(r).Cells(0).Value = CStr(r + 1)
+        dgvRing.Rows(r).Cells(9).Value = "なし"   'Get_Ring は Cells(9) を必ず読む
+        dgvRing.CurrentCell = dgvRing.Rows(r).Cells(1)
+    End Sub
+
+    Private Sub btnDelRing_Click(sender As Object, e As EventArgs) Handles btnDelRing.Click
+        If nowRing < 1 Or nowRing > dgvRing.RowCount Then Exit Sub
+        Get_Ring(nowRing)
+        nowRing = 0
+        btnDelRing.Enabled = False
+    End Sub
+
+    Private Sub btnConsider_Click(sender As Object, e As EventArgs) Handles btnConsider.Click
+        If Get_Ring(0) <> 0 Then Exit Sub
+        Do_Kentou()
+        Show_dgvRing_All()
+    End Sub
+
+    ''' <summary>
+    ''' Opens frmShowRing with every ring in its list (item k is ring k + 1), the rows selected in
+    ''' the grid checked, and the current row's ring shown. Its stress override can change the
+    ''' rings, so the grid is rewritten afterwards.
+    ''' </summary>
+    Private Sub btnRingDetail_Click(sender As Object, e As EventArgs) Handles btnRingDetail.Click
+        Dim f As New frmShowRing
+        Dim i As Integer
+        For i = 1 To CurrentSection.nRing
+            f.clstRingNo.Items.Add(CurrentSection.mRing(i).sRingNo, dgvRing.Rows(i - 1).Selected)
+        Next
+        If CurrentSection.nRing > 0 Then f.clstRingNo.SelectedIndex = Math.Max(0, Math.Min(dgvRing.CurrentCellAddress.Y, CurrentSection.nRing - 1))
+        f.ShowDialog(Me)
+        f.Dispose()
+        Show_dgvRing_All()
+    End Sub
+
+    ' 選択行の個別応力(★)を解除する。次の Get_Ring で応力は再計算される。
+    Private Sub btnInpStressRelease_Click(sender As Object, e As EventArgs) Handles btnInpStressRelease.Click
+        If nowRing < 1 Or nowRing > dgvRing.RowCount Then Exit Sub
+        dgvRing.Rows(nowRing - 1).Cells(15).Value = "-"
+        btnInpStressRelease.Enabled = False
+    End Sub
+
+    Private Sub dgvRing_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellClick
+        If e.RowIndex < 0 Then Exit Sub
+        nowRing = CShort(e.RowIndex + 1)
+        btnDelRing.Enabled = (KapSettings.fLoadKAP = 0)
+        btnInpStressRelease.Enabled = (dgvRing.Rows(e.RowIndex).Cells(15).Value = "★")
+    End Sub
+
+    ' 「手動」(...) ボタン: 作業範囲オプション E|N|S (0:なし 1:325 2:355 3:385 4:440) を ToolTipText に持つ
+    Private Sub dgvRing_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellContentClick
+        If e.RowIndex < 0 Or e.ColumnIndex <> 6 Then Exit Sub
+        Dim c As DataGridViewCell = dgvRing.Rows(e.RowIndex).Cells(6)
+        Dim s As String = InputBox("作業範囲オプション E|N|S（0:なし 1:325 2:355 3:385 4:440）", "手動", If(c.ToolTipText = "", "0|0|0", c.ToolTipText))
+        If s = "" Then Exit Sub
+        c.Value = "..."
+        c.ToolTipText = s
+    End Sub
+
+    ' 孔径セルのダブルクリック: オプション有効時は特注リングを dlgSetT で選ぶ(Get_Ring は "T" を含む名前を特注として読む)
+    Private Sub dgvRing_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellDoubleClick
+        If e.RowIndex < 0 Or e.ColumnIndex <> 1 Or mdlEGRing.Environment.nOptionON = 0 Then Exit Sub
+        Dim dlg As New dlgSetT
+        If dlg.ShowDialog(Me) = DialogResult.OK Then Set_Cell1(e.RowIndex, CStr(dlg.lstT.SelectedItem))
+        dlg.Dispose()
+    End Sub
+
+    ' コンボボックスのセルは 1 回のクリックで編集を始める
+    Private Sub dgvRing_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvRing.CellMouseClick
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf dgvRing.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then dgvRing.BeginEdit(True)
+    End Sub
+
+    Private Sub dgvRing_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellValueChanged
+        If fCellValueChanged = 0 Then fChange = 1
+    End Sub
+
+    ''' <summary>
+    ''' Reads the rings (Get_Ring's messages stop on an incomplete row), checks the beam, writes it
+    ''' back to mHari(nowHari) and returns OK. A beam with no rows is kept without rings.
+    ''' </summary>
+    Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
+        If dgvRing.RowCount > 0 AndAlso Get_Ring(0) <> 0 Then Exit Sub
+        Do_Kentou()
+        mHari(nowHari) = CurrentSection
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the rings and zones the caller kept before the dialog; CurrentSection shares
+    ''' the ring array with mHari(nowHari), and frmShowRing's print preview writes into mHari.
+    ''' </summary>
+    Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
+        mHari(nowHari).nRing = orgnRing
+        mHari(nowHari).mRing = orgRing
+        mHari(nowHari).mZone = orgZone
     End Sub
 
     ''' <summary>

@@ -399,8 +399,9 @@ Partial Public Class frmMain
             End With
         Next
         ' nowHari must be between 1 and nHari here. The grid row is nowHari-1, so a value of 0
-        ' gives row -1.
-        dgvHari.CurrentCell = dgvHari.Item(0, nowHari - 1)
+        ' gives row -1. Mono's grid reselects even the current row, and dgvHari_SelectionChanged
+        ' calls back here, so the row is only moved when it differs.
+        If dgvHari.CurrentCellAddress.Y <> nowHari - 1 Then dgvHari.CurrentCell = dgvHari.Item(0, nowHari - 1)
 
         Select Case fRingZone
 

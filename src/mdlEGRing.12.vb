@@ -351,7 +351,7 @@ Partial Module mdlEGRing
         End If
 
         '左ありかつ断面２でかつじ部せいが異なる場合
-        If (tH.inH.nchkLTan = 1) And (tH.inH.iL3 > 0 Or tH.inH.iL5) Then
+        If (tH.inH.nchkLTan = 1) And (tH.inH.iL3 > 0 Or tH.inH.iL5 > 0) Then
             If tH.D <> tH.L_D Then
                 ret = ret * -1
                 ' Returning here keeps the sign from being flipped a second time by the right-side
@@ -361,7 +361,7 @@ Partial Module mdlEGRing
         End If
 
         '右ありかつ断面２でかつじ部せいが異なる場合
-        If (tH.inH.nchkRTan = 1) And (tH.inH.iL4 > 0 Or tH.inH.iL6) Then
+        If (tH.inH.nchkRTan = 1) And (tH.inH.iL4 > 0 Or tH.inH.iL6 > 0) Then
             If tH.D <> tH.R_D Then
                 ret = ret * -1
             End If

@@ -805,7 +805,7 @@ Partial Module mdlEGRing
 			If t_H.inH.nchkJikuForce = 1 Then
 				
 				' The total stress is written back into t_H on every pass.
-				t_H.inH.dTotalStress_01 = Get_TotalStress_01()
+				t_H.inH.dTotalStress_01 = Get_TotalStress_01(t_H)
 				If t_H.inH.dJikuForce = 0 Then
 					t_R.J12_N_NG = "-"
 				Else

@@ -752,7 +752,7 @@ Partial Module mdlEGRing
                         End If
 
                         If t_H.inH.nchkJikuForce = 1 Then
-                            t_H.inH.dTotalStress_01 = Get_TotalStress_01()
+                            t_H.inH.dTotalStress_01 = Get_TotalStress_01(t_H)
                             ' The axial check runs only when it is enabled and a nonzero axial
                             ' force is entered.
                             If t_H.inH.dJikuForce <> 0 Then
@@ -837,7 +837,7 @@ Partial Module mdlEGRing
                             Case 1, 2
                                 If t_R.E < b_Ep Or b_Ec < t_R.E Then
                                     t_R.J06_E_NG = "E_NG"
-                                    strHantei2(t_hai) = strHantei2(t_hai) & " " & t_R.J06_E_NG
+                                    strHantei2(t_han) = strHantei2(t_han) & " " & t_R.J06_E_NG
                                     t_R.dInsoE1 = b_Ep
                                     t_R.dInsoE2 = b_Ec
                                 Else
@@ -846,7 +846,7 @@ Partial Module mdlEGRing
                             Case Else
                                 If t_R.E < d_E1 Or d_E2 < t_R.E Then
                                     t_R.J06_E_NG = "E_NG"
-                                    strHantei2(t_hai) = strHantei2(t_hai) & " " & t_R.J06_E_NG
+                                    strHantei2(t_han) = strHantei2(t_han) & " " & t_R.J06_E_NG
                                     t_R.dInsoE1 = 0
                                     t_R.dInsoE2 = 0
                                 Else

@@ -15,9 +15,9 @@ Partial Module mdlEGRing
 
     End Function
 
-    Function Get_TotalStress_01() As Double
+    Function Get_TotalStress_01(ByRef t_H As typeH) As Double
 
-        With CurrentSection
+        With t_H
             ' Two flanges plus the web between them, each area times its own factor, scaled by
             ' 0.1. B 200, tf 10, D 400, tw 8 and both factors 1 give (4000 + 3040) × 0.1 = 704.
             Return (2.0 * .B * .tf * .inH.MFf + (.D - 2.0 * .tf) * .tw * .inH.MFw) * 0.1
@@ -141,11 +141,6 @@ Partial Module mdlEGRing
         Dim cntNG As Short
         Dim pLh_OK As Double
         Dim Lila As Short()
-
-
-        For K_no = 2 To t_H.nRing
-            t_H.mRing(K_no).sHantei = ""
-        Next K_no
 
         ' ReDim gives indexes 0 to nRing; an entry of 0 means P_NG has not yet been added to that
         ' ring's verdict.
@@ -307,6 +302,7 @@ Partial Module mdlEGRing
                             End If
                         Case Else
                     End Select
+                End If
 
                     '偏心量調べ ----------------------------------------------
                     For K_no = 1 To t_H.nRing
@@ -322,7 +318,6 @@ Partial Module mdlEGRing
                             End If
                         End If
                     Next
-                End If
             End With
         End If
 
