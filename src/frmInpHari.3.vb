@@ -580,15 +580,19 @@ Partial Public Class frmInpHari
     End Sub
 
     ''' <summary>
-    ''' Opens frmShowRing with every ring in its list (item k is ring k + 1), the rows selected in
+    ''' Opens frmShowRing with every ring in its list (item k is ring k + 1), the rings selected in
     ''' the grid checked, and the current row's ring shown. Its stress override can change the
     ''' rings, so the grid is rewritten afterwards.
     ''' </summary>
     Private Sub btnRingDetail_Click(sender As Object, e As EventArgs) Handles btnRingDetail.Click
         Dim f As New frmShowRing
         Dim i As Integer
+        Dim sel As New List(Of Integer)
+        For Each c As DataGridViewCell In dgvRing.SelectedCells
+            sel.Add(c.RowIndex)
+        Next
         For i = 1 To CurrentSection.nRing
-            f.clstRingNo.Items.Add(CurrentSection.mRing(i).sRingNo, dgvRing.Rows(i - 1).Selected)
+            f.clstRingNo.Items.Add(CurrentSection.mRing(i).sRingNo, sel.Contains(i - 1))
         Next
         If CurrentSection.nRing > 0 Then f.clstRingNo.SelectedIndex = Math.Max(0, Math.Min(dgvRing.CurrentCellAddress.Y, CurrentSection.nRing - 1))
         f.ShowDialog(Me)

@@ -565,7 +565,7 @@ Exit_Sub:
         End If
 
         ' This is evaluated once for the governing Mp and then shared by every size.
-        nSuperLong = mdl_Calc_Ouryoku.Is_SuperLong(t_H, dMp)
+        nSuperLong = mdl_Calc_Ouryoku.Is_SuperLong(CurrentSection, dMp)
 
         '型式ごとの検討
         For iZone = 1 To 39
