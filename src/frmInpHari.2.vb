@@ -119,6 +119,7 @@ Partial Public Class frmInpHari
         For Each c As ComboBox In New ComboBox() {cmbMFw, cmbMFf, cmbLFw, cmbLFf, cmbRFw, cmbRFf}
             c.Items.AddRange(New Object() {"235", "325", "355", "385", "440"})
         Next
+        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
         Calc_iH(CurrentSection)
         With CurrentSection.inH
             txtFL.Text = .sFL : txtX.Text = .stX : txtY.Text = .stY : txtSign.Text = .sSign
@@ -327,7 +328,7 @@ Partial Public Class frmInpHari
         Dim n As Short = 0
         If sender Is btnLSel Or sender Is lblLHHariSize Then n = 1
         If sender Is btnRSel Or sender Is lblRHHariSize Then n = 2
-        Dim s As String = InputBox("梁サイズを入力してください。（例 H-400x200x8x13）", "梁サイズ", lbl(n).Text)
+        Dim s As String = InputBox("梁サイズを入力してください。" & vbCrLf & "（例 H-400x200x8x13）", "梁サイズ", lbl(n).Text)
         Dim t As typeH
         If s.Split("-"c).Length = 2 AndAlso s.Split("x"c).Length >= 4 Then Get_Hari_Size(t, 0, s)
         If t.D > 0 And t.B > 0 And t.tw > 0 And t.tf > 0 Then Put_Size(n, s)

@@ -506,12 +506,13 @@ Partial Public Class frmInpHari
     ''' </summary>
     Private Sub Show_dgvRing_All()
         Dim i, k As Integer
+        Dim r As DataGridViewRow
         Dim s1, s30 As String
         fCellValueChanged = 1
         dgvRing.Rows.Clear()
         For i = 1 To CurrentSection.nRing
+            r = dgvRing.Rows(dgvRing.Rows.Add())
             With CurrentSection.mRing(i)
-                dgvRing.Rows.Add()
                 ' 孔径の表示は Get_Ring の並べ替え後と同じ
                 s1 = "適用外" : s30 = .s_RingType
                 If .s_RingType = "" Or .s_RingType = "EG" Then
@@ -523,25 +524,23 @@ Partial Public Class frmInpHari
                     End Select
                 End If
                 Set_Cell1(i - 1, s1)
-                With dgvRing.Rows(i - 1)
-                    .Cells(0).Value = CurrentSection.mRing(i).sRingNo
-                    .Cells(num_30_sRingType).Value = s30
-                    .Cells(2).Value = CurrentSection.mRing(i).pLh * 1000
-                    .Cells(3).Value = CurrentSection.mRing(i).Lh * 1000
-                    .Cells(4).Value = CurrentSection.mRing(i).E * 1000
-                    .Cells(5).Value = CurrentSection.mRing(i).F_w
-                    .Cells(11).Value = CurrentSection.mRing(i).nMuhoType
-                    .Cells(12).Value = CurrentSection.mRing(i).sMuhoZone
-                    .Cells(15).Value = If(CurrentSection.mRing(i).nInpStress = 1, "★", "-")
-                End With
+                r.Cells(0).Value = .sRingNo
+                r.Cells(num_30_sRingType).Value = s30
+                r.Cells(2).Value = .pLh * 1000
+                r.Cells(3).Value = .Lh * 1000
+                r.Cells(4).Value = .E * 1000
+                r.Cells(5).Value = .F_w
                 If .n_OpE + .n_OpN + .n_OpS > 0 Then
-                    dgvRing.Rows(i - 1).Cells(6).Value = "..."
-                    dgvRing.Rows(i - 1).Cells(6).ToolTipText = .n_OpE & "|" & .n_OpN & "|" & .n_OpS
+                    r.Cells(6).Value = "..."
+                    r.Cells(6).ToolTipText = .n_OpE & "|" & .n_OpN & "|" & .n_OpS
                 End If
+                r.Cells(11).Value = .nMuhoType
+                r.Cells(12).Value = .sMuhoZone
+                r.Cells(15).Value = If(.nInpStress = 1, "★", "-")
                 If .nInpStress = 1 Then
                     Dim v() As Double = {.inpMhl, .inpQhl, .inpMhy1, .inpQhy1, .inpMhy2, .inpQhy2, .inpMhp1, .inpQhp1, .inpMhp2, .inpQhp2, .inpMhu1, .inpQhu1, .inpMhu2, .inpQhu2}
                     For k = 0 To 13
-                        dgvRing.Rows(i - 1).Cells(num_16_Mhl + k).Value = v(k) * 1000
+                        r.Cells(num_16_Mhl + k).Value = v(k) * 1000
                     Next
                 End If
             End With
@@ -618,7 +617,7 @@ Partial Public Class frmInpHari
     Private Sub dgvRing_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellContentClick
         If e.RowIndex < 0 Or e.ColumnIndex <> 6 Then Exit Sub
         Dim c As DataGridViewCell = dgvRing.Rows(e.RowIndex).Cells(6)
-        Dim s As String = InputBox("作業範囲オプション E|N|S（0:なし 1:325 2:355 3:385 4:440）", "手動", If(c.ToolTipText = "", "0|0|0", c.ToolTipText))
+        Dim s As String = InputBox("作業範囲オプション E|N|S" & vbCrLf & "（0:なし 1:325 2:355 3:385 4:440）", "手動", If(c.ToolTipText = "", "0|0|0", c.ToolTipText))
         If s = "" Then Exit Sub
         c.Value = "..."
         c.ToolTipText = s
