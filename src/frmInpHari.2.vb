@@ -224,7 +224,8 @@ Partial Public Class frmInpHari
 
     ''' <summary>
     ''' Writes every plain input of the form into CurrentSection.inH and refreshes L0 and the
-    ''' enabled state. Runs only once Load has filled the controls (tfEdit).
+    ''' enabled state. Runs only once Load has filled the controls (tfEdit). cmbMFw also takes
+    ''' typed values, hence its TextChanged.
     ''' </summary>
     Private Sub Inp_Changed(sender As Object, e As EventArgs) Handles txtFL.TextChanged, txtSign.TextChanged, txtX.TextChanged, txtY.TextChanged,
             nudSpanL.ValueChanged, nudL1.ValueChanged, nudL2.ValueChanged, nudL3.ValueChanged, nudL4.ValueChanged, nudL5.ValueChanged, nudL6.ValueChanged, nudL7.ValueChanged, nudL8.ValueChanged,
@@ -232,7 +233,7 @@ Partial Public Class frmInpHari
             chkW0.CheckedChanged, chkW1.CheckedChanged, chkW2.CheckedChanged, chkW3.CheckedChanged, chkW4.CheckedChanged, chkW5.CheckedChanged,
             chkLTan.CheckedChanged, chkRTan.CheckedChanged, chkHybrid.CheckedChanged, chkLNotSosei.CheckedChanged, chkRNotSosei.CheckedChanged,
             chkJikuForce.CheckedChanged, chkJikuForce.Click, chkSoutai.CheckedChanged,
-            cmbMFw.SelectedIndexChanged, cmbMFf.SelectedIndexChanged, cmbLFw.SelectedIndexChanged, cmbLFf.SelectedIndexChanged, cmbRFw.SelectedIndexChanged, cmbRFf.SelectedIndexChanged
+            cmbMFw.SelectedIndexChanged, cmbMFf.SelectedIndexChanged, cmbLFw.SelectedIndexChanged, cmbLFf.SelectedIndexChanged, cmbRFw.SelectedIndexChanged, cmbRFf.SelectedIndexChanged, cmbMFw.TextChanged
         If Not tfEdit Then Exit Sub
         With CurrentSection.inH
             .sFL = txtFL.Text : .stX = txtX.Text : .stY = txtY.Text : .sSign = txtSign.Text
