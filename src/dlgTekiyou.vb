@@ -770,7 +770,7 @@ Public Class dlgTekiyou
 
     Private Sub btnDefault_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles btnDefault.KeyDown
         If e.KeyCode = Keys.Enter Then
-            btnDefault_Click(sender, e)
+            btnDefault_Click_1(sender, e)
         End If
     End Sub
 

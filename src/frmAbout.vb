@@ -56,6 +56,7 @@ Public NotInheritable Class frmAbout
                             ' other result leaves the file and status bar as they were.
                             fret = WritePrivateProfileString("OPTION", "nON", Environment.nOptionON, sInifileName)
                             fret = WritePrivateProfileString("OPTION", "fCONF", Environment.fOptionCON, sInifileName)
+                            fret = WritePrivateProfileString("OPTION", "nKentou_W2", Environment.nKentou_W2, sInifileName)
                             With frmMain.tslUraOption
                                 If Environment.nOptionON = 1 Then
                                     .Text = "裏オプションON"

@@ -10,4 +10,13 @@ Module PivoCrypt
         Return 0
     End Function
 
+    ' Checks a serial number and release key: refuses every pair (0, not licensed).
+    Public Function pivoCryptCheckValue(ByVal Serial As String, ByVal ReleaseKey As String, ByVal Header As String) As Integer
+        Return 0
+    End Function
+
+    Public Function pivoCryptCheckValue64(ByVal Serial As String, ByVal ReleaseKey As String, ByVal Header As String) As Integer
+        Return 0
+    End Function
+
 End Module
