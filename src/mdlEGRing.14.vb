@@ -483,8 +483,6 @@ Partial Module mdlEGRing
             If .dSoseiD_2 > 10 Then
                 .dSoseiD_2 = 10.0#
             End If
-            ' dEntyokuL and dSosei_Add_0 are whole numbers and read with GetPrivateProfileInt;
-            ' the factors with one decimal place are read as Double.
             .dWarimasiMp = GetPrivateProfileDbl("TEKI", "WARIMASIMP", 1, tInifileName)
             .nchkMp = GetPrivateProfileInt("TEKI", "chkMP", 1, tInifileName)  'v4023で追加
 
@@ -501,8 +499,8 @@ Partial Module mdlEGRing
             .dTugiteAlert = GetPrivateProfileDbl("TEKI", "dTugiteAlert", 30.0#, tInifileName)
             .nchkEntyokuCanti = GetPrivateProfileInt("TEKI", "nchkEntyokuCanti", 1, tInifileName)
             .dEntyokuCantiG = GetPrivateProfileDbl("TEKI", "dEntyokuCantiG", 1, tInifileName)
-            .dEntyokuL = GetPrivateProfileInt("TEKI", "dEntyokuL", 2000, tInifileName)
-            .dSosei_Add_0 = GetPrivateProfileInt("TEKI", "dSosei_Add", 0, tInifileName)
+            .dEntyokuL = GetPrivateProfileDbl("TEKI", "dEntyokuL", 2000, tInifileName)
+            .dSosei_Add_0 = GetPrivateProfileDbl("TEKI", "dSosei_Add", 0, tInifileName)
             .nchkEntyokuHari = GetPrivateProfileInt("TEKI", "nchkEntyokuHari", 0, tInifileName)
             .nchkGHari = GetPrivateProfileInt("TEKI", "nchkGHari", 1, tInifileName)
             .nchkBHari = GetPrivateProfileInt("TEKI", "nchkBHari", 1, tInifileName)
