@@ -101,7 +101,6 @@ Partial Class dlgTokutyuu
         nudKei.Name = "nudKei"
         nudKei.Size = New System.Drawing.Size(90, 25)
         nudKei.TabIndex = 5
-        nudKei.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ' 
         ' lblOutSize
         ' 
@@ -119,7 +118,6 @@ Partial Class dlgTokutyuu
         nudOutSize.Name = "nudOutSize"
         nudOutSize.Size = New System.Drawing.Size(90, 25)
         nudOutSize.TabIndex = 7
-        nudOutSize.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ' 
         ' lblRing_Fw
         ' 
@@ -137,7 +135,6 @@ Partial Class dlgTokutyuu
         nudRing_Fw.Name = "nudRing_Fw"
         nudRing_Fw.Size = New System.Drawing.Size(90, 25)
         nudRing_Fw.TabIndex = 9
-        nudRing_Fw.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ' 
         ' lblRing_t
         ' 
@@ -155,7 +152,6 @@ Partial Class dlgTokutyuu
         nudRing_t.Name = "nudRing_t"
         nudRing_t.Size = New System.Drawing.Size(90, 25)
         nudRing_t.TabIndex = 11
-        nudRing_t.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ' 
         ' lblRing_w
         ' 
@@ -173,7 +169,6 @@ Partial Class dlgTokutyuu
         nudRing_w.Name = "nudRing_w"
         nudRing_w.Size = New System.Drawing.Size(90, 25)
         nudRing_w.TabIndex = 13
-        nudRing_w.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ' 
         ' dgvRing
         ' 

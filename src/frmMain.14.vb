@@ -517,10 +517,12 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Runs on every selection change, including the clears and refills done by Show_Hari, so
-    ''' nowHari always follows the grid.
+    ''' nowHari always follows the grid. Mono's grid also clears its selection while the closed
+    ''' window is disposed, before FormClosed (Save_ini): nothing is redrawn then.
     ''' </summary>
     Private Sub dgvHari_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvHari.SelectionChanged
         Dim dgr As DataGridViewRow
+        If Disposing Then Exit Sub
         For Each dgr In dgvHari.SelectedRows
             nowHari = dgr.Index + 1
         Next

@@ -128,6 +128,26 @@ Public Class SettingsTests
         Assert.Equal(1D, after)
     End Sub
 
+    ' Closing the window with beams listed: Mono's grid clears its selection while the window is
+    ' disposed, which must not redraw the list (the settings are saved after that).
+    <Fact>
+    Public Sub WindowWithBeamsDisposesCleanly()
+        Dim f As frmMain = WithBeam()
+        Dim w As New frmMain
+        mHari(1).nRing = 1
+        ReDim mHari(1).mRing(1)
+        Try
+            w.CreateControl()
+            Assert.NotEqual(IntPtr.Zero, w.dgvHari.Handle)
+            w.Show_Hari(True)
+            Assert.Equal(1, w.dgvHari.SelectedRows.Count)
+            w.Dispose()
+            Assert.True(w.IsDisposed)
+        Finally
+            NoBeams(f)
+        End Try
+    End Sub
+
     ' The whole-building vertical seismic settings show only after a login (state set here as a
     ' passed check leaves it) and reach every beam; without the login the calculation ignores them.
     <Fact>
