@@ -49,7 +49,9 @@ Public Class dlgTokutyuu
     ''' </summary>
     Private Function Cell(ByVal dgv As DataGridView, ByVal r As Integer, ByVal c As Integer) As Double
         If c = 0 Then Return If(CBool(dgv.Rows(r).Cells(0).Value), 1, 0)
-        Return CDbl(dgv.Rows(r).Cells(c).Value)
+        ' A cleared cell holds no number and counts as 0.
+        Dim v As Object = dgv.Rows(r).Cells(c).Value
+        Return If(IsNumeric(v), CDbl(v), 0)
     End Function
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
