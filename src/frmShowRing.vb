@@ -13,7 +13,7 @@ Partial Public Class frmShowRing
         Me.Close()
     End Sub
 
-    Private Sub frmShowRing_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmShowRing_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' frm_MQView may never have been created, so a Nothing check comes before Dispose.
         If frm_MQView Is Nothing Then
             Exit Sub
@@ -25,7 +25,7 @@ Partial Public Class frmShowRing
 
     End Sub
 
-    Private Sub frmShowRing_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmShowRing_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The button appears only when nOptionON is exactly 1 and fOpt_Kobetu is any nonzero
         ' value. VB's And evaluates both operands, unlike AndAlso.
         If Environment.nOptionON = 1 And Environment.fOpt_Kobetu <> 0 Then

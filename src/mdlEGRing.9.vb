@@ -143,10 +143,6 @@ Partial Module mdlEGRing
         Dim Lila As Short()
 
 
-        For K_no = 2 To t_H.nRing
-            t_H.mRing(K_no).sHantei = ""
-        Next K_no
-
         ' ReDim gives indexes 0 to nRing; an entry of 0 means P_NG has not yet been added to that
         ' ring's verdict.
         ReDim Lila(t_H.nRing)
