@@ -196,8 +196,8 @@ Imaging.PixelFormat.Format32bppArgb)
             .OriginAtMargins = False
         End With
         ' A4 is set only if the printer lists it. Otherwise the printer's current paper size is
-        ' kept.
-        For Each p In frmMain.PrintDocument1.PrinterSettings.PaperSizes
+        ' kept. Mono gives no list at all (Nothing) for a printer that has no PPD file.
+        For Each p In If(frmMain.PrintDocument1.PrinterSettings.PaperSizes, New PrinterSettings.PaperSizeCollection(New PaperSize() {}))
             If p.Kind = papersize Then
                 frmMain.PrintDocument1.DefaultPageSettings.PaperSize = p
                 b = True

@@ -142,7 +142,6 @@ Partial Module mdlEGRing
         Dim pLh_OK As Double
         Dim Lila As Short()
 
-
         ' ReDim gives indexes 0 to nRing; an entry of 0 means P_NG has not yet been added to that
         ' ring's verdict.
         ReDim Lila(t_H.nRing)

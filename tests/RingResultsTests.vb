@@ -81,9 +81,9 @@ Public Class RingResultsTests
         Return Function() caption
     End Function
 
-    ' Raises Click on a control that has no PerformClick (a label, a hidden button).
-    Private Shared Sub RaiseClick(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    ' Raises an event that the test cannot cause otherwise (Click on a label or a hidden button).
+    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
+        c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -114,7 +114,7 @@ Public Class RingResultsTests
         RingDetail(Sub(f)
                        f.clstRingNo.SelectedIndex = 0
                        Dim caption = AnswerMsg()
-                       RaiseClick(f.lblY)
+                       Raise(f.lblY, "OnClick")
                        Assert.Equal("コピー", caption())
                        Dim lines() As String = Clipboard.GetText().Split(New String() {vbNewLine}, StringSplitOptions.None)
                        Assert.Equal(5, lines.Length)
@@ -129,7 +129,7 @@ Public Class RingResultsTests
                        f.clstRingNo.SelectedIndex = 0
                        Application.DoEvents()
                        Clipboard.Clear()
-                       RaiseClick(f.btnCapture)
+                       Raise(f.btnCapture, "OnClick")
                        Assert.True(Clipboard.ContainsImage())
                    End Sub)
     End Sub
@@ -164,6 +164,59 @@ Public Class RingResultsTests
         Finally
             Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub MQPreviewOpensAndPages()
+        NewBeam(1.0, 1.6, 3.0, 4.2)
+        Dim pages As Integer = 0
+        Dim count As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
+        AddHandler Main().PrintDocument1.PrintPage, count
+        Try
+            RingDetail(Sub(f)
+                           f.BbtnClstAllOn.PerformClick()
+                           f.btnRingPrint.PerformClick()
+                           Dim v As frmPrintMQView = frm_MQView
+                           ' Showing activates the window on Windows; Xvfb has no window manager to do it.
+                           Raise(v, "OnActivated")
+                           For i As Integer = 1 To 20
+                               Application.DoEvents()
+                               Threading.Thread.Sleep(10)
+                           Next
+                           Console.WriteLine("pages={0} text={1} vis={2}", pages, v.tstPageMQ.Text, v.Visible)
+                           Assert.True(v.Visible)
+                           Assert.Equal(2, pages)
+                           Assert.Equal("1 / 2", v.tstPageMQ.Text)
+                           v.tsbUPMQ.PerformClick()
+                           Assert.Equal("2 / 2", v.tstPageMQ.Text)
+                           Assert.Equal(1, v.ExPrintPreviewControlMQ.StartPage)
+                           Assert.False(v.tsbUPMQ.Enabled)
+                           v.tsbDNMQ.PerformClick()
+                           Assert.Equal("1 / 2", v.tstPageMQ.Text)
+                           Assert.Equal(0, v.ExPrintPreviewControlMQ.StartPage)
+                       End Sub)
+            Assert.True(frm_MQView.IsDisposed)
+        Finally
+            RemoveHandler Main().PrintDocument1.PrintPage, count
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrinterChoiceListsTheInstalledPrinters()
+        NewBeam(1.0)
+        RingDetail(Sub(f)
+                       f.BbtnClstAllOn.PerformClick()
+                       f.btnRingPrint.PerformClick()
+                       Dim n As Integer = -1
+                       Answer(Of dlgSelectPrinter)(Sub(d)
+                                                       n = d.lstPrinter.Items.Count
+                                                       d.OK_Button.PerformClick()
+                                                   End Sub)
+                       frm_MQView.tsbPrintSetMQ.PerformClick()
+                       Console.WriteLine("printers={0} name={1}", n, Main().PrintDocument1.PrinterSettings.PrinterName)
+                       Assert.Equal(Drawing.Printing.PrinterSettings.InstalledPrinters.Count, n)
+                       Assert.Equal("[ " & Main().PrintDocument1.PrinterSettings.PrinterName & " ]", frm_MQView.tslPrinterName.Text)
+                   End Sub)
     End Sub
 
 End Class
