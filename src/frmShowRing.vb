@@ -97,6 +97,15 @@ Partial Public Class frmShowRing
             lblDecision15b.Visible = True
         End If
 
+        ' 梁条件: the beam that the rings belong to, in the words of the printed sheet (Get_InfoHari).
+        With CurrentSection
+            lblHariSyubetu.Text = Choose(.inH.indexSyubetu + 1, "大梁", "小梁", "片持ち梁")
+            lblHariSign.Text = .inH.sSign
+            lblHariSize.Text = .inH.sMHariSize
+            lblHariLo.Text = Format(.iL0 * 1000, "#,###.#")
+            lblHariFW.Text = CStr(.inH.MFw)
+        End With
+
 
     End Sub
 
