@@ -1,8 +1,10 @@
+' Ring results (frmShowRing) and what it opens: the stress override, the M/Q print preview with
+' its printer choice, copy to the clipboard and the screen capture.
 Public Class RingResultsTests
 
     ' A beam as Hari_Add starts it (the ini defaults in Input.inH, loads w1-w3 ticked), with
     ' rings of 100ZE stored as the editor's Get_Ring stores them, then checked as Calc_AllHari
-    ' checks one beam.
+    ' checks one beam. Ring 1 sits at level E 0 (E_NG), the others at 100 (OK).
     Private Shared Sub NewBeam(ByVal ParamArray lh() As Double)
         Main()
         nHari += 1 : ReDim Preserve mHari(nHari)
@@ -17,7 +19,7 @@ Public Class RingResultsTests
         For i As Integer = 1 To lh.Length
             With CurrentSection.mRing(i)
                 .sRingNo = "R" & i : .s_RingType = "EG" : .d = 0.1 : .d_KAP = 0.1
-                .Lh = lh(i - 1) : .E = 0
+                .Lh = lh(i - 1) : .E = If(i = 1, 0, 0.1)
                 .F_DefE = ForceTableInstance.F_DefF(Get_DNS("100ZE"))
                 .F_DefN = ForceTableInstance.F_DefF(Get_DNS("100ZN"))
                 .F_DefS = ForceTableInstance.F_DefF(Get_DNS("100ZS"))
@@ -59,26 +61,28 @@ Public Class RingResultsTests
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
-    ' Answers the next message box (Mono's MessageBox is a form of its own) with OK, and
-    ' gives its caption.
+    ' Answers the next message box (on Mono a form of its own) with OK. The function given back
+    ' gives its caption once it has closed, and disposes it, which Mono's MsgBox leaves undone.
     Private Shared Function AnswerMsg() As Func(Of String)
-        Dim caption As String = Nothing
+        Dim box As Form = Nothing
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
                                     If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                                         tm.Stop()
-                                        caption = f.Text
-                                        For Each c As Control In f.Controls
-                                            Console.WriteLine("msgbox ctl {0} {1}", c.GetType().Name, c.Text)
-                                        Next
+                                        box = f
                                         f.DialogResult = DialogResult.OK
                                         Return
                                     End If
                                 Next
                             End Sub
         tm.Start()
-        Return Function() caption
+        Return Function()
+                   If box Is Nothing Then Return Nothing
+                   Dim caption As String = box.Text
+                   box.Dispose()
+                   Return caption
+               End Function
     End Function
 
     ' Raises an event that the test cannot cause otherwise (Click on a label or a hidden button).
@@ -86,17 +90,22 @@ Public Class RingResultsTests
         c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
+    Private Shared Function Checked(ByVal f As frmShowRing) As String
+        Return String.Join(",", f.clstRingNo.CheckedIndices.Cast(Of Integer)())
+    End Function
+
     <Fact>
     Public Sub RingDetailShowsResultsAndGraph()
-        NewBeam(1.0, 1.6)
+        NewBeam(1.0, 2.0)
         RingDetail(Sub(f)
                        f.clstRingNo.SelectedIndex = 1
                        Dim r As typeR = CurrentSection.mRing(2)
                        Assert.Equal("R2", f.lblRingNo.Text)
-                       Assert.Equal(r.sDSizeNSF, f.lblKatasiki.Text)
+                       Assert.Equal("100ZE", f.lblKatasiki.Text)
                        Assert.Equal(Format(r.OE_Mhl * 1000, "0.0"), f.lbl_Mhl.Text)
                        Assert.Equal(Format(r.OH_dQhl * 1000, "0.0"), f.lbl_dQhl.Text)
-                       Assert.Equal(r.J13_L_NG, f.lblDecision13.Text)
+                       Assert.Equal("OK", f.lblDecision06.Text)
+                       Assert.Equal("NG", f.lblSouHantei.Text)
                        Dim bmp As Drawing.Bitmap = DirectCast(f.picM_Q.Image, Drawing.Bitmap)
                        Dim drawn As Integer = 0
                        For x As Integer = 0 To bmp.Width - 1 Step 3
@@ -105,61 +114,35 @@ Public Class RingResultsTests
                            Next
                        Next
                        Assert.True(drawn > 100, "graph drawn: " & drawn)
-                   End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub CopyPutsTheResultsOnTheClipboard()
-        NewBeam(1.0, 1.6)
-        RingDetail(Sub(f)
                        f.clstRingNo.SelectedIndex = 0
-                       Dim caption = AnswerMsg()
-                       Raise(f.lblY, "OnClick")
-                       Assert.Equal("コピー", caption())
-                       Dim lines() As String = Clipboard.GetText().Split(New String() {vbNewLine}, StringSplitOptions.None)
-                       Assert.Equal(5, lines.Length)
-                       Assert.Equal("長期" & vbTab & f.lbl_Mhl.Text & vbTab & f.lbl_Mhfl.Text & vbTab & f.lbl_Qhl.Text & vbTab & f.lbl_dQhl.Text & vbTab & f.lbl_dMhl.Text, lines(0))
-                   End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub CapturePutsTheResultPanelOnTheClipboard()
-        NewBeam(1.0, 1.6)
-        RingDetail(Sub(f)
-                       f.clstRingNo.SelectedIndex = 0
-                       Application.DoEvents()
-                       Clipboard.Clear()
-                       Raise(f.btnCapture, "OnClick")
-                       Assert.True(Clipboard.ContainsImage())
+                       Assert.Equal("R1", f.lblRingNo.Text)
+                       Assert.Equal("E_NG", f.lblDecision06.Text)
                    End Sub)
     End Sub
 
     <Fact>
     Public Sub StressOverrideChangesTheStressesAndRechecks()
-        NewBeam(1.0, 1.6)
+        NewBeam(1.0, 2.0)
         Environment.nOptionON = 1 : Environment.fOpt_Kobetu = 1
         Try
             RingDetail(Sub(f)
-                           Assert.True(f.btnInpStress.Visible)
                            f.clstRingNo.SelectedIndex = 1
-                           Assert.Equal("OK", f.lblDecision13.Text)
+                           Assert.Equal("OK", CurrentSection.mRing(2).sHantei)
                            Answer(Of dlgInpStress)(Sub(d)
                                                        d.nudQhl.Value = 500
                                                        d.OK_Button.PerformClick()
                                                    End Sub)
                            f.btnInpStress.PerformClick()
                            With CurrentSection.mRing(2)
-                               Console.WriteLine("OE_Qhl={0} inpQhl={1} J05={2} J13={3} sH={4} inpMhl={5} OE_Mhl={6} dLQKT={7}", .OE_Qhl, .inpQhl, .J05_RT_NG, .J13_L_NG, .sHantei, .inpMhl, .OE_Mhl, .dLQKT)
                                Assert.Equal(1, .nInpStress)
                                Assert.Equal(0.5, .inpQhl, 6)
-                               Assert.NotEqual("OK", .J13_L_NG)
-                               Assert.NotEqual("OK", .sHantei)
+                               Assert.Equal("L_NG", .J13_L_NG)
+                               Assert.Equal("L_NG", .sHantei)
                            End With
-                           Assert.Equal("NG", CurrentSection.sAllHantei)
                            Assert.Equal("500.0", f.lbl_dQhl.Text)
                            Assert.True(f.lbl_dQhl.Font.Underline)
                            Assert.Equal("★孔位置応力", f.lblStress.Text)
-                           Assert.Equal(CurrentSection.mRing(2).J13_L_NG, f.lblDecision13.Text)
+                           Assert.Equal("L_NG", f.lblDecision13.Text)
                        End Sub)
         Finally
             Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
@@ -168,7 +151,7 @@ Public Class RingResultsTests
 
     <Fact>
     Public Sub MQPreviewOpensAndPages()
-        NewBeam(1.0, 1.6, 3.0, 4.2)
+        NewBeam(1.0, 2.0, 3.0, 4.0)
         Dim pages As Integer = 0
         Dim count As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
         AddHandler Main().PrintDocument1.PrintPage, count
@@ -183,7 +166,6 @@ Public Class RingResultsTests
                                Application.DoEvents()
                                Threading.Thread.Sleep(10)
                            Next
-                           Console.WriteLine("pages={0} text={1} vis={2}", pages, v.tstPageMQ.Text, v.Visible)
                            Assert.True(v.Visible)
                            Assert.Equal(2, pages)
                            Assert.Equal("1 / 2", v.tstPageMQ.Text)
@@ -207,16 +189,156 @@ Public Class RingResultsTests
         RingDetail(Sub(f)
                        f.BbtnClstAllOn.PerformClick()
                        f.btnRingPrint.PerformClick()
-                       Dim n As Integer = -1
+                       Dim listed As New List(Of String)
                        Answer(Of dlgSelectPrinter)(Sub(d)
-                                                       n = d.lstPrinter.Items.Count
+                                                       listed.AddRange(d.lstPrinter.Items.Cast(Of String)())
                                                        d.OK_Button.PerformClick()
                                                    End Sub)
                        frm_MQView.tsbPrintSetMQ.PerformClick()
-                       Console.WriteLine("printers={0} name={1}", n, Main().PrintDocument1.PrinterSettings.PrinterName)
-                       Assert.Equal(Drawing.Printing.PrinterSettings.InstalledPrinters.Count, n)
+                       Assert.Equal(Drawing.Printing.PrinterSettings.InstalledPrinters.Cast(Of String)(), listed)
                        Assert.Equal("[ " & Main().PrintDocument1.PrinterSettings.PrinterName & " ]", frm_MQView.tslPrinterName.Text)
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CopyPutsTheResultsOnTheClipboard()
+        NewBeam(1.0, 2.0)
+        RingDetail(Sub(f)
+                       f.clstRingNo.SelectedIndex = 1
+                       Dim caption = AnswerMsg()
+                       Raise(f.lblY, "OnClick")
+                       Assert.Equal("コピー", caption())
+                       Dim lines() As String = Clipboard.GetText().Split(New String() {vbNewLine}, StringSplitOptions.None)
+                       Assert.Equal(5, lines.Length)
+                       Assert.Equal("長期" & vbTab & f.lbl_Mhl.Text & vbTab & f.lbl_Mhfl.Text & vbTab & f.lbl_Qhl.Text & vbTab & f.lbl_dQhl.Text & vbTab & f.lbl_dMhl.Text, lines(0))
+                       Assert.StartsWith("終局－" & vbTab & f.lbl_Mhp.Text, lines(4))
+                   End Sub)
+    End Sub
+
+    ' The capture button is hidden by the designer; its Click is raised directly. Mono gives an
+    ' image back to other programs only, so the test asks whether the clipboard holds one.
+    <Fact>
+    Public Sub CapturePutsTheResultPanelOnTheClipboard()
+        NewBeam(1.0, 2.0)
+        RingDetail(Sub(f)
+                       f.clstRingNo.SelectedIndex = 0
+                       Application.DoEvents()
+                       Clipboard.Clear()
+                       Raise(f.btnCapture, "OnClick")
+                       Assert.True(Clipboard.ContainsImage())
+                   End Sub)
+    End Sub
+
+    ' frmShowRing_Load: the override button only with the option on and its item ticked, the
+    ' ultimate readouts only when the ultimate check is set, and the beam conditions.
+    <Fact>
+    Public Sub LoadShowsWhatTheSettingsAsk()
+        NewBeam(1.0)
+        Dim saidai As Short = mTeki.nchkSaidaiMu
+        Try
+            For Each c In {New Short() {1, 1, 1}, New Short() {0, 1, 0}, New Short() {1, 0, 1}}
+                Environment.nOptionON = c(0) : Environment.fOpt_Kobetu = c(1) : mTeki.nchkSaidaiMu = c(2)
+                RingDetail(Sub(f)
+                               Assert.Equal(c(0) = 1 And c(1) = 1, f.btnInpStress.Visible)
+                               Assert.Equal(c(2) = 1, f.ReadoutMhuLabel.Visible)
+                               Assert.Equal(c(2) = 1, f.lblDecision15b.Visible)
+                           End Sub)
+            Next
+            RingDetail(Sub(f)
+                           Assert.Equal("大梁", f.lblHariSyubetu.Text)
+                           Assert.Equal(CurrentSection.inH.sMHariSize, f.lblHariSize.Text)
+                           Assert.Equal("5,600", f.lblHariLo.Text)
+                       End Sub)
+        Finally
+            Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0 : mTeki.nchkSaidaiMu = saidai
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RingListButtonsCheckTheRings()
+        NewBeam(1.0, 2.0, 3.0)
+        RingDetail(Sub(f)
+                       f.btnClstNGOn.PerformClick()
+                       Assert.Equal("0", Checked(f))
+                       f.BbtnClstRev.PerformClick()
+                       Assert.Equal("1,2", Checked(f))
+                       f.BbtnClstAllOn.PerformClick()
+                       Assert.Equal("0,1,2", Checked(f))
+                       f.BbtnClstAllOff.PerformClick()
+                       Assert.Equal("", Checked(f))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintWithNoRingCheckedOnlySaysSo()
+        NewBeam(1.0)
+        RingDetail(Sub(f)
+                       Dim before As frmPrintMQView = frm_MQView
+                       Dim caption = AnswerMsg()
+                       f.btnRingPrint.PerformClick()
+                       Assert.Equal("リング検討結果の印刷", caption())
+                       Assert.Same(before, frm_MQView)
+                   End Sub)
+    End Sub
+
+    ' Cancel leaves the ring as it was; 解除 drops the override and the ring is checked on its
+    ' computed stresses again.
+    <Fact>
+    Public Sub StressOverrideCancelKeepsAndReleaseRestores()
+        NewBeam(1.0, 2.0)
+        Environment.nOptionON = 1 : Environment.fOpt_Kobetu = 1
+        Try
+            RingDetail(Sub(f)
+                           f.clstRingNo.SelectedIndex = 1
+                           Answer(Of dlgInpStress)(Sub(d)
+                                                       d.nudQhl.Value = 500
+                                                       d.Cancel_Button.PerformClick()
+                                                   End Sub)
+                           f.btnInpStress.PerformClick()
+                           Assert.Equal(0, CurrentSection.mRing(2).nInpStress)
+                           Assert.Equal("孔位置応力", f.lblStress.Text)
+                           Answer(Of dlgInpStress)(Sub(d)
+                                                       d.nudQhl.Value = 500
+                                                       d.OK_Button.PerformClick()
+                                                   End Sub)
+                           f.btnInpStress.PerformClick()
+                           Dim caption As Func(Of String) = Nothing
+                           Answer(Of dlgInpStress)(Sub(d)
+                                                       Assert.True(d.btnRelease.Enabled)
+                                                       Assert.Equal(500D, d.nudQhl.Value)
+                                                       caption = AnswerMsg()
+                                                       d.btnRelease.PerformClick()
+                                                   End Sub)
+                           f.btnInpStress.PerformClick()
+                           Assert.Equal("個別応力設定", caption())
+                           Assert.Equal(0, CurrentSection.mRing(2).nInpStress)
+                           Assert.Equal("OK", CurrentSection.mRing(2).sHantei)
+                           Assert.Equal("孔位置応力", f.lblStress.Text)
+                           Assert.Equal(Format(CurrentSection.mRing(2).OH_dQhl * 1000, "0.0"), f.lbl_dQhl.Text)
+                       End Sub)
+        Finally
+            Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
+        End Try
+    End Sub
+
+    ' Show_Ring's path for a ring left out (不採用) while the no-reinforcement classes are set:
+    ' the size only, every verdict and stress a dash.
+    <Fact>
+    Public Sub RingLeftOutShowsDashes()
+        NewBeam(1.0)
+        CurrentSection.mRing(1).fFusaiyou = True
+        DepthIndex.fSetMuhokyou = True
+        Try
+            RingDetail(Sub(f)
+                           f.clstRingNo.SelectedIndex = 0
+                           Assert.Equal("100Φ", f.lblKatasiki.Text)
+                           Assert.Equal("-", f.lblSouHantei.Text)
+                           Assert.Equal("-", f.lblDecision13.Text)
+                           Assert.Equal("-", f.lbl_dQhl.Text)
+                       End Sub)
+        Finally
+            DepthIndex.fSetMuhokyou = False
+        End Try
     End Sub
 
 End Class
