@@ -1,6 +1,15 @@
 ' Ring results (frmShowRing) and what it opens: the stress override, the M/Q print preview with
 ' its printer choice, copy to the clipboard and the screen capture.
 Public Class RingResultsTests
+    Implements IDisposable
+
+    Private ReadOnly beams As Integer = nHari
+
+    ' The beams a test added go again, so that other tests find the list as it was.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        nHari = beams : ReDim Preserve mHari(nHari)
+        nowHari = nHari
+    End Sub
 
     ' A beam as Hari_Add starts it (the ini defaults in Input.inH, loads w1-w3 ticked), with
     ' rings of 100ZE stored as the editor's Get_Ring stores them, then checked as Calc_AllHari
