@@ -13,7 +13,7 @@ Partial Public Class frmShowRing
         Me.Close()
     End Sub
 
-    Private Sub frmShowRing_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmShowRing_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' frm_MQView may never have been created, so a Nothing check comes before Dispose.
         If frm_MQView Is Nothing Then
             Exit Sub
@@ -25,7 +25,7 @@ Partial Public Class frmShowRing
 
     End Sub
 
-    Private Sub frmShowRing_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmShowRing_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The button appears only when nOptionON is exactly 1 and fOpt_Kobetu is any nonzero
         ' value. VB's And evaluates both operands, unlike AndAlso.
         If Environment.nOptionON = 1 And Environment.fOpt_Kobetu <> 0 Then
@@ -96,6 +96,15 @@ Partial Public Class frmShowRing
             ReadoutUqktLabel.Visible = True
             lblDecision15b.Visible = True
         End If
+
+        ' 梁条件: the beam that the rings belong to, in the words of the printed sheet (Get_InfoHari).
+        With CurrentSection
+            lblHariSyubetu.Text = Choose(.inH.indexSyubetu + 1, "大梁", "小梁", "片持ち梁")
+            lblHariSign.Text = .inH.sSign
+            lblHariSize.Text = .inH.sMHariSize
+            lblHariLo.Text = Format(.iL0 * 1000, "#,###.#")
+            lblHariFW.Text = CStr(.inH.MFw)
+        End With
 
 
     End Sub
