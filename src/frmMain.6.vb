@@ -290,8 +290,8 @@ PRT_NONE:
         Dim kImage As Image
         ' The figure file follows the page number: page 1 loads Include\Z31.emf. sAppPath must end
         ' with a path separator. A missing file makes Image.FromFile throw, and the page stops
-        ' printing.
-        kImage = Image.FromFile(sAppPath & "Include\" & "Z3" & mPrin.NowNo & ".emf")
+        ' printing. GDI+ opens the path itself, so the "\" joins become the system's separator.
+        kImage = Image.FromFile((sAppPath & "Include\" & "Z3" & mPrin.NowNo & ".emf").Replace("\"c, IO.Path.DirectorySeparatorChar))
         e.Graphics.DrawImage(kImage, New Rectangle(CInt(nowx + Pmm(10)), CInt(nowy + Pmm(10)), CInt(Pmm(260)), CInt(Pmm(195))))
 
         '***************************

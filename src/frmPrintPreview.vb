@@ -15,6 +15,10 @@ Public Class frmPrintPreview
         ' Enter must not press a default button; Ctl_KeyPress turns it into Tab instead.
         Me.AcceptButton = Nothing   'Enter Keyの制御
 
+        ' Mono lays a ToolStripTextBox out at its text box's preferred width, 0 there; the minimum
+        ' keeps the page box at its designed width of 75.
+        tstPage.TextBox.MinimumSize = New Size(75, 0)
+
         ' Setting the index raises SelectedIndexChanged, so the preview starts in automatic zoom.
         tscZoom.SelectedIndex = 0   'ズーム
 
