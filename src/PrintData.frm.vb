@@ -8,7 +8,7 @@ Partial Public Class frmMain
     ''' mTeki.dd_600 prints "-" in place of its header. For example, with dd_600 = 400, the columns
     ''' from 450Φ upward show "-".
     ''' </summary>
-    Private Function max_Kei(ByVal str As String) As String
+    Friend Function max_Kei(ByVal str As String) As String
         If mTeki.dd_600 < Val(str) Then Return "-"
         Return str
     End Function
