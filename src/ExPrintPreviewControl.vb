@@ -55,6 +55,20 @@ Reflection.BindingFlags.ExactBinding)
         bar.Value = Math.Max(bar.Minimum, Math.Min(v, bar.Maximum - bar.LargeChange + 1))
     End Sub
 
+    ' Mono's control prints the document from OnPaint, and the page routine's DoEvents paints
+    ' again meanwhile, which would start the print a second time inside the first.
+    Private _painting As Boolean
+
+    Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        If Me._painting Then Return
+        Me._painting = True
+        Try
+            MyBase.OnPaint(e)
+        Finally
+            Me._painting = False
+        End Try
+    End Sub
+
     ' Draws a landscape page on a turned sheet, as the preview on Windows does.
     Private Class TurnedPreviewController : Inherits Drawing.Printing.PreviewPrintController
         Public Overrides Function OnStartPage(ByVal document As Drawing.Printing.PrintDocument, ByVal e As Drawing.Printing.PrintPageEventArgs) As Drawing.Graphics
