@@ -56,15 +56,18 @@ Reflection.BindingFlags.ExactBinding)
     End Sub
 
     ' Mono's control prints the document from OnPaint, and the page routine's DoEvents paints
-    ' again meanwhile, which would start the print a second time inside the first.
+    ' again meanwhile, which would start the print a second time inside the first. It also leaves
+    ' its preview controller on the document, so printing it afterwards would only preview again.
     Private _painting As Boolean
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         If Me._painting Then Return
         Me._painting = True
+        Dim pc As Drawing.Printing.PrintController = If(Me.Document Is Nothing, Nothing, Me.Document.PrintController)
         Try
             MyBase.OnPaint(e)
         Finally
+            If Me.Document IsNot Nothing Then Me.Document.PrintController = pc
             Me._painting = False
         End Try
     End Sub
