@@ -170,13 +170,11 @@ Public Class PrintTests
         Assert.Equal({1101}, Sections)
     End Sub
 
-    ' A calculation page takes whole beams while their rings fit in 39 rows: 30 + 9 fit, a
-    ' following 1 does not, and the beams after it start a new page.
-    <Theory>
-    <InlineData(New Integer() {30, 9, 1}, New Integer() {1101, 1103})>
-    <InlineData(New Integer() {30, 10, 5}, New Integer() {1101, 1102})>
-    <InlineData(New Integer() {39, 39}, New Integer() {1101, 1102})>
-    Public Sub CalcSheetPagesWholeBeams(rings() As Integer, pageStarts() As Integer)
+    ' A calculation page takes whole beams while their rings fit in 39 rows: 30 + 9 fill page 1,
+    ' the beam of 1 ring starts page 2, and a beam of 39 rings, not fitting beside it, page 3.
+    <Fact>
+    Public Sub CalcSheetPagesWholeBeams()
+        Dim rings() As Integer = {30, 9, 1, 39}
         Dim f As frmMain = Project()
         Dim r As typeR = mHari(1).mRing(1)
         nHari = rings.Length
@@ -187,8 +185,8 @@ Public Class PrintTests
             ReDim mHari(i).mRing(rings(i - 1))
             For j As Integer = 1 To rings(i - 1) : mHari(i).mRing(j) = r : Next
         Next
-        Assert.Equal(pageStarts.Length, CalcSheet(f))
-        Assert.Equal(pageStarts, Sections)
+        Assert.Equal(3, CalcSheet(f))
+        Assert.Equal({1101, 1103, 1104}, Sections)
     End Sub
 
     ' Job 3: with Excel output turned on in the additional items, the Excel button writes the
