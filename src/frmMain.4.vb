@@ -399,8 +399,9 @@ Partial Public Class frmMain
             End With
         Next
         ' nowHari must be between 1 and nHari here. The grid row is nowHari-1, so a value of 0
-        ' gives row -1.
-        dgvHari.CurrentCell = dgvHari.Item(0, nowHari - 1)
+        ' gives row -1. Only a different cell is set: Mono's grid moves (and raises
+        ' SelectionChanged, which calls back here) even for the cell that is already current.
+        If dgvHari.CurrentCell IsNot dgvHari.Item(0, nowHari - 1) Then dgvHari.CurrentCell = dgvHari.Item(0, nowHari - 1)
 
         Select Case fRingZone
 
