@@ -763,13 +763,16 @@ Partial Public Class frmMain
 
     Private Sub Hari_CopyM()
 
-        ' Appends a copy of the current beam at the end and makes it current.
+        ' Appends a copy of the current beam at the end and makes it current. The copy gets its
+        ' own rings, as in Hari_Copy, and the document counts as edited.
         nHari = CShort(nHari + 1)
         ReDim Preserve mHari(nHari)
 
         mHari(nHari) = mHari(nowHari)
+        mHari(nHari).mRing = mHari(nowHari).mRing.Clone()
         nowHari = nHari
         Call Show_Hari(True)
+        m_Doc.fEdit = True
 
     End Sub
 
