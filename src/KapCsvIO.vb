@@ -1269,8 +1269,9 @@ Err_KAPrange_Data:
         With KapSettings
             ' Titles are appended to KapSettings.strLoadKAP itself, after the header block and
             ' prefix columns kept by the loader, so the prefix titles and these ring titles form
-            ' one column-header row. The string keeps these titles afterwards, so another call to
-            ' this or WriteEG_csv without reloading appends a second set.
+            ' one column-header row. The loaded text is put back after the write, so a later
+            ' export starts again from it.
+            Dim sLoaded As String = .strLoadKAP
             .strLoadKAP &= "01_リングNO,"
             .strLoadKAP &= "02_梁IDNO,"
             .strLoadKAP &= "03_階,"
@@ -1311,6 +1312,7 @@ Err_KAPrange_Data:
             ' ring columns when this file is read again.
             .strLoadKAP &= "kap_data"
             sr.Write(.strLoadKAP)
+            .strLoadKAP = sLoaded
             sr.Write(vbCrLf)
         End With
 
@@ -1462,6 +1464,7 @@ Err_KAPrange_Data:
         '列タイトル
         '=====================================================================
         With KapSettings
+            Dim sLoaded As String = .strLoadKAP
             .strLoadKAP &= "01_リングNo,"
             .strLoadKAP &= "02_リング型式," '形式
             .strLoadKAP &= "03_貫通孔径,"
@@ -1485,6 +1488,7 @@ Err_KAPrange_Data:
             .strLoadKAP &= "21_梁下孔径,"
             .strLoadKAP &= "egring_kapdata"
             sr.Write(.strLoadKAP)
+            .strLoadKAP = sLoaded
             sr.Write(vbCrLf)
         End With
 
