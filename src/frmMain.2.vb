@@ -116,8 +116,9 @@ Partial Public Class frmMain
                                     ' 新しいProcessInfoを作成する
                                     Dim app As New System.Diagnostics.ProcessStartInfo()
 
-                                    ' 起動するファイルのパスを指定する
-                                    app.FileName = sAppPath & "EGRing2.exe"
+                                    ' 起動するファイルのパスを指定する (joined by Path.Combine: the
+                                    ' "\" of sAppPath is no separator to Process.Start under Mono)
+                                    app.FileName = Path.Combine(Application.StartupPath, "EGRing2.exe")
                                     ' コマンドライン引数を指定する
                                     app.Arguments = sStripArg
 
@@ -418,7 +419,7 @@ L_ENDPROC:
 
                 If .nOpt_Z = 0 Then     ' EGRing2に移行
                     'アプリケーションを起動する
-                    Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(sAppPath & "EGRing2.exe")
+                    Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(Path.Combine(Application.StartupPath, "EGRing2.exe"))
                     End
                 End If
 
