@@ -403,7 +403,7 @@ Partial Module mdlEGRing
             .dDan3_Kei = GetPrivateProfileDbl("TOKU", "dDan3_Kei", 762.0#, sInifileName)
             .dDan3_wt_min = GetPrivateProfileDbl("TOKU", "dDan3_wt_min", 26.0#, sInifileName)
             .dDan3_wt_max = GetPrivateProfileDbl("TOKU", "dDan3_wt_max", 32.0#, sInifileName)
-            .nchkDSDan3 = GetPrivateProfileInt("TOKU", "nchkDSDan3", 0, sInifileName)  '追加済
+            .nchkDSDan4 = GetPrivateProfileInt("TOKU", "nchkDSDan4", 0, sInifileName)  '追加済
             .dDan4_Kei = GetPrivateProfileDbl("TOKU", "dDan4_Kei", 762.0#, sInifileName)
             .dDan4_wt_min = GetPrivateProfileDbl("TOKU", "dDan4_wt_min", 26.0#, sInifileName)
             .dDan4_wt_max = GetPrivateProfileDbl("TOKU", "dDan4_wt_max", 32.0#, sInifileName)
@@ -483,10 +483,7 @@ Partial Module mdlEGRing
             If .dSoseiD_2 > 10 Then
                 .dSoseiD_2 = 10.0#
             End If
-            ' Read with GetPrivateProfileInt, so only the leading integer of the ini value is
-            ' kept; 1.5 in the file gives 1. The same holds for dZaitanMu, dRingMu,
-            ' dEntyokuCantiG, dEntyokuL and dSosei_Add_0.
-            .dWarimasiMp = GetPrivateProfileInt("TEKI", "WARIMASIMP", 1, tInifileName)
+            .dWarimasiMp = GetPrivateProfileDbl("TEKI", "WARIMASIMP", 1, tInifileName)
             .nchkMp = GetPrivateProfileInt("TEKI", "chkMP", 1, tInifileName)  'v4023で追加
 
             .nchkNoWeb = GetPrivateProfileInt("TEKI", "chkNOWEB", 0, tInifileName)
@@ -495,15 +492,15 @@ Partial Module mdlEGRing
             .nchkB_7D18_D2 = GetPrivateProfileInt("TEKI", "chkB_7D18_D2", 1, tInifileName)
             .nchkSonzaiWarimasi = GetPrivateProfileInt("TEKI", "nchkSonzaiWarimasi", 1, tInifileName)
             .nchkSaidaiMu = GetPrivateProfileInt("TEKI", "nchkSaidaiMu", 0, tInifileName)
-            .dZaitanMu = GetPrivateProfileInt("TEKI", "dZaitanMu", 1, tInifileName)
-            .dRingMu = GetPrivateProfileInt("TEKI", "dRingMu", 1, tInifileName)
+            .dZaitanMu = GetPrivateProfileDbl("TEKI", "dZaitanMu", 1, tInifileName)
+            .dRingMu = GetPrivateProfileDbl("TEKI", "dRingMu", 1, tInifileName)
             .nchkTugiteAlert = GetPrivateProfileInt("TEKI", "nchkTugiteAlert", 0, tInifileName)
             .nchkJJ_AL_Disp = GetPrivateProfileInt("TEKI", "nchkJJ_AL_Disp", 0, tInifileName)
             .dTugiteAlert = GetPrivateProfileDbl("TEKI", "dTugiteAlert", 30.0#, tInifileName)
             .nchkEntyokuCanti = GetPrivateProfileInt("TEKI", "nchkEntyokuCanti", 1, tInifileName)
-            .dEntyokuCantiG = GetPrivateProfileInt("TEKI", "dEntyokuCantiG", 1, tInifileName)
-            .dEntyokuL = GetPrivateProfileInt("TEKI", "dEntyokuL", 2000, tInifileName)
-            .dSosei_Add_0 = GetPrivateProfileInt("TEKI", "dSosei_Add", 0, tInifileName)
+            .dEntyokuCantiG = GetPrivateProfileDbl("TEKI", "dEntyokuCantiG", 1, tInifileName)
+            .dEntyokuL = GetPrivateProfileDbl("TEKI", "dEntyokuL", 2000, tInifileName)
+            .dSosei_Add_0 = GetPrivateProfileDbl("TEKI", "dSosei_Add", 0, tInifileName)
             .nchkEntyokuHari = GetPrivateProfileInt("TEKI", "nchkEntyokuHari", 0, tInifileName)
             .nchkGHari = GetPrivateProfileInt("TEKI", "nchkGHari", 1, tInifileName)
             .nchkBHari = GetPrivateProfileInt("TEKI", "nchkBHari", 1, tInifileName)
