@@ -598,7 +598,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsmTorisetu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmTorisetu.Click
-        Process.Start(sAppPath & "Manual3.pdf")
+        Process.Start(IO.Path.Combine(Application.StartupPath, "Manual3.pdf"))
     End Sub
 
     Private Sub tsmKAPRelease_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmKAPRelease.Click
