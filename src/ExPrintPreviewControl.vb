@@ -42,7 +42,7 @@ Reflection.BindingFlags.ExactBinding)
     End Function
 
     Private Sub SetPosition(ByVal pos As Drawing.Point)
-        If Me._minfo IsNot Nothing Then
+        If Me._finfo IsNot Nothing Then
             Me._minfo.Invoke(Me, New Object() {pos})
         Else
             SetBar(CType(Me._hbar.GetValue(Me), ScrollBar), pos.X)

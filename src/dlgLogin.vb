@@ -1,4 +1,3 @@
-Imports Microsoft.Win32
 ''' <summary>
 ''' Login for the additional features: the licence check takes the serial number and the release
 ''' key. Only a check that answers -1 (logged in, as Check_Login reads it) sets DepthIndex.fLogin;
@@ -12,7 +11,6 @@ Public Class dlgLogin
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim ret As Integer
-        Dim hKy As RegistryKey
 
         ' The check routine must match the process bitness, as in Check_Login.
         If IntPtr.Size = 8 Then
@@ -25,16 +23,7 @@ Public Class dlgLogin
             Exit Sub
         End If
 
-        ' The serial number and key go where Check_Login and the logout read them.
-        hKy = Registry.CurrentUser.CreateSubKey("Software\" & sLoginSection)
-        hKy.SetValue("SerialNumber", txtSerial.Text)
-        hKy.SetValue("ReleaseKey", txtReleaseKey.Text)
-        hKy.Close()
-        With DepthIndex
-            .sSerialNumber = txtSerial.Text
-            .sReleaseKey = txtReleaseKey.Text
-            .fLogin = -1
-        End With
+        DepthIndex.fLogin = -1
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

@@ -88,6 +88,13 @@ Partial Public Class frmInpHari
         Else
             ret = WritePrivateProfileString("dgvRing", "WIDTH8", CStr(clm_w), mdlEGRing.sInifileName)
         End If
+        ' Cancel (or closing the window) puts back the rings and zones the caller kept: CurrentSection
+        ' shares the ring array with mHari(nowHari), and frmShowRing's print preview writes into mHari.
+        If Me.DialogResult <> DialogResult.OK Then
+            mHari(nowHari).nRing = orgnRing
+            mHari(nowHari).mRing = orgRing
+            mHari(nowHari).mZone = orgZone
+        End If
     End Sub
 
     Private Sub frmInpHari_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

@@ -653,16 +653,6 @@ Partial Public Class frmInpHari
     End Sub
 
     ''' <summary>
-    ''' Puts back the rings and zones the caller kept before the dialog; CurrentSection shares
-    ''' the ring array with mHari(nowHari), and frmShowRing's print preview writes into mHari.
-    ''' </summary>
-    Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
-        mHari(nowHari).nRing = orgnRing
-        mHari(nowHari).mRing = orgRing
-        mHari(nowHari).mZone = orgZone
-    End Sub
-
-    ''' <summary>
     ''' Returns the 1-based index of the first entry whose sKeiT &amp; sEda equals the name, or 0
     ''' when none matches.
     ''' </summary>

@@ -116,8 +116,8 @@ Partial Public Class frmMain
                                     ' 新しいProcessInfoを作成する
                                     Dim app As New System.Diagnostics.ProcessStartInfo()
 
-                                    ' 起動するファイルのパスを指定する (joined by Path.Combine: the
-                                    ' "\" of sAppPath is no separator to Process.Start under Mono)
+                                    ' 起動するファイルのパスを指定する
+                                    ' (joined by Path.Combine: the "\" of sAppPath is no separator to Process.Start under Mono)
                                     app.FileName = Path.Combine(Application.StartupPath, "EGRing2.exe")
                                     ' コマンドライン引数を指定する
                                     app.Arguments = sStripArg

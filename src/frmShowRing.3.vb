@@ -115,9 +115,10 @@ Imaging.PixelFormat.Format32bppArgb)
             g.CopyFromScreen(x, y, 0, 0, rect.Size, CopyPixelOperation.SourceCopy)
         End Using
 
+        Clipboard.SetImage(bmp)
+
         'Bitmap形のクリップボード表示(コピー)
         ' The bitmap is not disposed: Mono's clipboard keeps it and reads it only when asked.
-        Clipboard.SetImage(bmp)
 
     End Sub
 

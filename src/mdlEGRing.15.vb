@@ -631,7 +631,6 @@ Partial Module mdlEGRing
         Tee_Bry = 15
     End Enum
     Public Enum fOptMode As Short
-        iOFF = 0
         iON = -1
     End Enum
     Function FN_d_Φ(ByVal td As Double)

@@ -7,7 +7,7 @@ Partial Module mdlEGRing
 
     ''' <summary>
     ''' Checks special ring t_R in the beam t_H. It picks the governing section, derives design
-    ''' forces, then tries each ring type against each hole stage of mTokuList.mTList(t_R.nTokuListNo)
+    ''' forces, then tries each ring type against each hole stage of mTList(t_R.nTokuListNo)
     ''' until one ends with an empty code string. It writes codes, OE_ strengths, OH_ forces and
     ''' ratios into t_R, and also writes t_H.Mpx and t_H.inH.dTotalStress_01.
     ''' </summary>
@@ -213,7 +213,7 @@ Partial Module mdlEGRing
             strHantei2(3) = strHantei2(3) & " " & t_R.J09_P_NG
         End If
 
-        ' Only the listed diameters in mm pass, and only up to mTeki.dd_600. Select Case compares
+        ' Only the listed diameters in mm pass, and only up to dd_600. Select Case compares
         ' the Double exactly, so d × 1000 must equal a listed value with no residue.
         Select Case (t_R.d * 1000)
             Case 100, 125, 150, 175, 200, 225, 250, 275, 300, 350, 400, 450, 500, 550, 600, 650, 700, 750
@@ -408,7 +408,7 @@ Partial Module mdlEGRing
         nRingSide = 0
         ' nRingSide is 1 when the hole centre Lh (m) lies within iL5 mm of the left end, and 2
         ' when it lies at or beyond iLS − iL6 mm. The right test runs last, so it wins when
-        ' both apply. With mTeki.nchkTugiteKaburi = 1, a hole whose edge crosses the boundary stays
+        ' both apply. With nchkTugiteKaburi = 1, a hole whose edge crosses the boundary stays
         ' on side 0.
         Select Case t_H.inH.nSetugou
             Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
@@ -710,7 +710,7 @@ Partial Module mdlEGRing
                             t_R.OE_Mhtl = 2 / 3 * t_R.OE_Mhty
                             'Qhl
                             t_R.OE_Qhl = 2 / 3 * t_R.OE_Qhy
-                            ' Ultimate strengths are plastic strengths times mTeki.dRingMu, so they
+                            ' Ultimate strengths are plastic strengths times dRingMu, so they
                             ' keep the factor 1.1.
                             t_R.OE_Qhu = t_R.OE_Qhp * mTeki.dRingMu
                             t_R.OE_Mhfu = t_R.OE_Mhfp * mTeki.dRingMu
@@ -741,7 +741,7 @@ Partial Module mdlEGRing
 
                         '[J01_DD_NG]
                         If dRD * 1000 > mTeki.dD_1500 Then
-                            ' A depth in mm above mTeki.dD_1500 fails this check.
+                            ' A depth in mm above dD_1500 fails this check.
                             t_R.J01_DD_NG = "DD_NG"
                             bFDD(t_hai) = 1
                             strHantei2(t_han) = strHantei2(t_han) & " " & t_R.J01_DD_NG
@@ -780,7 +780,7 @@ Partial Module mdlEGRing
                         Dim tmp_T1 As Double
                         ' Web ratio (D − 2tf)/tw is checked against 60, 65 and 71 × √(235/Fw).
                         ' For Fw 325 these are about 51.0, 55.3 and 60.4. The result is OK
-                        ' only if the flag for the band it falls in (mTeki.nchkFA to mTeki.nchkFD) is 1.
+                        ' only if the flag for the band it falls in (nchkFA to nchkFD) is 1.
                         ' This result feeds only bFHFT and adds nothing to strHantei2.
                         HBFTaku = (dRD - dRTf * 2) / dRTw
                         If HBFTaku <= 60 * Sqrt(235 / dFw) Then
@@ -868,14 +868,14 @@ Partial Module mdlEGRing
 
                         With t_H.inH
                             ' a_d1 and a_d2 are in mm: half of iLL1 or iLL2, plus 90, plus
-                            ' mTeki.dPP_30.
+                            ' dPP_30.
                             a_d1 = .iLL1 / 2 + 10 + 40 + 40 + mTeki.dPP_30
                             a_d2 = .iLL2 / 2 + 10 + 40 + 40 + mTeki.dPP_30
 
                             Select Case .nSetugou
                                 Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
                                     ' For these nSetugou, Lh must be at least hL1 + 250 mm
-                                    ' (depth ≤ mTeki.dd_600) or hL1 + D/3, plus the hole radius.
+                                    ' (depth ≤ dd_600) or hL1 + D/3, plus the hole radius.
                                     ' Example: hL1 300 and D 0.5 m give a minimum of 0.55 m +
                                     ' R.
                                     If dRD * 1000 <= mTeki.dd_600 Then
@@ -888,7 +888,7 @@ Partial Module mdlEGRing
                                         End If
                                     End If
                                 ' These nSetugou need the ring's outer radius clear of a_d1
-                                ' mm, or of mTeki.dPP_30 mm for 18 and 19. A shortfall gives kind 2.
+                                ' mm, or of dPP_30 mm for 18 and 19. A shortfall gives kind 2.
                                 Case 8, 9, 10, 11, 12, 13, 14, 15
                                     If dLh < a_d1 / 1000 + t_R.dOutD / 2 Then
                                         nLKTP = 2
@@ -969,9 +969,9 @@ Partial Module mdlEGRing
 
                         nLTP = 0
 
-                        ' Tests overlap between a zone of ±(90 + mTeki.dPP_30) mm around iL5 and the
+                        ' Tests overlap between a zone of ±(90 + dPP_30) mm around iL5 and the
                         ' ring span Lh ± dOutD/2. Ends that only touch count as clear.
-                        ' Example: iL5 1000 and mTeki.dPP_30 30 give a zone of 0.88 to 1.12 m.
+                        ' Example: iL5 1000 and dPP_30 30 give a zone of 0.88 to 1.12 m.
                         Select Case t_H.inH.nSetugou
                             Case 0, 1, 2, 3, 4, 5, 6, 7, 16, 17
                                 If t_H.inH.iL5 > 0 Then
@@ -1218,7 +1218,7 @@ Partial Module mdlEGRing
                                     bFMy_KT(t_hai) = 0
                             End Select
 
-                            ' Ultimate checks need indexSyubetu 0, mTeki.nchkMp = 1 and nSetugou
+                            ' Ultimate checks need indexSyubetu 0, nchkMp = 1 and nSetugou
                             ' 0–11.
                             If t_H.inH.indexSyubetu = 0 Then
                                 If mTeki.nchkMp = 1 Then
@@ -1270,7 +1270,7 @@ Partial Module mdlEGRing
                                     bFMP_KT(t_hai) = 0
                             End Select
 
-                            ' With mTeki.nchkSaidaiMu = 0 the second ultimate check is off and
+                            ' With nchkSaidaiMu = 0 the second ultimate check is off and
                             ' bFMu_KT is left unchanged.
                             If mTeki.nchkSaidaiMu = 0 Then
                                 t_R.J15_U2_NG = "-"
