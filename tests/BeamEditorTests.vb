@@ -12,31 +12,6 @@ Public Class BeamEditorTests
         If nHari > 0 Then Main().Show_Hari(True)
     End Sub
 
-    ' Answers the first visible form that pick accepts (the InputBox and MessageBox forms have no
-    ' type of their own to give Ui.Answer).
-    Private Shared Sub AnswerForm(ByVal pick As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.Visible AndAlso pick(f) Then
-                                        tm.Stop() : tm.Dispose()
-                                        act(f)
-                                        Return
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
-    ' Message box text (Mono's MessageBoxForm keeps it in msgbox_text), then closes it.
-    Private Shared Sub AnswerMessage(ByVal got As Action(Of String))
-        AnswerForm(Function(f) f.GetType().Name = "MessageBoxForm",
-                   Sub(f)
-                       got(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                       f.Close()
-                   End Sub)
-    End Sub
-
     ' Opens the editor with open() (the main window drops it undisposed, and Mono's finalizer
     ' then fails at unload, so the test disposes it) and lets act fill and close it.
     Private Shared Sub Editor(ByVal open As Action, ByVal act As Action(Of frmInpHari))
@@ -51,7 +26,7 @@ Public Class BeamEditorTests
 
     ' Adds a beam from the toolbar's add button.
     Private Shared Sub AddBeam(ByVal act As Action(Of frmInpHari))
-        If nHari = 0 Then Answer(Of dlgTekiyou)(Sub(d) d.OK_Button.PerformClick())
+        If nHari = 0 Then OkTekiyou()
         Editor(AddressOf Main().tsbHariAdd.PerformClick, act)
     End Sub
 
@@ -78,7 +53,7 @@ Public Class BeamEditorTests
 
     Private Shared Sub Click(ByVal g As DataGridView, ByVal row As Integer)
         g.CurrentCell = g.Rows(row).Cells(0)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(0, row)})
+        Raise(g, "OnCellClick", New DataGridViewCellEventArgs(0, row))
     End Sub
 
     <Fact>
@@ -121,7 +96,7 @@ Public Class BeamEditorTests
         Dim n As Integer = nHari
         Dim rowsInEditor, ringsAfterDelete As Integer
         m.dgvHari.Rows(n - 1).Selected = True
-        Editor(Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.dgvHari, {EventArgs.Empty}),
+        Editor(Sub() Raise(m.dgvHari, "OnDoubleClick"),
                Sub(f)
                    rowsInEditor = f.dgvRing.RowCount
                    Click(f.dgvRing, 0)
@@ -145,7 +120,7 @@ Public Class BeamEditorTests
         AddBeam(Sub(f)
                     f.btnAddRing.PerformClick()
                     f.dgvRing.Rows(0).Cells(1).Value = "200"
-                    AnswerMessage(Sub(s) msg = s)
+                    AnswerMessage(DialogResult.OK, Sub(x) msg = MessageText(x))
                     f.OK_Button.PerformClick()
                     stillOpen = f.Visible
                     f.Cancel_Button.PerformClick()

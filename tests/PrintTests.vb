@@ -18,9 +18,7 @@ Public Class PrintTests
     ' Open_KAP_csv without its file dialog and range dialog: load, check, document path, buttons.
     Private Shared Function Project() As frmMain
         Dim f As frmMain = Main()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dir)
-        Dim file As String = Path.Combine(dir, "KAP.csv")
+        Dim file As String = Path.Combine(TempDir(), "KAP.csv")
         IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "print", "KAP.csv"), file)
         Assert.Equal(0S, Load_KAP_csv(file))
         Calc_AllHari2()
@@ -50,21 +48,6 @@ Public Class PrintTests
                      End Sub)
     End Sub
 
-    ' Answers a form that has no type of its own here (Mono's print dialog and message boxes).
-    Private Shared Sub AnswerNamed(typeName As String, act As Action(Of Form))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.GetType().Name = typeName AndAlso f.Visible Then
-                                        tm.Stop() : tm.Dispose()
-                                        act(f)
-                                        Return
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
     Private Shared Function Find(Of T As Control)(c As Control, text As String) As T
         For Each k As Control In c.Controls
             If TypeOf k Is T AndAlso k.Text = text Then Return k
@@ -72,11 +55,6 @@ Public Class PrintTests
             If r IsNot Nothing Then Return r
         Next
         Return Nothing
-    End Function
-
-    ' The message of Mono's message box, which draws its text itself.
-    Private Shared Function MessageText(m As Form) As String
-        Return m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)
     End Function
 
     ' Ticks exactly the given sections in the print list, presses Preview, OKs the print dialog
@@ -136,14 +114,12 @@ Public Class PrintTests
                        v.tsbP1.PerformClick()
                        v.tscZoom.SelectedIndex = 4
                        seen.Add(ppc.Zoom)
-                       Dim wheel As MethodInfo = GetType(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic Or BindingFlags.Instance)
-                       wheel.Invoke(ppc, {New MouseEventArgs(MouseButtons.None, 0, 10, 10, 120)})
+                       Raise(ppc, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 10, 10, 120))
                        seen.Add(Math.Round(ppc.Zoom, 4))
                        Dim pos As MethodInfo = GetType(ExPrintPreviewControl).GetMethod("GetPosition", BindingFlags.NonPublic Or BindingFlags.Instance)
                        Dim before As Drawing.Point = pos.Invoke(ppc, Nothing)
-                       Dim move As MethodInfo = GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance)
-                       move.Invoke(ppc, {New MouseEventArgs(MouseButtons.None, 0, 300, 300, 0)})
-                       move.Invoke(ppc, {New MouseEventArgs(MouseButtons.Left, 0, 280, 150, 0)})
+                       Raise(ppc, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 300, 300, 0))
+                       Raise(ppc, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 280, 150, 0))
                        seen.Add(CType(pos.Invoke(ppc, Nothing), Drawing.Point) - New Drawing.Size(before))
                    End Sub, "chkPHyousi", "chkPHousin", "chkPSuuryou")
         Assert.Equal(New Object() {"2 / 7", 1, 0, 4, 1.0, Math.Round(Math.Sqrt(Math.Sqrt(2)), 4), New Drawing.Point(20, 150)}, seen)
@@ -201,7 +177,7 @@ Public Class PrintTests
                                End Sub)
         f.tsmAddItems.PerformClick()
         Assert.True(f.tsbExcel.Visible)
-        AnswerNamed("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)
+        AnswerMessage(DialogResult.Yes)
         f.tsbExcel.PerformClick()
         ' Show_ExcelOut shows the status bar's progress bar; once painted, Mono's tool strip host
         ' fails in its finalizer when the test process ends, as the main window is never closed.
@@ -231,10 +207,7 @@ Public Class PrintTests
                          For Each c As CheckBox In {d.chkPHyousi, d.chkPHousin, d.chkPSuuryou, d.chkPKentou, d.chkPNGList, d.chkPTeian, d.chkPKeisan, d.chkPrintOK}
                              c.Checked = c Is tick
                          Next
-                         AnswerNamed("MessageBoxForm", Sub(m)
-                                                           said.Add(MessageText(m))
-                                                           m.DialogResult = DialogResult.OK
-                                                       End Sub)
+                         AnswerMessage(DialogResult.OK, Sub(m) said.Add(MessageText(m)))
                          d.Preview_Button.PerformClick()
                          said.Add(d.Visible)
                      End Sub

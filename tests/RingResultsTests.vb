@@ -74,18 +74,7 @@ Public Class RingResultsTests
     ' gives its caption once it has closed, and disposes it, which Mono's MsgBox leaves undone.
     Private Shared Function AnswerMsg() As Func(Of String)
         Dim box As Form = Nothing
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                        tm.Stop()
-                                        box = f
-                                        f.DialogResult = DialogResult.OK
-                                        Return
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
+        AnswerMessage(DialogResult.OK, Sub(m) box = m)
         Return Function()
                    If box Is Nothing Then Return Nothing
                    Dim caption As String = box.Text
@@ -93,11 +82,6 @@ Public Class RingResultsTests
                    Return caption
                End Function
     End Function
-
-    ' Raises an event that the test cannot cause otherwise (Click on a label or a hidden button).
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
-        c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
 
     Private Shared Function Checked(ByVal f As frmShowRing) As String
         Return String.Join(",", f.clstRingNo.CheckedIndices.Cast(Of Integer)())

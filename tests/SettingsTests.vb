@@ -16,13 +16,6 @@ Public Class SettingsTests
         FreeBuffers(Main())
     End Sub
 
-    Private Shared Sub FreeBuffers(ByVal c As Control)
-        GetType(Control).GetMethod("DisposeBackBuffer", NP).Invoke(c, Nothing)
-        For Each child As Control In c.Controls
-            FreeBuffers(child)
-        Next
-    End Sub
-
     ' One beam as Hari_Add makes it (without the beam editor), with a mark that Calc_AllHari
     ' overwrites, so a recalculation can be seen.
     Private Shared Function WithBeam() As frmMain
@@ -50,30 +43,10 @@ Public Class SettingsTests
     ' Closing and starting again, as far as the settings go: Save_ini at close, Load_Ini at start
     ' into cleared applicability and special-order settings.
     Private Shared Sub Restart(ByVal f As frmMain)
-        f.GetType().GetMethod("Save_ini", NP).Invoke(f, Nothing)
+        Save_ini(f)
         mTeki = Nothing
         mDefToku = Nothing
         Load_Ini()
-    End Sub
-
-    ' Answers the next message box (Mono's MessageBoxForm) with r; its text goes into box(0).
-    Private Shared Sub AnswerMsg(ByVal r As DialogResult, ByVal box As String())
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each m As Form In Application.OpenForms
-                                    If m.GetType().Name = "MessageBoxForm" AndAlso m.Visible Then
-                                        tm.Stop() : tm.Dispose()
-                                        box(0) = CStr(m.GetType().GetField("msgbox_text", NP).GetValue(m))
-                                        m.DialogResult = r
-                                        Return
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(onEvent, NP).Invoke(c, New Object() {e})
     End Sub
 
     ' Control.ModifierKeys on Mono's X11 driver reads this key table.
@@ -248,12 +221,12 @@ Public Class SettingsTests
         Dim f As frmMain = Main()
         Dim box(0) As String
         f.txtPassword.Text = ""
-        AnswerMsg(DialogResult.OK, box)
+        AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
         f.tsbRegion.PerformClick()
         Assert.Equal("パスワードを入力してください。", box(0))
 
         f.txtPassword.Text = "egrin"
-        AnswerMsg(DialogResult.OK, box)
+        AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
         f.tsbRegion.PerformClick()
         Assert.Equal("パスワードが間違っています。", box(0))
         Assert.Equal("", f.txtPassword.Text)
@@ -266,7 +239,7 @@ Public Class SettingsTests
 
         Answer(Of dlgKankyou)(Sub(d)
                                   d.PasswordTextBox.Text = "x"
-                                  AnswerMsg(DialogResult.OK, box)
+                                  AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
                                   d.btnSet.PerformClick()
                                   d.Cancel_Button.PerformClick()
                               End Sub)
@@ -302,7 +275,7 @@ Public Class SettingsTests
             Assert.Equal("区分設定変更(&C)", f.ClassificationMenuItem.Text)
             Assert.Equal(2.0, GetPrivateProfileDbl("M_KUBUN", "P150", 0, sInifileName))
 
-            AnswerMsg(DialogResult.Yes, box)
+            AnswerMessage(DialogResult.Yes, Sub(m) box(0) = MessageText(m))
             f.ClassificationResetMenuItem.PerformClick()
             Assert.False(DepthIndex.fSetMuhokyou)
             Assert.Equal("区分設定(&C)", f.ClassificationMenuItem.Text)
@@ -327,7 +300,7 @@ Public Class SettingsTests
                                        d.btnAdd.PerformClick()
                                        d.dgvHokyouType.Rows(2).Cells(1).Value = "小梁/剛-剛"
                                        d.dgvMuhokyou.Rows(0).Cells(4).Value = "B"
-                                       AnswerMsg(DialogResult.OK, box)
+                                       AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
                                        d.OK_Button.PerformClick()
                                        stays = d.Visible
                                        d.Cancel_Button.PerformClick()
@@ -354,7 +327,7 @@ Public Class SettingsTests
         Answer(Of dlgLogin)(Sub(d)
                                 d.txtSerial.Text = "EG-0001"
                                 d.txtReleaseKey.Text = "1234-5678"
-                                AnswerMsg(DialogResult.OK, box)
+                                AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
                                 d.OK_Button.PerformClick()
                                 opened = Application.OpenForms.OfType(Of dlgMuhokyou)().Any()
                                 d.Cancel_Button.PerformClick()
@@ -374,11 +347,11 @@ Public Class SettingsTests
         DepthIndex.fLogin = -1
         f.tsmLogout.Visible = True : f.LogoutSeparator.Visible = True
         Try
-            AnswerMsg(DialogResult.Cancel, box)
+            AnswerMessage(DialogResult.Cancel, Sub(m) box(0) = MessageText(m))
             f.tsmLogout.PerformClick()
             Assert.Equal(-1, DepthIndex.fLogin)
 
-            AnswerMsg(DialogResult.OK, box)
+            AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
             f.tsmLogout.PerformClick()
             Assert.Equal("ログアウトします。", box(0))
             Assert.Equal(0, DepthIndex.fLogin)
