@@ -9,11 +9,8 @@ Public Class frmCalcSheet
         If Not Me.Visible Then Exit Sub
         fPrintDocumentK = 0
         frmMain.Set_Paper()
-        mPrin.NowPrintPage = 0
-        mPrin.MaxPageNo = 0
-        mPrin.NowPageNo = 1
+        frmMain.Print_Def()
         mPDoc.npType = 11
-        mPrin.NowNo = 1
         ExPrintPreviewControl.Document = frmMain.PrintDocument1
         ExPrintPreviewControl.InvalidatePreview()
     End Sub

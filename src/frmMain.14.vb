@@ -215,7 +215,7 @@ Partial Public Class frmMain
     ''' Resets the page counters, so every print or preview starts at page 1 with the first document
     ''' type.
     ''' </summary>
-    Private Sub Print_Def()
+    Friend Sub Print_Def()
 
         '印刷の初期設定
         mPrin.NowPrintPage = 0
