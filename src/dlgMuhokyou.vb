@@ -184,6 +184,8 @@ Public Class dlgMuhokyou
             .AllowUserToResizeColumns = False
             .AllowUserToResizeRows = False
 
+            .RowTemplate.HeaderCell = New dgvRowHeaderCell
+
             ' Row index equals the type index used by mHokyouType and Num_AK. Row 0 holds the
             ' hidden "－" entry, and A–K occupy rows 1–11.
             .RowCount = 12
@@ -208,8 +210,6 @@ Public Class dlgMuhokyou
             .TopLeftHeaderCell.Value = "補強タイプ"
 
             .SelectionMode = DataGridViewSelectionMode.CellSelect
-
-            .RowTemplate.HeaderCell = New dgvRowHeaderCell
 
             Dim column As DataGridViewColumn
             For Each column In dgvHokyouType.Columns

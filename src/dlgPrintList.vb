@@ -9,8 +9,8 @@ Public Class dlgPrintList
             Exit Sub
         End If
 
-        ' Preview uses the same result, so only the calling code tells print from preview.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Yes
+        ' OK prints; the preview button returns Yes.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
         Exit Sub
     End Sub

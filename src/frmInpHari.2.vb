@@ -144,7 +144,7 @@ Partial Public Class frmInpHari
             chkLNotSosei.Checked = (.nchkLNotSosei = 1) : chkRNotSosei.Checked = (.nchkRNotSosei = 1)
             chkW0.Checked = (.nchkW0 = 1) : chkW1.Checked = (.nchkW1 = 1) : chkW2.Checked = (.nchkW2 = 1)
             chkW3.Checked = (.nchkW3 = 1) : chkW4.Checked = (.nchkW4 = 1) : chkW5.Checked = (.nchkW5_1 = 1)
-            Set_Nud(nudW, .dW0) : Set_Nud(nudW1_1, .dW1_Yukakajyuu) : Set_Nud(nudW1_2, .dW1_Futanhaba)
+            Set_Nud(nudW, .dW0) : Set_Nud(nudW1_1, .dW1_Yukakajyuu * 1000) : Set_Nud(nudW1_2, .dW1_Futanhaba * 1000)
             Set_Nud(nudW2_1, .dW2_Tairyoku) : Set_Nud(nudW3_1, .dW3_Tawami)
             Set_Nud(nudW4_1, .dW4_LQL) : Set_Nud(nudW4_2, .dW4_RQL) : Set_Nud(nudEntyoku_G, .dEntyokuHari_G)
             chkJikuForce.Checked = (.nchkJikuForce = 1) : Set_Nud(nudJikuForce, .dJikuForce)
@@ -247,7 +247,7 @@ Partial Public Class frmInpHari
             .iLS = nudSpanL.Value : .iL1 = nudL1.Value : .iL2 = nudL2.Value : .iL3 = nudL3.Value : .iL4 = nudL4.Value
             .iL5 = nudL5.Value : .iL6 = nudL6.Value : .iL7 = nudL7.Value : .iL8 = nudL8.Value
             .nchkW0 = N(chkW0) : .nchkW1 = N(chkW1) : .nchkW2 = N(chkW2) : .nchkW3 = N(chkW3) : .nchkW4 = N(chkW4) : .nchkW5_1 = N(chkW5)
-            .dW0 = nudW.Value : .dW1_Yukakajyuu = nudW1_1.Value : .dW1_Futanhaba = nudW1_2.Value : .dW2_Tairyoku = nudW2_1.Value
+            .dW0 = nudW.Value : .dW1_Yukakajyuu = nudW1_1.Value / 1000 : .dW1_Futanhaba = nudW1_2.Value / 1000 : .dW2_Tairyoku = nudW2_1.Value
             .dW3_Tawami = nudW3_1.Value : .dW4_LQL = nudW4_1.Value : .dW4_RQL = nudW4_2.Value : .dEntyokuHari_G = nudEntyoku_G.Value
             .nchkLTan = N(chkLTan) : .nchkRTan = N(chkRTan) : .nchkHybrid = N(chkHybrid)
             .nchkLNotSosei = N(chkLNotSosei) : .nchkRNotSosei = N(chkRNotSosei)

@@ -208,6 +208,7 @@ Partial Public Class frmMain
                 Case "PREVIEW"
                     fpp.ShowDialog()
             End Select
+            fpp.Dispose()
         End If
 
     End Sub
@@ -523,8 +524,10 @@ Partial Public Class frmMain
     Private Sub dgvHari_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvHari.SelectionChanged
         Dim dgr As DataGridViewRow
         If Disposing Then Exit Sub
+        ' Mono raises this while the row left is still selected: the current row is the one clicked.
         For Each dgr In dgvHari.SelectedRows
             nowHari = dgr.Index + 1
+            If dgr.Index = dgvHari.CurrentCellAddress.Y Then Exit For
         Next
 
         Set_Move()

@@ -729,8 +729,9 @@ Partial Public Class frmMain
         '  データ入力 & 編集
         Dim fInpHari As New frmInpHari
         Dim r As DialogResult = fInpHari.ShowDialog(Me)
-        ' The tables are redrawn only when the dialog returns OK.
+        ' The tables are redrawn only when the dialog returns OK; a change in it edits the project.
         If r = Windows.Forms.DialogResult.OK Then
+            If fInpHari.fChange = 1 Then m_Doc.fEdit = True
             Call Show_Hari(True)
         End If
     End Sub

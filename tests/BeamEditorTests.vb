@@ -60,13 +60,20 @@ Public Class BeamEditorTests
     Public Sub AddBeamChecksEachRingAndListsItWithZones()
         Dim m As frmMain = Main()
         Dim verdicts As String() = Nothing
+        Dim floorLoad As String = Nothing
         AddBeam(Sub(f)
                     Fill(f, "H-400x200x8x13", 30, {New String() {"200", "1500", "200"}, New String() {"250", "1500", "200"}})
                     f.txtSign.Text = "G-ADD"
+                    floorLoad = f.nudW1_1.Value & " " & f.nudW1_2.Value
+                    f.nudW1_1.Value = 5000
                     f.btnConsider.PerformClick()
+                    floorLoad &= " " & f.lblW1.Text
                     verdicts = f.dgvRing.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(8).Value)).ToArray()
                     f.OK_Button.PerformClick()
                 End Sub)
+        ' Floor load and width show in N/㎡ and mm and are kept in kN/㎡ and m: w1 = 5 x 3.
+        Assert.Equal("10000 3000 15.0", floorLoad)
+        Assert.Equal(5.0, mHari(nHari).inH.dW1_Yukakajyuu)
         ' The 250 ring does not fit a 400 deep beam; the first ring does. Each keeps its own verdict.
         Assert.Equal("OK", verdicts(0))
         Assert.Contains("NG", verdicts(1))
@@ -87,7 +94,7 @@ Public Class BeamEditorTests
     End Sub
 
     <Fact>
-    Public Sub EditBeamDeleteRingThenCancelRestoresIt()
+    Public Sub EditBeamDeleteRingThenCancelRestoresItAndAnEditedOkMarksTheProject()
         Dim m As frmMain = Main()
         AddBeam(Sub(f)
                     Fill(f, "H-400x200x8x13", 30, {New String() {"200", "1500", "200"}, New String() {"175", "1500", "200"}})
@@ -96,6 +103,7 @@ Public Class BeamEditorTests
         Dim n As Integer = nHari
         Dim rowsInEditor, ringsAfterDelete As Integer
         m.dgvHari.Rows(n - 1).Selected = True
+        m_Doc.fEdit = False
         Editor(Sub() Raise(m.dgvHari, "OnDoubleClick"),
                Sub(f)
                    rowsInEditor = f.dgvRing.RowCount
@@ -110,6 +118,14 @@ Public Class BeamEditorTests
         Assert.Equal(2, mHari(n).nRing)
         Assert.Equal(1.5, mHari(n).mRing(1).Lh)
         Assert.Equal(0, mHari(n).mZone(13).nNG)
+        Assert.False(m_Doc.fEdit)
+        Editor(Sub() Raise(m.dgvHari, "OnDoubleClick"),
+               Sub(f)
+                   f.txtSign.Text = "G2X"
+                   f.OK_Button.PerformClick()
+               End Sub)
+        Assert.Equal("G2X", mHari(n).inH.sSign)
+        Assert.True(m_Doc.fEdit)
     End Sub
 
     <Fact>

@@ -79,9 +79,29 @@ Public Class PrintTests
                                     d.Preview_Button.PerformClick()
                                 End Sub)
         f.tsbPrint.PerformClick()
-        ' The program leaves the closed preview to the finalizer, where Mono's tool strip
-        ' text box fails at exit.
-        shown.Dispose()
+        ' Left to the finalizer, Mono's tool strip text box would fail at exit.
+        Assert.True(shown.IsDisposed)
+    End Sub
+
+    ' The print list's 印刷 prints the ticked sections to the chosen queue with no preview.
+    <Fact>
+    Public Sub PrintButtonPrintsWithoutPreview()
+        Dim f As frmMain = Project()
+        Dim said As String = Nothing
+        Answer(Of dlgPrintList)(Sub(d)
+                                    For Each c As CheckBox In {d.chkPHyousi, d.chkPHousin, d.chkPSuuryou, d.chkPKentou, d.chkMQ, d.chkPNGList, d.chkPTeian, d.chkPrintOK, d.chkPKeisan}
+                                        c.Checked = c Is d.chkPHyousi
+                                    Next
+                                    AnswerNamed("DialogForm", Sub(p)
+                                                                  AnswerMessage(DialogResult.OK, Sub(m) said = MessageText(m))
+                                                                  Find(Of Button)(p, "OK").PerformClick()
+                                                              End Sub)
+                                    d.OK_Button.PerformClick()
+                                End Sub)
+        f.tsbPrint.PerformClick()
+        Assert.Equal("印刷が終了しました。", said)
+        Assert.Equal({0}, Sections)
+        Assert.Empty(Application.OpenForms.OfType(Of frmPrintPreview)())
     End Sub
 
     ' Job 1: every ticked section prints into the preview, in the order of Get_PrintDocType:

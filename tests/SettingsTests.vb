@@ -254,7 +254,7 @@ Public Class SettingsTests
     Public Sub ClassificationSetsBeamTypeAndResetClearsIt()
         Dim f As frmMain = WithBeam()
         Dim box(0) As String
-        Dim zones As Boolean
+        Dim zones, noArrow As Boolean
         DepthIndex.fLogin = -1
         Try
             Answer(Of dlgMuhokyou)(Sub(d)
@@ -263,12 +263,14 @@ Public Class SettingsTests
                                                              z.btnCheckClose.PerformClick()
                                                          End Sub)
                                        d.btn123.PerformClick()
+                                       noArrow = TypeOf d.dgvHokyouType.Rows(1).HeaderCell Is dgvRowHeaderCell
                                        d.nudP150.Value = 2D
                                        d.dgvMuhokyou.Rows(0).Cells(4).Value = "A"
                                        d.OK_Button.PerformClick()
                                    End Sub)
             f.ClassificationMenuItem.PerformClick()
             Assert.True(zones)
+            Assert.True(noArrow)
             Assert.True(DepthIndex.fSetMuhokyou)
             Assert.Equal("A", mHari(1).inH.sHokyouType_AK)
             Assert.Equal("A", f.dgvHari.Rows(0).Cells(8).Value)
