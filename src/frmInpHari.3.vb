@@ -623,14 +623,17 @@ Partial Public Class frmInpHari
         c.ToolTipText = s
     End Sub
 
-    ' 孔径セルのダブルクリック: オプション有効時は特注リングを dlgSetT で選ぶ(Get_Ring は "T" を含む名前を特注として読む)。
-    ' 2 回目のクリックで編集が始まると CellDoubleClick は来ないので、2 回目のマウスダウンで開く
-    Private Sub dgvRing_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvRing.CellMouseDown
-        If e.Clicks < 2 Or e.RowIndex < 0 Or e.ColumnIndex <> 1 Or mdlEGRing.Environment.nOptionON = 0 Then Exit Sub
-        dgvRing.EndEdit()
+    ' 孔径セルのダブルクリック: オプション有効時は特注リングを dlgSetT で選ぶ(Get_Ring は "T" を含む名前を特注として読む)
+    Private Sub dgvRing_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellDoubleClick
+        If e.RowIndex < 0 Or e.ColumnIndex <> 1 Or mdlEGRing.Environment.nOptionON = 0 Then Exit Sub
         Dim dlg As New dlgSetT
         If dlg.ShowDialog(Me) = DialogResult.OK Then Set_Cell1(e.RowIndex, CStr(dlg.lstT.SelectedItem))
         dlg.Dispose()
+    End Sub
+
+    ' Mono は 2 回目のクリックで編集を始め、CellDoubleClick が来ないので、その編集を閉じる
+    Private Sub dgvRing_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvRing.CellMouseDown
+        If e.Clicks = 2 And e.ColumnIndex = 1 And mdlEGRing.Environment.nOptionON <> 0 Then dgvRing.EndEdit()
     End Sub
 
     ' コンボボックスのセルは 1 回のクリックで編集を始める(オプション有効時の孔径はダブルクリックで特注リングを選ぶ)
