@@ -26,7 +26,9 @@ Public Class ComboBoxForm
 
     Private Sub DrawRectangle()
         Try
-            ControlPaint.DrawBorder(Me.CreateGraphics, Me.ClientRectangle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle)
+            Using g As System.Drawing.Graphics = Me.CreateGraphics()
+                ControlPaint.DrawBorder(g, Me.ClientRectangle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle, Me.BorderColor, Me.BorderWidth, Me.BorderStyle)
+            End Using
         Catch
         End Try
     End Sub
