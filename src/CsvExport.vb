@@ -26,10 +26,10 @@ Module CsvExport
 
                     sCSV = .mStr(0)
                     For i = 1 To .nStr
-                        sCSV = sCSV & "," & .mStr(i)
+                        sCSV = sCSV & """,""" & .mStr(i)
                     Next
                 End With
-                sCSV = """" & sCSV.Replace(",", """,""") & """"
+                sCSV = """" & sCSV & """"
 
                 objSw1.Write(sCSV & vbCrLf)
 
