@@ -8,6 +8,7 @@ Public Class DataGridViewEx
     Public Overrides Function GetClipboardContent() As DataObject
         ' ベース関数から(全体の)クリップボードコンテンツを取得する
         Dim cbc = MyBase.GetClipboardContent()
+        If cbc Is Nothing Then Return Nothing
         '新しく作成した DataObject オブジェクト（目的のデータにする）
         Dim dgvdo = New DataObject()
         ' HTML を除き、テキスト（すなわち、CF_STRING/CF_TEXT）を設定する
