@@ -110,14 +110,14 @@ Module ReinforcementAssigner
                         fn_nMuSetugou_6 = 1
                 End Select
 
-            ' Only type 0 gets the girder code here, while the earlier ranges test for type 1.
-            ' For example, type 2 gives 0 for code 0 but 5 for code 12.
+            ' Type 1 gets the small-beam code here, and every other type the girder code, as in the earlier ranges.
+            ' For example, type 2 gives 0 for code 0 and 2 for code 12.
             Case 12 To 15     ' 大梁　ピンーピンの場合
                 Select Case tnMuSyubetu_3
-                    Case 0   '大梁
-                        fn_nMuSetugou_6 = 2
-                    Case Else
+                    Case 1   '小梁
                         fn_nMuSetugou_6 = 5
+                    Case Else
+                        fn_nMuSetugou_6 = 2
                 End Select
             ' Cantilever codes ignore the beam type.
             Case 16 To 17       'S階片持梁　又は、
