@@ -173,8 +173,7 @@ Public Class dlgInpStress
         Select Case CurrentSection.inH.indexSyubetu
             Case 0
 
-                ' This branch disables only the p fields. The u fields are zeroed but their
-                ' Enabled state is left as it was.
+                ' This branch zeroes and disables both the p and u fields.
                 If mTeki.nchkMp <> 1 Then
                     nudMhp1.Value = 0
                     nudMhp2.Value = 0
@@ -196,6 +195,10 @@ Public Class dlgInpStress
                     nudMhp2.Enabled = False
                     nudQhp1.Enabled = False
                     nudQhp2.Enabled = False
+                    nudMhu1.Enabled = False
+                    nudMhu2.Enabled = False
+                    nudQhu1.Enabled = False
+                    nudQhu2.Enabled = False
 
                 Else
                     Select Case CurrentSection.inH.nSetugou
@@ -295,7 +298,7 @@ Public Class dlgInpStress
                     End Select
                 End If
 
-            ' The u fields are zeroed here but keep their Enabled state.
+            ' The p and u fields are zeroed and disabled here too.
             Case Else
                 nudMhp1.Value = 0
                 nudMhp2.Value = 0
@@ -317,6 +320,10 @@ Public Class dlgInpStress
                 nudMhp2.Enabled = False
                 nudQhp1.Enabled = False
                 nudQhp2.Enabled = False
+                nudMhu1.Enabled = False
+                nudMhu2.Enabled = False
+                nudQhu1.Enabled = False
+                nudQhu2.Enabled = False
 
         End Select
 
