@@ -131,6 +131,7 @@ Public Class dlgKankyou
                 Case Windows.Forms.DialogResult.Cancel
             End Select
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub btnDeMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
