@@ -274,7 +274,7 @@ Public Class dlgMuhokyou
                     DepthIndex.mMuList(iRow).sMuSetugou_19 = .Cells(2).Value
                     DepthIndex.mMuList(iRow).ret_Setugou_6 = .Cells(3).Value
                     DepthIndex.mMuList(iRow).sMuHokyouType_AK = .Cells(4).Value
-                    DepthIndex.mMuList(iRow).nR2 = .Cells(6).Value
+                    DepthIndex.mMuList(iRow).nR2 = Val(.Cells(6).Value)
                     DepthIndex.mMuList(iRow).nR3 = Val(.Cells(7).Value)
                     DepthIndex.mMuList(iRow).fHanch = .Cells(8).Value
 
@@ -297,8 +297,8 @@ Public Class dlgMuhokyou
         ' R2 and R3 are read from the grid cells, not from mMuList, so the row must already hold
         ' the values to be used. Grid row i-1 matches list entry i.
         With dgvMuhokyou.Rows(i - 1)
-            nR2 = .Cells(6).Value
-            nR3 = .Cells(7).Value
+            nR2 = Val(.Cells(6).Value)
+            nR3 = Val(.Cells(7).Value)
         End With
 
 
@@ -1189,6 +1189,7 @@ Public Class dlgMuhokyou
 
 
         If fLoad = 1 Then
+            Check_HokyouType()
             Show_dgv_HokyouType()
             Check_Setugou()
         End If
@@ -1224,6 +1225,7 @@ Public Class dlgMuhokyou
         End With
 
         If fLoad = 1 Then
+            Check_HokyouType()
             Show_dgv_HokyouType()
             Check_Setugou()
         End If
