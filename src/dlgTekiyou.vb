@@ -88,6 +88,8 @@ Public Class dlgTekiyou
                     ' sits outside the ElseIf chain, so it runs regardless of the other
                     ' comparisons.
                     Change_dEntyokuHari_G(Convert.ToDouble(nudEntyokuHariG.Value))
+                    m_Doc.fEdit = True
+                    Set_Teki = 1
 
                 End If
 
@@ -1045,6 +1047,7 @@ Public Class dlgTekiyou
             If .fLogin <> True Then
                 dlg = New dlgLogin
                 Dim res As DialogResult = dlg.ShowDialog(Me)
+                dlg.Dispose()
                 If res = DialogResult.OK Then
                 Else
 
