@@ -96,11 +96,10 @@ Partial Public Class frmInpHari
                     Lh = -1
                     nErrD = 1
                 ElseIf .Rows(iRows).Cells(1).Value = "適用外" Then
-                    Lh = Val(sRingType) / 1000 + 0.001
-                    ' Only an empty or non-numeric ring type gives Val = 0, and 0 + 0.001 equals
-                    ' the literal exactly, so this test is reliable. Type "500" gives Lh = 0.501,
-                    ' which also becomes d.
-                    If Lh = 0.001 Then
+                    Lh = Val(sRingType) / 1000
+                    ' Only an empty or non-numeric ring type gives Val = 0, so this test is
+                    ' reliable. Type "500" gives Lh = 0.5, which also becomes d.
+                    If Lh = 0 Then
                         Lh = 0
                         d = 0
                         isTokuKAP = 0
@@ -115,6 +114,8 @@ Partial Public Class frmInpHari
                 ElseIf .Rows(iRows).Cells(1).Value.Contains("T") = True Then
                     If mdlEGRing.Environment.nOptionON = 0 Then  'RING.txt を読まない
                         isTokuKAP = 0
+                        sTokuKAP = ""
+                        Lh = 0
                     Else
                         isTokuKAP = 1
                         sTokuKAP = .Rows(iRows).Cells(1).Value.ToString
