@@ -733,16 +733,16 @@ Partial Public Class frmMain
                             dQhu2 = .inpQhu2
 
                             ' --計算値と異なる入力値には下線を付ける
-                            If dMhl <> .OH_dMhl Then fAl_Mhl = 1
-                            If dQhl <> .OH_dQhl Then fAl_Qhl = 1
-                            If dMhy1 <> .OH_dMhy1 Then fAl_Mhy1 = 1
-                            If dMhy2 <> .OH_dMhy2 Then fAl_Mhy2 = 1
-                            If dQhy1 <> .OH_dQhy1 Then fAl_Qhy1 = 1
-                            If dQhy2 <> .OH_dQhy2 Then fAl_Qhy2 = 1
-                            If dMhp1 <> .OH_dMhp1 Then fAl_Mhp1 = 1
-                            If dMhp2 <> .OH_dMhp2 Then fAl_Mhp2 = 1
-                            If dQhp1 <> .OH_dQhp1 Then fAl_Qhp1 = 1
-                            If dQhp2 <> .OH_dQhp2 Then fAl_Qhp2 = 1
+                            fAl_Mhl = If(dMhl <> .OH_dMhl, 1, 0)
+                            fAl_Qhl = If(dQhl <> .OH_dQhl, 1, 0)
+                            fAl_Mhy1 = If(dMhy1 <> .OH_dMhy1, 1, 0)
+                            fAl_Mhy2 = If(dMhy2 <> .OH_dMhy2, 1, 0)
+                            fAl_Qhy1 = If(dQhy1 <> .OH_dQhy1, 1, 0)
+                            fAl_Qhy2 = If(dQhy2 <> .OH_dQhy2, 1, 0)
+                            fAl_Mhp1 = If(dMhp1 <> .OH_dMhp1, 1, 0)
+                            fAl_Mhp2 = If(dMhp2 <> .OH_dMhp2, 1, 0)
+                            fAl_Qhp1 = If(dQhp1 <> .OH_dQhp1, 1, 0)
+                            fAl_Qhp2 = If(dQhp2 <> .OH_dQhp2, 1, 0)
 
                         Else
 
@@ -1422,6 +1422,7 @@ Partial Public Class frmMain
                             End If
 
                             ' --終局（最大）存在応力 dMhu+
+                            fAl_Mhp1 = If(.nInpStress = 1 AndAlso dMhu1 <> .OH_dMhu1, 1, 0)
                             If mTeki.nchkSaidaiMu = 0 Then
                                 strPrintData = "-"
                                 fAl_Mhp1 = 0
@@ -1454,6 +1455,7 @@ Partial Public Class frmMain
                             End If
 
                             ' --終局（最大）存在応力 dQhu+
+                            fAl_Qhp1 = If(.nInpStress = 1 AndAlso dQhu1 <> .OH_dQhu1, 1, 0)
                             If mTeki.nchkSaidaiMu = 0 Then
                                 strPrintData = "-"
                                 fAl_Qhp1 = 0
@@ -1486,6 +1488,7 @@ Partial Public Class frmMain
                             End If
 
                             ' --終局（最大）存在応力 dMhu-
+                            fAl_Mhp2 = If(.nInpStress = 1 AndAlso dMhu2 <> .OH_dMhu2, 1, 0)
                             If mTeki.nchkSaidaiMu = 0 Then
                                 strPrintData = "-"
                                 fAl_Mhp2 = 0
@@ -1518,6 +1521,7 @@ Partial Public Class frmMain
                             End If
 
                             ' --終局（最大）存在応力 dQhu-
+                            fAl_Qhp2 = If(.nInpStress = 1 AndAlso dQhu2 <> .OH_dQhu2, 1, 0)
                             If mTeki.nchkSaidaiMu = 0 Then
                                 strPrintData = "-"
                                 fAl_Qhp2 = 0
