@@ -305,7 +305,8 @@ Partial Public Class frmMain
 
     Private Sub tsbHariDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbHariDelete.Click
         nowHari = Get_SelRow()
-        Hari_Delete()
+        If nowHari = 0 Then nowHari = dgvHari.CurrentCellAddress.Y + 1
+        If nowHari > 0 Then Hari_Delete()
     End Sub
 
     ''' <summary>
@@ -806,6 +807,7 @@ Partial Public Class frmMain
                 Dim f As New dlgLogin
                 Dim ret As Windows.Forms.DialogResult
                 ret = f.ShowDialog(Me)
+                f.Dispose()
                 Select Case ret
                     Case Windows.Forms.DialogResult.Cancel
                         Exit Sub
@@ -1007,8 +1009,8 @@ Partial Public Class frmMain
 
             Me.Cursor = Cursors.WaitCursor
             Set_Muhokyou_Btn()
-            Show_Hari(True)
             Calc_AllHari2()
+            Show_Hari(True)
 
             Me.Cursor = Cursors.Default
 
