@@ -163,6 +163,7 @@ Partial Public Class frmMain
             Set_Btn_Excel()
         End If
         dlgAddItem.Close()
+        dlgAddItem.Dispose()
 
     End Sub
 
@@ -174,6 +175,7 @@ Partial Public Class frmMain
         Dim dlgT As New dlgTokutyuu
         dlgT.ShowDialog(Me)
         dlgT.Close()
+        dlgT.Dispose()
     End Sub
 
     Private Sub tsbExcel_Click(ByVal sender As System.Object, _
