@@ -14,7 +14,7 @@ Partial Public Class frmMain
 
         Dim i As Short
 
-        Dim sBuffer As New StringBuilder
+        Dim sBuffer As New StringBuilder(256)
 
         ' Both arrays hold the same 18 values, one rising and one falling.
         Divisions100 = New Double() {100, 125, 150, 175, 200, 225, 250, 275, 300, 350, 400, 450, 500, 550, 600, 650, 700, 750}
@@ -76,7 +76,7 @@ Partial Public Class frmMain
             nArgc = nArgc + 1
             ReDim Preserve sArgv(nArgc)
             sArgv(nArgc) = str
-            sStripArg = sStripArg & " " & str       '' 空白で区切る
+            sStripArg = sStripArg & " " & """" & str & """"       '' 空白で区切る
         Next        'str
 
         ' nArgc starts at -1 and ends as the last index, so this branch needs at least two
@@ -137,14 +137,14 @@ Partial Public Class frmMain
                 ' C:\data\KAP_EG.csv. It needs the o/ value, so it runs after all arguments are
                 ' read.
                 If .sSave_csv_FileNmame = "" Then           '' 保存するCSVファイル名が未指定の場合
-                    .sSave_csv_FileNmame = Path.GetDirectoryName(.sOpen_csv_FileNmame) & "\" &
-                        Path.GetFileNameWithoutExtension(.sOpen_csv_FileNmame) & "_EG.csv"
+                    .sSave_csv_FileNmame = Path.Combine(If(Path.GetDirectoryName(.sOpen_csv_FileNmame), ""),
+                        Path.GetFileNameWithoutExtension(.sOpen_csv_FileNmame) & "_EG.csv")
                 End If
 
                 ' The egd name always follows the csv output name, so KAP_EG.csv gives KAP_EG.egd.
                 ' It is set for every type, but only types 4 and 5 write it.
-                .sSave_egd_FileNmame = Path.GetDirectoryName(.sSave_csv_FileNmame) & "\" &
-                        Path.GetFileNameWithoutExtension(.sSave_csv_FileNmame) & ".egd"         '' Save as egd 保存するegdファイル名
+                .sSave_egd_FileNmame = Path.Combine(Path.GetDirectoryName(.sSave_csv_FileNmame),
+                        Path.GetFileNameWithoutExtension(.sSave_csv_FileNmame) & ".egd")         '' Save as egd 保存するegdファイル名
 
                 If .sIniFileName = "" Then          '' 設定INIファイル名が未指定の場合
                     .sIniFileName = sInifileName
@@ -152,8 +152,8 @@ Partial Public Class frmMain
 
                 If .sLogFileName = "" Then  '' ログファイル名が未指定の場合
                     ' For example, C:\data\KAP.csv gives C:\data\KAP.log.
-                    .sLogFileName = Path.GetDirectoryName(.sOpen_csv_FileNmame) & "\" &
-                        Path.GetFileNameWithoutExtension(.sOpen_csv_FileNmame) & ".log"
+                    .sLogFileName = Path.Combine(If(Path.GetDirectoryName(.sOpen_csv_FileNmame), ""),
+                        Path.GetFileNameWithoutExtension(.sOpen_csv_FileNmame) & ".log")
                 End If
 
                 ' fErr starts false and is set by any failure below. It alone chooses between エラー
