@@ -651,6 +651,13 @@ Partial Public Class frmMain
 
         With Me.PrintDocument1
             .DefaultPageSettings.Landscape = True
+            For Each ps As System.Drawing.Printing.PaperSize In If(.PrinterSettings.PaperSizes, New Printing.PrinterSettings.PaperSizeCollection(New Printing.PaperSize() {}))
+                If ps.Kind = PaperKind1 Then
+                    .DefaultPageSettings.PaperSize = ps
+                    fPaper = True
+                    Exit For
+                End If
+            Next
             '余白設定
             .DefaultPageSettings.Margins.Top = 31
             .DefaultPageSettings.Margins.Left = 31
