@@ -293,6 +293,7 @@ PRT_NONE:
         ' printing. GDI+ opens the path itself, so the "\" joins become the system's separator.
         kImage = Image.FromFile((sAppPath & "Include\" & "Z3" & mPrin.NowNo & ".emf").Replace("\"c, IO.Path.DirectorySeparatorChar))
         e.Graphics.DrawImage(kImage, New Rectangle(CInt(nowx + Pmm(10)), CInt(nowy + Pmm(10)), CInt(Pmm(260)), CInt(Pmm(195))))
+        kImage.Dispose()
 
         '***************************
         ' 適用範囲
@@ -404,13 +405,14 @@ PRT_NONE:
                 If mTeki.nchkMp = 1 Then
                     sText = "・終局応力を検討する"
                     e.Graphics.DrawString(sText, ft75, Brushes.Black, colItiX, sp)
-                    ' If neither Mu option is set, sText keeps the previous line's text ": -" or
-                    ' ": n 箇所以内" and prints that.
+                    ' If neither Mu option is set, the value column prints ": -".
                     If mTeki.nchkSonzaiWarimasi = 1 Then
                         sText = ": Mp割増 = " & Format(.dWarimasiMp, "0.0") & " × Mp"
                     ElseIf mTeki.nchkSaidaiMu = 1 Then
                         sText = ": 材端Mu = " & Format(.dZaitanMu, "0.0") & " × Mp"
                         sText = sText & "   リングMu = " & Format(.dRingMu, "0.0") & " × Mp"
+                    Else
+                        sText = ": -"
                     End If
 
                     e.Graphics.DrawString(sText, ft75, Brushes.Black, colTxtX, sp)
