@@ -143,7 +143,7 @@ Partial Public Class frmMain
         strText = "補強タイプ"
         fp = e.Graphics.MeasureString(strText, fntP8, 1000, sf)
         X = OrgX
-        e.Graphics.DrawString(strText, fntP7, Brushes.Black, X, row)
+        e.Graphics.DrawString(strText, fntP8, Brushes.Black, X, row)
 
         y1 = OrgY + Pmm(10) + h1_cnt
         row = y1 + (h1_cnt - pi7) / 2
