@@ -543,6 +543,12 @@ Partial Public Class frmMain
         tY2 = tRowPitch * 8
         e.Graphics.DrawRectangle(p2, tpx, tpy, tX2, tY2)
 
+        tFont11.Dispose()
+        tFont10.Dispose()
+        tFont9.Dispose()
+        tFont8.Dispose()
+        sf.Dispose()
+
 
     End Sub
 
@@ -613,6 +619,12 @@ Partial Public Class frmMain
 
 
         End With
+
+        tFont11.Dispose()
+        tFont10.Dispose()
+        tFont9.Dispose()
+        tFont8.Dispose()
+        sf.Dispose()
 
     End Sub
 End Class
