@@ -282,7 +282,7 @@ Partial Public Class frmMain
                             Case 6
                                 mPDoc.npType = 8    '1枚目表形式
                         End Select
-                        iDataStart = 13 '繰越し位置
+                        iDataStart = nRingArea(13) '繰越し位置
                     ElseIf nRingAreaAll > 12 Then
                         f_OverPage = True
                         Select Case mPDoc.npType      'nPtype(1:1枚目表形式　2:1枚目修正必要　3:2枚目帳票形式)
@@ -917,7 +917,7 @@ Partial Public Class frmMain
                                         strText = "－"
                                 End Select
 
-                                If .J11_JJ_AL = "JJ_AL" Then strText = strText & ",JJ_AL"
+                                If mTeki.nchkTugiteAlert = 1 And mTeki.nchkJJ_AL_Disp = 1 And .J11_JJ_AL = "JJ_AL" Then strText = strText & ",JJ_AL"
 
                                 If .sMuho_NG <> "" Then
                                     strText = strText & "・" & .sMuho_NG
