@@ -132,7 +132,7 @@ Public Class frmPrintPreview
     Private Sub tsbDN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDN.Click
         ' Val reads only the leading number, so "3 / 10" gives 3; empty or non-numeric text gives
         ' 0 and the step is skipped.
-        Dim n As Short = Val(tstPage.Text)
+        Dim n As Short = Math.Min(Math.Max(Val(tstPage.Text), Short.MinValue), Short.MaxValue)
         If n > 1 Then
             ' Is_DN moves n back by one screen of pages through its ByRef argument.
             tsbDN.Enabled = Is_DN(n)
@@ -175,7 +175,7 @@ Public Class frmPrintPreview
     End Function
 
     Private Sub tsbUP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbUP.Click
-        Dim n As Short = Val(tstPage.Text)
+        Dim n As Short = Math.Min(Math.Max(Val(tstPage.Text), Short.MinValue), Short.MaxValue)
         If n < mPrin.MaxPageNo Then
             tsbUP.Enabled = Is_UP(n)
             mPrin.NowPageNo = n
@@ -202,6 +202,7 @@ Public Class frmPrintPreview
         n = n + k
         If n >= mPrin.MaxPageNo - k + 1 Then
             n = mPrin.MaxPageNo - k + 1
+            If n < 1 Then n = 1
             Is_UP = False
         End If
     End Function
@@ -246,15 +247,17 @@ Public Class frmPrintPreview
     End Sub
 
     Private Sub tstPage_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tstPage.LostFocus
-        Dim n As Short = Val(tstPage.Text)
+        Dim n As Short = Math.Min(Math.Max(Val(tstPage.Text), Short.MinValue), Short.MaxValue)
         ' Out-of-range or non-numeric input puts back the current page instead.
         If (1 <= n) And (n <= mPrin.MaxPageNo) Then
             tstPage.Text = n & " / " & mPrin.MaxPageNo
             ExPrintPreviewControl.StartPage = n - 1
             mPrin.NowPageNo = n
             tsbDN.Enabled = True
-            If n = mPrin.MaxPageNo Then
+            If n > mPrin.MaxPageNo - (ExPrintPreviewControl.Columns * ExPrintPreviewControl.Rows) Then
                 tsbUP.Enabled = False
+            Else
+                tsbUP.Enabled = True
             End If
         Else
             tstPage.Text = mPrin.NowPageNo & " / " & mPrin.MaxPageNo
