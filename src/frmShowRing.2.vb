@@ -44,17 +44,25 @@ Partial Public Class frmShowRing
             lbl_Text_BackColor(lblDecision11, "-")
             lbl_Text_BackColor(lblDecision12, "-")
             lbl_Mhl.Text = "-"
+            ReadoutMhtlLabel.Text = "-"
             lbl_Mhfl.Text = "-"
             lbl_Qhl.Text = "-"
+            ReadoutRqhlLabel.Text = "-"
             lbl_Mhy.Text = "-"
+            lbl_Mhty.Text = "-"
             lbl_Mhfy.Text = "-"
             lbl_Qhy.Text = "-"
+            ReadoutRqhyLabel.Text = "-"
             lbl_Mhp.Text = "-"
+            ReadoutMhtpLabel.Text = "-"
             lbl_Mhfp.Text = "-"
             lbl_Qhp.Text = "-"
+            ReadoutRqhpLabel.Text = "-"
             ReadoutMhuLabel.Text = "-"
+            ReadoutMhtuLabel.Text = "-"
             ReadoutMhfuLabel.Text = "-"
             ReadoutQhuLabel.Text = "-"
+            ReadoutRqhuLabel.Text = "-"
             ' Labels can keep an underline from an earlier display, so each one is reset to
             ' Regular before its dash is written.
             lbl_dMhl.Font = New Font(lbl_dMhl.Font, FontStyle.Regular)
@@ -96,6 +104,7 @@ Partial Public Class frmShowRing
             lbl_Text_BackColor(lblDecision13, "-")
             lbl_Text_BackColor(lblDecision14, "-")
             lbl_Text_BackColor(lblDecision15, "-")
+            lbl_Text_BackColor(lblDecision15b, "-")
         Else
             lblRingLh.Text = t_R.Lh * 1000#
             lblRingd.Text = t_R.d * 1000#
@@ -583,7 +592,7 @@ Partial Public Class frmShowRing
             lbl_Text_BackColor(lblDecision13, t_R.J13_L_NG)
             lbl_Text_BackColor(lblDecision14, t_R.J14_S_NG)
             lbl_Text_BackColor(lblDecision15, t_R.J15_U_NG)
-            ' lblDecision15b is written only on this path.
+            ' lblDecision15b shows the u2 decision on this path.
             lbl_Text_BackColor(lblDecision15b, t_R.J15_U2_NG)
         End If
 
