@@ -223,7 +223,9 @@ Imaging.PixelFormat.Format32bppArgb)
         g.Clear(System.Drawing.Color.White)
         Draw_MQ_Graph2(g, CurrentSection, CurrentRing, 0, 0, picM_Q.Width, picM_Q.Height, CurrentRing.J05_RT_NG, "IMG")
         g.Dispose()
+        Dim oldImg As Image = picM_Q.Image
         picM_Q.Image = img_MQ
+        If oldImg IsNot Nothing Then oldImg.Dispose()
         Show_Ring(CurrentRing, CurrentSection)
     End Sub
 
