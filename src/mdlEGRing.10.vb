@@ -124,6 +124,7 @@ Partial Module mdlEGRing
                                 '数量計算対象外,RaCheck外で判定されたら無条件でNG
                                 .fIdouJudge = 3
                             End If
+                        End If
 
                             '==========================================================================================================
                             '   Ra
@@ -234,6 +235,8 @@ Partial Module mdlEGRing
                                     nSetugou = 1
 
                             End Select
+
+                        If (.fIdouJudge <> 0) Then
 
                             ' When all four zone limits are zero, no limits are set for this size.
                             ' A joint already at 3 is kept for the sideways offset only (2), and
@@ -420,6 +423,10 @@ Partial Module mdlEGRing
                                         ' sideways offset is computed.
                                         If (.nNG = -1) Then
                                             mHari(i).mRing(j).fIdouJudge_S = 2
+                                            ef1f = .dE1 * 1000     '内面クリアランス
+                                            ef2f = .dE2 * 1000     '外面クリアランス
+                                            sef1f = .dsE1 * 1000     '内面クリアランス
+                                            sef2f = .dsE2 * 1000     '外面クリアランス
                                         Else
                                             ' This reloads the same limit variables the main check
                                             ' used, which is why the main offsets must be computed
