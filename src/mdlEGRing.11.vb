@@ -136,6 +136,8 @@ Partial Module mdlEGRing
             ' example, 0.347 gives 347/4/5 = 17.35, which rounds to 17, so the step is 0.085.
             Qh(0) = CType(Qh(3) * 1000 / 4 / 5, Integer) * 5 / 1000
             Mh(0) = CType(Mh(3) * 1000 / 4 / 5, Integer) * 5 / 1000
+            If Qh(0) = 0 Then Qh(0) = 5 / 1000
+            If Mh(0) = 0 Then Mh(0) = 5 / 1000
             ' This loop overwrites Qh(3) and Mh(3) with four steps. The reference value only fixes
             ' the step size. With a step of 0.085, the gridlines fall at 0.085, 0.17, 0.255, 0.34
             ' and 0.425.
@@ -184,7 +186,7 @@ Partial Module mdlEGRing
                 End If
             Next
 
-            pn = New System.Drawing.Pen(System.Drawing.Color.Gray, 1)
+            pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Gray, 1)
             '軸
             x = G_Lft : y = tTop : x2 = G_Lft : y2 = G_Btm
             g.DrawLine(pn, x, y, x2, y2)
@@ -225,7 +227,7 @@ Partial Module mdlEGRing
             End Select
 
             '■設計リング荷重
-            pn = New System.Drawing.Pen(System.Drawing.Color.Green, 2)
+            pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Green, 2)
             ' The capacity outline has four points: Mhl at Q=0, Mhtl at 10% of Qhl, Mhfl at the
             ' full Qhl, then a drop to M=0 at Qhl.
             x = G_Lft : y = G_Btm - t_R.OE_Mhl * Csb_mh
@@ -244,7 +246,7 @@ Partial Module mdlEGRing
             Draw_String(g, fnt_main, System.Drawing.Brushes.Green, x3, y3, "Mhfl", 1)
             Draw_String(g, fnt_main, System.Drawing.Brushes.Green, x4, y4, "Qhl", 1)
 
-            pn = New System.Drawing.Pen(System.Drawing.Color.Green, 1.5)
+            pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Green, 1.5)
             ' Load markers are drawn only when they fall inside the plot area. Points off the
             ' chart are omitted without notice.
             x = G_Lft + OH_Qhl * Csb_qh : y = G_Btm - OH_Mhl * Csb_mh
@@ -258,7 +260,7 @@ Partial Module mdlEGRing
                 Case "〇_〇", "〇_×", "×_〇"
                     '入力設計モーメント、せん断力
                     If t_R.J14_S_NG <> "-" Then
-                        pn = New System.Drawing.Pen(System.Drawing.Color.Red, 2)
+                        pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Red, 2)
                         x = G_Lft : y = G_Btm - t_R.OE_Mhy * Csb_mh
                         x2 = G_Lft + t_R.OE_Qhy * 0.1 * Csb_qh : y2 = G_Btm - t_R.OE_Mhty * Csb_mh
                         x3 = G_Lft + t_R.OE_Qhy * Csb_qh : y3 = G_Btm - t_R.OE_Mhfy * Csb_mh
@@ -280,7 +282,7 @@ Partial Module mdlEGRing
                         ' load (suffix 2) is a filled circle. "〇_〇" draws both.
                         Select Case NyusenType
                             Case "〇_×"
-                                pn = New System.Drawing.Pen(System.Drawing.Color.Red, 1)
+                                pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Red, 1)
                                 x = G_Lft + OH_Qhy1 * Csb_qh : y = G_Btm - OH_Mhy1 * Csb_mh
                                 If G_Lft <= x And x <= tLeft + tWidth And tTop <= y And y <= G_Btm Then
                                     g.FillRectangle(System.Drawing.Brushes.Red, x - 4, y - 4, 8, 8)
@@ -291,7 +293,7 @@ Partial Module mdlEGRing
                                     g.FillEllipse(System.Drawing.Brushes.Red, x - 4, y - 4, 8, 8)
                                 End If
                             Case "〇_〇"
-                                pn = New System.Drawing.Pen(System.Drawing.Color.Red, 1)
+                                pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Red, 1)
                                 x = G_Lft + OH_Qhy1 * Csb_qh : y = G_Btm - OH_Mhy1 * Csb_mh
                                 If G_Lft <= x And x <= tLeft + tWidth And tTop <= y And y <= G_Btm Then
                                     g.FillRectangle(System.Drawing.Brushes.Red, x - 4, y - 4, 8, 8)
@@ -311,7 +313,7 @@ Partial Module mdlEGRing
                                 Select Case NyusenType
                                     Case "〇_〇", "〇_×", "×_〇"
                                         '保有の終局モーメント
-                                        pn = New System.Drawing.Pen(System.Drawing.Color.Blue, 2)
+                                        pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Blue, 2)
                                         x = G_Lft : y = G_Btm - t_R.OE_Mhp * Csb_mh
                                         x2 = G_Lft + t_R.OE_Qhp * 0.1 * Csb_qh : y2 = G_Btm - t_R.OE_Mhtp * Csb_mh
                                         x3 = G_Lft + t_R.OE_Qhp * Csb_qh : y3 = G_Btm - t_R.OE_Mhfp * Csb_mh
@@ -328,7 +330,7 @@ Partial Module mdlEGRing
                                         Draw_String(g, fnt_main, System.Drawing.Brushes.Blue, x3, y3, "Mhfp", 1)
                                         Draw_String(g, fnt_main, System.Drawing.Brushes.Blue, x4, y4, "Qhp", 1)
 
-                                        pn = New System.Drawing.Pen(System.Drawing.Color.Blue, 1)
+                                        pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Blue, 1)
                                         x = G_Lft + OH_Qhp1 * Csb_qh : y = G_Btm - OH_Mhp1 * Csb_mh
                                         If G_Lft <= x And x <= tLeft + tWidth And tTop <= y And y <= G_Btm Then
                                             g.FillRectangle(System.Drawing.Brushes.Blue, x - 4, y - 4, 8, 8)
@@ -344,7 +346,7 @@ Partial Module mdlEGRing
                                 If mTeki.nchkSaidaiMu = 1 Then
                                     Select Case NyusenType
                                         Case "〇_〇", "〇_×", "×_〇"
-                                            pn = New System.Drawing.Pen(System.Drawing.Color.Magenta, 2)
+                                            pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Magenta, 2)
                                             x = G_Lft : y = G_Btm - t_R.OE_Mhu * Csb_mh
                                             x2 = G_Lft + t_R.OE_Qhu * 0.1 * Csb_qh : y2 = G_Btm - t_R.OE_Mhtu * Csb_mh
                                             x3 = G_Lft + t_R.OE_Qhu * Csb_qh : y3 = G_Btm - t_R.OE_Mhfu * Csb_mh
@@ -361,7 +363,7 @@ Partial Module mdlEGRing
                                             Draw_String(g, fnt_main, System.Drawing.Brushes.Magenta, x3, y3, "Mhfu", 1)
                                             Draw_String(g, fnt_main, System.Drawing.Brushes.Magenta, x4, y4, "Qhu", 1)
 
-                                            pn = New System.Drawing.Pen(System.Drawing.Color.Magenta, 1)
+                                            pn.Dispose() : pn = New System.Drawing.Pen(System.Drawing.Color.Magenta, 1)
                                             x = G_Lft + OH_Qhu1 * Csb_qh : y = G_Btm - OH_Mhu1 * Csb_mh
                                             If G_Lft <= x And x <= tLeft + tWidth And tTop <= y And y <= G_Btm Then
                                                 ' The Mu markers are outlines rather than fills,
@@ -503,7 +505,7 @@ Exit_Sub:
                             dWidth = t_H.L_B
                             dBo = t_H.L_Be - t_H.L_tw
                             If t_H.inH.nchkHybrid = 1 Then
-                                dZL = (dWidth * dDepth ^ 3 - (dWidth - t_H.tw) * dInnerH ^ 3) / (6 * dDepth) * dFyL * 1000
+                                dZL = (dWidth * dDepth ^ 3 - (dWidth - t_H.L_tw) * dInnerH ^ 3) / (6 * dDepth) * dFyL * 1000
                             Else
                                 dZL = (dBo * dDepth ^ 3 - dBo * dInnerH ^ 3) / (6 * dDepth) * dFyL * 1000 + (dWidth - dBo) * dDepth ^ 2 / 6 * t_H.inH.LFw * 1000
                             End If
@@ -524,7 +526,7 @@ Exit_Sub:
                             dWidth = t_H.R_B
                             dBo = t_H.R_Be - t_H.R_tw
                             If t_H.inH.nchkHybrid = 1 Then
-                                dZR = (dWidth * dDepth ^ 3 - (dWidth - t_H.tw) * dInnerH ^ 3) / (6 * dDepth) * dFyR * 1000
+                                dZR = (dWidth * dDepth ^ 3 - (dWidth - t_H.R_tw) * dInnerH ^ 3) / (6 * dDepth) * dFyR * 1000
                             Else
                                 dZR = (dBo * dDepth ^ 3 - dBo * dInnerH ^ 3) / (6 * dDepth) * dFyR * 1000 + (dWidth - dBo) * dDepth ^ 2 / 6 * t_H.inH.RFw * 1000
                             End If
