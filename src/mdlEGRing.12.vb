@@ -27,19 +27,29 @@ Partial Module mdlEGRing
         t_i = GetPrivateProfileString("DATA", sDSizeNS & "_W", "default", sIniValue, sIniValue.Capacity, sEG_RING300_Name)
         sReadStr = sIniValue.ToString()
         sStr = sReadStr.Split("|"c)
-        gOutSize(0) = Val(sStr(2)) / 1000
-        N1Limits(0) = Val(sStr(0))
-        N2Limits(0) = Val(sStr(1))
-        FsValues(0) = Val(sStr(3))
+        If sStr.Length >= 4 Then
+            gOutSize(0) = Val(sStr(2)) / 1000
+            N1Limits(0) = Val(sStr(0))
+            N2Limits(0) = Val(sStr(1))
+            FsValues(0) = Val(sStr(3))
+        ElseIf t_iH.inH.MFw <> 235 Then
+            t_iH.mZone(n).nNG = 1
+            Exit Sub
+        End If
 
         ' The same builder is reused, so each call replaces the text read by the one before.
         t_i = GetPrivateProfileString("DATA", sDSizeNS & "_W", "default", sIniValue, sIniValue.Capacity, sEG_RING400300_Name)
         sReadStr = sIniValue.ToString()
         sStr = sReadStr.Split("|"c)
-        gOutSize(1) = Val(sStr(2)) / 1000
-        N1Limits(1) = Val(sStr(0))
-        N2Limits(1) = Val(sStr(1))
-        FsValues(1) = Val(sStr(3))
+        If sStr.Length >= 4 Then
+            gOutSize(1) = Val(sStr(2)) / 1000
+            N1Limits(1) = Val(sStr(0))
+            N2Limits(1) = Val(sStr(1))
+            FsValues(1) = Val(sStr(3))
+        ElseIf t_iH.inH.MFw = 235 Then
+            t_iH.mZone(n).nNG = 1
+            Exit Sub
+        End If
 
 
         '大梁フランジの限界サイズ 300,400系用
