@@ -74,7 +74,7 @@ Partial Module mdlEGRing
 
             For i = 1 To 39
                 'EGリング300
-                i_result = GetPrivateProfileString("DATA", sKatasiki(i) & "_W", "default", mStringBuilder, mStringBuilder.Capacity, sEG_RING300_Name)
+                i_result = GetPrivateProfileString("DATA", sKatasiki(i) & "_W", "0|0|0|0", mStringBuilder, mStringBuilder.Capacity, sEG_RING300_Name)
                 s1 = mStringBuilder.ToString
                 '  個数１　|　個数２　|　リング幅　|　D0
                 s2 = s1.Split(CChar("|"))
@@ -86,7 +86,7 @@ Partial Module mdlEGRing
 
             For i = 1 To 39
                 'EGリング400,300
-                i_result = GetPrivateProfileString("DATA", sKatasiki(i) & "_W", "default", mStringBuilder, mStringBuilder.Capacity, sEG_RING400300_Name)
+                i_result = GetPrivateProfileString("DATA", sKatasiki(i) & "_W", "0|0|0|0", mStringBuilder, mStringBuilder.Capacity, sEG_RING400300_Name)
                 s1 = mStringBuilder.ToString
                 '  個数１　|　個数２　|　リング幅　|　D0
                 s2 = s1.Split(CChar("|"))
@@ -274,7 +274,7 @@ Partial Module mdlEGRing
         If Get_Fillet_Size = -1 Then
             '   R1/2▲8000 - 200 x 13
             s1 = tsSize.Split(CChar("x"))
-            di = Val(s1(2))
+            di = Val(s1(Math.Min(2, s1.Length - 1)))
             Get_Fillet_Size = CType(Get_Fillet_t(di), String)
         End If
 
@@ -470,7 +470,7 @@ Partial Module mdlEGRing
                 ly = y
             Case 3
                 lx = x - H / 2
-                ly = y - W / 2
+                ly = y + W / 2
             Case 4
                 lx = x
                 ly = y - W / 2
@@ -543,7 +543,7 @@ Partial Module mdlEGRing
                 oY = x
             Case 8
                 oX = -(y + W / 2)
-                oY = x + H / 2
+                oY = x
             Case 9
                 oX = -(y + W)
                 oY = x
