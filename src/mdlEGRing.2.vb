@@ -372,21 +372,21 @@ Partial Module mdlEGRing
                             u = .inpQhu1
                             v = .inpQhu2
                             '制限値を超えていたらフラグを立て、色を黄色にする
-                            If d <> .OH_dMhl Then OH_dMhl_f = 1
-                            If e <> .OH_dQhl Then OH_dQhl_f = 1
-                            If f <> .OH_dMhy1 Then OH_dMhy1_f = 1
-                            If g <> .OH_dMhy2 Then OH_dMhy2_f = 1
-                            If h <> .OH_dQhy1 Then OH_dQhy1_f = 1
-                            If i <> .OH_dQhy2 Then OH_dQhy2_f = 1
+                            If d <> .OH_dMhl Then OH_dMhl_f = 1 Else OH_dMhl_f = 0
+                            If e <> .OH_dQhl Then OH_dQhl_f = 1 Else OH_dQhl_f = 0
+                            If f <> .OH_dMhy1 Then OH_dMhy1_f = 1 Else OH_dMhy1_f = 0
+                            If g <> .OH_dMhy2 Then OH_dMhy2_f = 1 Else OH_dMhy2_f = 0
+                            If h <> .OH_dQhy1 Then OH_dQhy1_f = 1 Else OH_dQhy1_f = 0
+                            If i <> .OH_dQhy2 Then OH_dQhy2_f = 1 Else OH_dQhy2_f = 0
                             '
-                            If l <> .OH_dMhp1 Then OH_dMhp1_f = 1
-                            If m <> .OH_dMhp2 Then OH_dMhp2_f = 1
-                            If n <> .OH_dQhp1 Then OH_dQhp1_f = 1
-                            If o <> .OH_dQhp2 Then OH_dQhp2_f = 1
-                            If p <> .OH_dMhu1 Then OH_dMhu1_f = 1
-                            If s <> .OH_dMhu2 Then OH_dMhu2_f = 1
-                            If u <> .OH_dQhu1 Then OH_dQhu1_f = 1
-                            If v <> .OH_dQhu2 Then OH_dQhu2_f = 1
+                            If l <> .OH_dMhp1 Then OH_dMhp1_f = 1 Else OH_dMhp1_f = 0
+                            If m <> .OH_dMhp2 Then OH_dMhp2_f = 1 Else OH_dMhp2_f = 0
+                            If n <> .OH_dQhp1 Then OH_dQhp1_f = 1 Else OH_dQhp1_f = 0
+                            If o <> .OH_dQhp2 Then OH_dQhp2_f = 1 Else OH_dQhp2_f = 0
+                            If p <> .OH_dMhu1 Then OH_dMhu1_f = 1 Else OH_dMhu1_f = 0
+                            If s <> .OH_dMhu2 Then OH_dMhu2_f = 1 Else OH_dMhu2_f = 0
+                            If u <> .OH_dQhu1 Then OH_dQhu1_f = 1 Else OH_dQhu1_f = 0
+                            If v <> .OH_dQhu2 Then OH_dQhu2_f = 1 Else OH_dQhu2_f = 0
                         Else
                             d = .OH_dMhl
                             e = .OH_dQhl
