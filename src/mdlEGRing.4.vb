@@ -625,7 +625,7 @@ Partial Module mdlEGRing
 
                                 If LH - ringD / 2 <= D1 Then
                                     .sMuhoZone = "Ⅱ"
-                                    .nMuho_Type3 = fn_nHokyouType(.sMuhoZone, sMuHoType)
+                                    .nMuho_Type2 = fn_nHokyouType(.sMuhoZone, sMuHoType)
                                 ElseIf LH + ringD / 2 >= D2 Then
                                     .sMuhoZone = "Ⅱ"
                                     .nMuho_Type2 = fn_nHokyouType(.sMuhoZone, sMuHoType)
@@ -685,8 +685,8 @@ Partial Module mdlEGRing
                             .D1 = D1
                             .D2 = D2
                             .D3 = D3
-                            .D4 = D4
-                            .D5 = D5
+                            .D4 = 0
+                            .D5 = 0
 
                         End With
 
