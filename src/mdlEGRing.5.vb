@@ -79,6 +79,7 @@ Partial Module mdlEGRing
                 Get_Hari_Size(t_H, 2, .sRHariSize)
             End If
             .sSetugou = Get_sSetugou(.nSetugou)
+            Calc_SoseiL(t_H)
             Calc_W1234(t_H)
         End With
         With frmMain.lstSort
@@ -330,7 +331,7 @@ Partial Module mdlEGRing
                                 B = t_H.L_B
                                 tw = t_H.L_Be - t_H.L_tw
                                 If t_H.inH.nchkHybrid = 1 Then
-                                    i_L = (B * W ^ 3 - (B - t_H.tw) * Hs ^ 3) / (6 * W) * iFfL * 1000
+                                    i_L = (B * W ^ 3 - (B - t_H.L_tw) * Hs ^ 3) / (6 * W) * iFfL * 1000
                                 Else
                                     i_L = (tw * W ^ 3 - tw * Hs ^ 3) / (6 * W) * iFfL * 1000 + (B - tw) * W ^ 2 / 6 * t_H.inH.LFw * 1000
                                 End If
@@ -352,7 +353,7 @@ Partial Module mdlEGRing
                                 B = t_H.R_B
                                 tw = t_H.R_Be - t_H.R_tw
                                 If t_H.inH.nchkHybrid = 1 Then
-                                    i_R = (B * W ^ 3 - (B - t_H.tw) * Hs ^ 3) / (6 * W) * iFfR * 1000
+                                    i_R = (B * W ^ 3 - (B - t_H.R_tw) * Hs ^ 3) / (6 * W) * iFfR * 1000
                                 Else
                                     i_R = (tw * W ^ 3 - tw * Hs ^ 3) / (6 * W) * iFfR * 1000 + (B - tw) * W ^ 2 / 6 * t_H.inH.RFw * 1000
                                 End If
