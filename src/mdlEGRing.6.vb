@@ -357,7 +357,7 @@ Partial Module mdlEGRing
 							dB = t_H.L_B
 							dBe = t_H.L_Be - t_H.L_tw
 							If t_H.inH.nchkHybrid = 1 Then
-								dMprL = (dB * dD ^ 3 - (dB - t_H.tw) * dh ^ 3) / (6 * dD) * d_HS * 1000
+								dMprL = (dB * dD ^ 3 - (dB - t_H.L_tw) * dh ^ 3) / (6 * dD) * d_HS * 1000
 							Else
 								dMprL = (dBe * dD ^ 3 - dBe * dh ^ 3) / (6 * dD) * d_HS * 1000 + (dB - dBe) * dD ^ 2 / 6 * t_H.inH.LFw * 1000
 							End If
@@ -380,7 +380,7 @@ Partial Module mdlEGRing
 							dB = t_H.R_B
 							dBe = t_H.R_Be - t_H.R_tw
 							If t_H.inH.nchkHybrid = 1 Then
-								dMprR = (dB * dD ^ 3 - (dB - t_H.tw) * dh ^ 3) / (6 * dD) * d_HR * 1000
+								dMprR = (dB * dD ^ 3 - (dB - t_H.R_tw) * dh ^ 3) / (6 * dD) * d_HR * 1000
 							Else
 								dMprR = (dBe * dD ^ 3 - dBe * dh ^ 3) / (6 * dD) * d_HR * 1000 + (dB - dBe) * dD ^ 2 / 6 * t_H.inH.RFw * 1000
 							End If
@@ -605,7 +605,7 @@ Partial Module mdlEGRing
 					' to 4 force 325, 355, 385 or 440, and the strength is appended to sDSizeNSF.
 					Select Case Environment.nOptionON
 						Case 0
-							t_R.F_OpN = t_R.F_DefE
+							t_R.F_OpE = t_R.F_DefE
 							t_R.F_w = t_R.F_DefE
 							sDSizeNSF = sDSizes(n)
 						Case 1
