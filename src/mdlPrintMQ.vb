@@ -292,6 +292,7 @@ Module mdlPrintMQ
         Select Case tType
             Case 0, 1   '梁情報
                 'フォント設定
+                Fnt9.Dispose() : Fnt8.Dispose() : Fnt7.Dispose() : Fnt6.Dispose()
                 Fnt9 = New Font("MS UI Gothic", 9)
                 Fnt8 = New Font("MS UI Gothic", 8)
                 Fnt7 = New Font("MS UI Gothic", 7)
@@ -299,6 +300,7 @@ Module mdlPrintMQ
 
             Case 2, 3   'リング情報
                 'フォント設定
+                Fnt9.Dispose() : Fnt8.Dispose() : Fnt7.Dispose() : Fnt6.Dispose()
                 Fnt9 = New Font("MS UI Gothic", 8)
                 Fnt8 = New Font("MS UI Gothic", 7)
                 Fnt7 = New Font("MS UI Gothic", 6.5)
@@ -544,6 +546,7 @@ Module mdlPrintMQ
                 tStartX = x0 + Pmm(tSizeL(14) + tKoumoku_w / 2) - (size.Width / 2)
                 e.Graphics.DrawString(t_msg, Fnt7, Brushes.Black, tStartX, tRowPitch + tGyou_X_Offset7 - Pmm(0.1))
                 '-----------------------
+                If tType = 0 Then Get_InfoHari(mPrin_NowNo)
                 If mInfoHari.s16_Entyoku_ShortW = "0.0" Then
                     tKoumoku_w = tSizeW(16)
                     t_msg = "W"
@@ -659,7 +662,7 @@ Module mdlPrintMQ
                 '-----------------------
                 tKoumoku_w = tSizeW(19)
                 t_msg = "Lh'"
-                size = e.Graphics.MeasureString(t_msg, Fnt6, 1000, sf)
+                size = e.Graphics.MeasureString(t_msg, Fnt7, 1000, sf)
                 tStartX = x0 + Pmm(tSizeL(18) + tKoumoku_w / 2) - (size.Width / 2)
                 e.Graphics.DrawString(t_msg, Fnt7, Brushes.Black, tStartX, tGyou_X_Offset7 + tRowPitch)
                 '-----------------------
@@ -1434,6 +1437,12 @@ Module mdlPrintMQ
                 End If
             Case Else
         End Select
+
+        Fnt9.Dispose()
+        Fnt8.Dispose()
+        Fnt7.Dispose()
+        Fnt6.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -2506,21 +2515,21 @@ Module mdlPrintMQ
             Row = 2
             tStartY = y0 + tRowPitch * Row
             tKoumoku = 18
-            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 2)) / 2
+            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 1)) / 2
             mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
 
             t1 = "-"
             Row = 4
             tStartY = y0 + tRowPitch * Row
             tKoumoku = 18
-            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 2)) / 2
+            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 1)) / 2
             mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
 
             t1 = "-"
             Row = 6
             tStartY = y0 + tRowPitch * Row
             tKoumoku = 18
-            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 2)) / 2
+            tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 1)) / 2
             mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
 
             If mTeki.nchkSaidaiMu = 1 Then
@@ -2528,7 +2537,7 @@ Module mdlPrintMQ
                 Row = 8
                 tStartY = y0 + tRowPitch * Row
                 tKoumoku = 18
-                tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 2)) / 2
+                tStartX = orgX + (tSizeL1(tKoumoku) + tSizeL1(tKoumoku + 1)) / 2
                 mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
             End If
 
@@ -3177,6 +3186,7 @@ Module mdlPrintMQ
         Fnt6.Dispose()
 
         sf.Dispose()
+        p4.Dispose()
 
     End Sub
 
