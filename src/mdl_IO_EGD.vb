@@ -795,9 +795,9 @@ Module mdl_IO_EGD
         sBuffer = strBuff.ToString
         sSubDatas = sBuffer.Split("|"c)
         nObj = UBound(sSubDatas)
-        ' When TEKIYOU3 is short or missing, the Else branch sets fixed defaults. Fields 7-9 fall
+        ' When TEKIYOU3 is short or missing, the Else branch sets fixed defaults. Fields 6-9 fall
         ' back individually when absent.
-        If nObj > 6 Then
+        If nObj > 5 Then
             With mTeki
                 .nchkSonzaiWarimasi = Val(sSubDatas(0))
                 .nchkSaidaiMu = Val(sSubDatas(1))
@@ -805,22 +805,22 @@ Module mdl_IO_EGD
                 .dRingMu = Val(sSubDatas(3))
                 .nchkTugiteAlert = Val(sSubDatas(4))
                 .dTugiteAlert = Val(sSubDatas(5))
-                If nObj >= 6 Then
+                If nObj > 6 Then
                     .nchkEntyokuCanti = Val(sSubDatas(6))
                 Else
                     .nchkEntyokuCanti = 1
                 End If
-                If nObj >= 7 Then
+                If nObj > 7 Then
                     .dEntyokuCantiG = Val(sSubDatas(7))
                 Else
                     .dEntyokuCantiG = 1
                 End If
-                If nObj >= 8 Then
+                If nObj > 8 Then
                     .dEntyokuL = Val(sSubDatas(8))
                 Else
                     .dEntyokuL = 2000
                 End If
-                If nObj >= 9 Then
+                If nObj > 9 Then
                     .dSosei_Add_0 = Val(sSubDatas(9))
                 Else
                     .dSosei_Add_0 = 0
