@@ -127,6 +127,7 @@ Module mdl_IO_bSJ_New
 
         '==============================================================================
         Dim reader As StreamReader = New System.IO.StreamReader(ftbSJ, System.Text.Encoding.GetEncoding("shift-jis"))
+        Try
         Dim nLine As Integer = 0
         Dim nCm As Integer = -1
         Dim s___Comment() As String
@@ -418,10 +419,9 @@ Module mdl_IO_bSJ_New
                                         Else
                                             .iL3 = 0
                                         End If
-                                        ' Half of iL2 is subtracted here and again below, so iL4
-                                        ' is field 52 minus iL2 when that is positive, else 0;
-                                        ' e.g. 50 and 300 give iL2 = 100 and iL4 = 200.
-                                        .iL4 = Round_2mm(Val(Line(52))) - .iL2 / 2
+                                        ' iL4 is field 52 beyond iL2 / 2, floored at 0; e.g. 50
+                                        ' and 300 give iL2 = 100 and iL4 = 250.
+                                        .iL4 = Round_2mm(Val(Line(52)))
                                         If .iL4 > .iL2 / 2 Then
                                             .iL4 = .iL4 - .iL2 / 2
                                         Else
@@ -590,8 +590,10 @@ CSV_READ_END:
             Case Else
                 Load_bSJ_CSV_New = ci_CSV_Load_OK
         End Select
-        reader.Close()
-        ftbSJ.Close()
+        Finally
+            reader.Close()
+            ftbSJ.Close()
+        End Try
     End Function
 
     Private Sub Set_RingCSV_Res_New()
@@ -836,10 +838,10 @@ CSV_READ_END:
                     If .nStr >= 0 Then
                         s = .mStr(0)
                         For i = 1 To .nStr
-                            s = s & "," & .mStr(i)
+                            s = s & """,""" & .mStr(i)
                         Next
                         ' Every field is wrapped in quotes, e.g. a,1, becomes "a","1","".
-                        s = """" & s.Replace(",", """,""") & """"
+                        s = """" & s & """"
                         '-----------------------------------------------------------------------------'bSJファイルの場合
                         writer.Write(s & vbNewLine)
                         '-----------------------------------------------------------------------------
