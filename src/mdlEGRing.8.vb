@@ -315,7 +315,7 @@ Partial Module mdlEGRing
                             tmp_B = t_H.L_B
                             tmp_Be = t_H.L_Be - t_H.L_tw
                             If t_H.inH.nchkHybrid = 1 Then
-                                a_Hp2 = (tmp_B * tmp_D ^ 3 - (tmp_B - t_H.tw) * tmp_h ^ 3) / (6 * tmp_D) * tmp_LF * 1000
+                                a_Hp2 = (tmp_B * tmp_D ^ 3 - (tmp_B - t_H.L_tw) * tmp_h ^ 3) / (6 * tmp_D) * tmp_LF * 1000
                             Else
                                 a_Hp2 = (tmp_Be * tmp_D ^ 3 - tmp_Be * tmp_h ^ 3) / (6 * tmp_D) * tmp_LF * 1000 + (tmp_B - tmp_Be) * tmp_D ^ 2 / 6 * t_H.inH.LFw * 1000
                             End If
@@ -335,7 +335,7 @@ Partial Module mdlEGRing
                             tmp_B = t_H.R_B
                             tmp_Be = t_H.R_Be - t_H.R_tw
                             If t_H.inH.nchkHybrid = 1 Then
-                                a_Hp3 = (tmp_B * tmp_D ^ 3 - (tmp_B - t_H.tw) * tmp_h ^ 3) / (6 * tmp_D) * tmp_RF * 1000
+                                a_Hp3 = (tmp_B * tmp_D ^ 3 - (tmp_B - t_H.R_tw) * tmp_h ^ 3) / (6 * tmp_D) * tmp_RF * 1000
                             Else
                                 a_Hp3 = (tmp_Be * tmp_D ^ 3 - tmp_Be * tmp_h ^ 3) / (6 * tmp_D) * tmp_RF * 1000 + (tmp_B - tmp_Be) * tmp_D ^ 2 / 6 * t_H.inH.RFw * 1000
                             End If
