@@ -171,6 +171,21 @@ Public Class BeamEditorTests
         Assert.Equal("2", shown)
     End Sub
 
+    ' A ring outside the tables (適用外) keeps the diameter typed for it, check after check.
+    <Fact>
+    Public Sub RingOutsideTheTablesKeepsItsDiameter()
+        Dim d As New List(Of Double)
+        AddBeam(Sub(f)
+                    Fill(f, "H-600x200x11x17", 30, {New String() {"200", "1500", "200"}})
+                    f.dgvRing.Rows(0).Cells(1).Value = "適用外"
+                    f.dgvRing.Rows(0).Cells(30).Value = "500"
+                    f.btnConsider.PerformClick() : d.Add(CurrentSection.mRing(1).d)
+                    f.btnConsider.PerformClick() : d.Add(CurrentSection.mRing(1).d)
+                    f.Cancel_Button.PerformClick()
+                End Sub)
+        Assert.Equal({0.5, 0.5}, d)
+    End Sub
+
     ' 種別/接合部/元端部 give the joint number whose name Get_sSetugou gives, and the clear span
     ' L0 drops half the end width at a column end (柱) but nothing at a pinned beam end.
     <Fact>

@@ -145,6 +145,30 @@ Public Class PrintTests
         Assert.Equal(New Object() {"2 / 7", 1, 0, 4, 1.0, Math.Round(Math.Sqrt(Math.Sqrt(2)), 4), New Drawing.Point(20, 150)}, seen)
     End Sub
 
+    ' Paging keeps to the pages there are: 次ページ in a 4-up view of 2 pages shows page 1, a page
+    ' typed in goes back to the current one when out of range, and typing an earlier page than
+    ' the last enables 次ページ again.
+    <Fact>
+    Public Sub PreviewPagingKeepsToThePages()
+        Dim f As frmMain = Project()
+        Dim seen As New List(Of Object)
+        Preview(f, Sub(v)
+                       v.tsbP4.PerformClick()
+                       v.tsbUP.PerformClick()
+                       seen.Add(v.tstPage.Text) : seen.Add(v.ExPrintPreviewControl.StartPage)
+                       v.tsbP1.PerformClick()
+                       v.tsbUP.PerformClick()
+                       seen.Add(v.tsbUP.Enabled)
+                       For Each typed As String In {"99999", "1"}
+                           v.tstPage.Text = typed
+                           Raise(v.tstPage.TextBox, "OnLostFocus")
+                           seen.Add(v.tstPage.Text)
+                       Next
+                       seen.Add(v.tsbUP.Enabled)
+                   End Sub, "chkPHyousi", "chkPSuuryou")
+        Assert.Equal(New Object() {"1 / 2", 0, False, "2 / 2", "1 / 2", True}, seen)
+    End Sub
+
     ' Opens the calculation sheet from its toolbar button; returns its page count.
     Private Shared Function CalcSheet(f As frmMain) As Integer
         Assert.True(PrinterSettings.InstalledPrinters.Count > 0, "no print queue (CUPS) to preview on")

@@ -136,8 +136,18 @@ Public Class RingResultsTests
                            Assert.True(f.lbl_dQhl.Font.Underline)
                            Assert.Equal("★孔位置応力", f.lblStress.Text)
                            Assert.Equal("L_NG", f.lblDecision13.Text)
+                           ' Without the plastic check (nchkMp) the p and u rows are locked.
+                           mTeki.nchkMp = 0
+                           Dim editable As Boolean = True
+                           Answer(Of dlgInpStress)(Sub(d)
+                                                       editable = d.nudMhu1.Enabled
+                                                       d.Cancel_Button.PerformClick()
+                                                   End Sub)
+                           f.btnInpStress.PerformClick()
+                           Assert.False(editable)
                        End Sub)
         Finally
+            mTeki.nchkMp = 1
             Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
         End Try
     End Sub
@@ -173,6 +183,29 @@ Public Class RingResultsTests
             Assert.True(frm_MQView.IsDisposed)
         Finally
             RemoveHandler Main().PrintDocument1.PrintPage, count
+        End Try
+    End Sub
+
+    ' A ring left out under the classification prints on the M/Q sheet too.
+    <Fact>
+    Public Sub MQPreviewPrintsARingLeftOut()
+        NewBeam(1.0)
+        CurrentSection.mRing(1).fFusaiyou = True
+        DepthIndex.fSetMuhokyou = True
+        Dim pages As Integer = 0
+        Dim count As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
+        AddHandler Main().PrintDocument1.PrintPage, count
+        Try
+            RingDetail(Sub(f)
+                           f.BbtnClstAllOn.PerformClick()
+                           f.btnRingPrint.PerformClick()
+                           Raise(frm_MQView, "OnActivated")
+                           Application.DoEvents()
+                           Assert.Equal(1, pages)
+                       End Sub)
+        Finally
+            RemoveHandler Main().PrintDocument1.PrintPage, count
+            DepthIndex.fSetMuhokyou = False
         End Try
     End Sub
 
@@ -318,16 +351,20 @@ Public Class RingResultsTests
     ' the size only, every verdict and stress a dash.
     <Fact>
     Public Sub RingLeftOutShowsDashes()
-        NewBeam(1.0)
+        NewBeam(1.0, 2.0)
         CurrentSection.mRing(1).fFusaiyou = True
         DepthIndex.fSetMuhokyou = True
         Try
             RingDetail(Sub(f)
+                           f.clstRingNo.SelectedIndex = 1
                            f.clstRingNo.SelectedIndex = 0
                            Assert.Equal("100Φ", f.lblKatasiki.Text)
                            Assert.Equal("-", f.lblSouHantei.Text)
                            Assert.Equal("-", f.lblDecision13.Text)
                            Assert.Equal("-", f.lbl_dQhl.Text)
+                           Assert.Equal("-", f.ReadoutMhtlLabel.Text)
+                           Assert.Equal("-", f.ReadoutRqhlLabel.Text)
+                           Assert.Equal("-", f.lblDecision15b.Text)
                        End Sub)
         Finally
             DepthIndex.fSetMuhokyou = False

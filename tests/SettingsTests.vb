@@ -140,6 +140,15 @@ Public Class SettingsTests
             Assert.Equal(1, mTeki.nchkEntyokuHari)
             Assert.Equal(0.5, mHari(1).inH.dEntyokuHari_G)
             Assert.Equal(0, Is_EntyokuHari("G"))
+            ' A change of the coefficient alone also recalculates and marks the project.
+            m_Doc.fEdit = False : mHari(1).sAllHantei = "x"
+            Answer(Of dlgTekiyou)(Sub(d)
+                                      d.nudEntyokuHariG.Value = 0.6D
+                                      d.OK_Button.PerformClick()
+                                  End Sub)
+            f.tsbTekiyou.PerformClick()
+            Assert.True(m_Doc.fEdit)
+            Assert.Equal("-", mHari(1).sAllHantei)
             DepthIndex.fLogin = 0
             Assert.Equal(-1, Is_EntyokuHari("G"))
             Answer(Of dlgTekiyou)(Sub(d)
