@@ -297,7 +297,7 @@ Partial Public Class frmMain
 
         ' The proviso is left out only when the option is on and the proviso check is off. In
         ' every other case it is printed.
-        If (Environment.nOptionON = 1) And (Environment.nchkProviso = 0) Then
+        If (mKankyou.nOptionON = 1) And (mKankyou.nchkProviso = 0) Then
         Else
             y0 = nh + h9 * 2
             s = "※検討書結果の採用は設計者にご確認下さい。"
@@ -480,7 +480,7 @@ Partial Public Class frmMain
         ' The NG note goes below the last block, one row lower.
         k2 = k2 + k3 + 1
 
-        If (Environment.nOptionON = 1) And (Environment.nchkProviso = 0) Then
+        If (mKankyou.nOptionON = 1) And (mKankyou.nchkProviso = 0) Then
         Else
             y0 = nh + h9 * 2
             s = "※検討書結果の採用は設計者にご確認下さい。"

@@ -2,7 +2,7 @@ Public Class dlgAddItems
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
 
-        With mdlEGRing.Environment
+        With mKankyou
             ' CShort(True) is -1, so a checked option is stored as -1 and an unchecked one as 0;
             ' code reading these flags must test for nonzero, not for 1.
             .fOpt_F = CShort(chkOpt_F.Checked)
@@ -25,7 +25,7 @@ Public Class dlgAddItems
     End Sub
 
     Private Sub dlgAddItems_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        With mdlEGRing.Environment
+        With mKankyou
             ' Any nonzero flag shows as checked, so pressing OK rewrites it as -1.
             chkOpt_F.Checked = CBool(.fOpt_F)
             chkOpt_Kobetu.Checked = CBool(.fOpt_Kobetu)

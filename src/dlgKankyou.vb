@@ -5,7 +5,7 @@ Public Class dlgKankyou
         Dim bChange As Boolean
         ' Each stored state is compared before it is overwritten below. Assigning first would make
         ' every comparison equal, so no change would ever be reported.
-        With Environment
+        With mKankyou
             If .nchkKAP <> chkKAP.CheckState Then bChange = True
             If .nchkSType <> chkSType.CheckState Then bChange = True
             If .nchkPinHari <> chkPinHari.CheckState Then bChange = True
@@ -51,11 +51,11 @@ Public Class dlgKankyou
             Me.btnLogin.Enabled = True
         End If
 
-        With Environment
+        With mKankyou
             chkProviso.CheckState = .nchkProviso
             ' The proviso box is shown only when nOptionON is exactly 1 and fOpt_Tadasi is
             ' nonzero. Its stored state is loaded either way.
-            If Environment.nOptionON = 1 And Environment.fOpt_Tadasi <> 0 Then
+            If mKankyou.nOptionON = 1 And mKankyou.fOpt_Tadasi <> 0 Then
                 chkProviso.Visible = True
             Else
                 chkProviso.Visible = False

@@ -21,13 +21,13 @@ Public Class dlgNSorZ
     Private Sub btnZ_Click(sender As Object, e As EventArgs) Handles btnZ.Click
         ' Callers should read nOpt_Z, not the dialog result; under ShowDialog, Close alone reports
         ' Cancel.
-        mdlEGRing.Environment.nOpt_Z = 1
+        mKankyou.nOpt_Z = 1
         Me.Close()
     End Sub
 
     Private Sub btnNS_Click(sender As Object, e As EventArgs) Handles btnNS.Click
         ' 0 selects the NS type; 1 selects Z.
-        mdlEGRing.Environment.nOpt_Z = 0
+        mKankyou.nOpt_Z = 0
         Me.Close()
     End Sub
 

@@ -9,7 +9,7 @@ Public Class dlgUraOption
     ' time the dialog becomes visible.
     Private Sub dlgUraOption_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Not Me.Visible Then Exit Sub
-        With Environment
+        With mKankyou
             chkOptionON.Checked = (.nOptionON = 1)
             chkOptionCON.Checked = (.fOptionCON <> 0)
             chkKentou_W2.Checked = (.nKentou_W2 = 1)
@@ -17,7 +17,7 @@ Public Class dlgUraOption
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        With Environment
+        With mKankyou
             .nOptionON = If(chkOptionON.Checked, 1, 0)
             .fOptionCON = If(chkOptionCON.Checked, 1, 0)
             .nKentou_W2 = If(chkKentou_W2.Checked, 1, 0)

@@ -48,17 +48,17 @@ Public NotInheritable Class frmAbout
                     End With
                     ' The value is captured before the dialog opens, so a change made in the
                     ' dialog can be detected afterwards and trigger a recalculation.
-                    Dim c_nKentou_W2 As Short = Environment.nKentou_W2
+                    Dim c_nKentou_W2 As Short = mKankyou.nKentou_W2
 
                     Select Case dlgUraOption.ShowDialog(Me)
                         Case DialogResult.OK
                             ' The settings reach the INI file only when the dialog returns OK; any
                             ' other result leaves the file and status bar as they were.
-                            fret = WritePrivateProfileString("OPTION", "nON", Environment.nOptionON, sInifileName)
-                            fret = WritePrivateProfileString("OPTION", "fCONF", Environment.fOptionCON, sInifileName)
-                            fret = WritePrivateProfileString("OPTION", "nKentou_W2", Environment.nKentou_W2, sInifileName)
+                            fret = WritePrivateProfileString("OPTION", "nON", mKankyou.nOptionON, sInifileName)
+                            fret = WritePrivateProfileString("OPTION", "fCONF", mKankyou.fOptionCON, sInifileName)
+                            fret = WritePrivateProfileString("OPTION", "nKentou_W2", mKankyou.nKentou_W2, sInifileName)
                             With frmMain.tslUraOption
-                                If Environment.nOptionON = 1 Then
+                                If mKankyou.nOptionON = 1 Then
                                     .Text = "裏オプションON"
                                     .Visible = True
                                 Else
@@ -66,7 +66,7 @@ Public NotInheritable Class frmAbout
                                     .Visible = False
                                 End If
                             End With
-                            If c_nKentou_W2 <> Environment.nKentou_W2 Then
+                            If c_nKentou_W2 <> mKankyou.nKentou_W2 Then
                                 ' Recalculation runs only when nHari is above zero; with none,
                                 ' there is nothing to recompute.
                                 If nHari > 0 Then

@@ -83,7 +83,7 @@ Partial Public Class frmInpHari
         clm_w = CSng(Me.dgvRing.Columns(8).Width)
         ' An nchkSType of 1 writes WIDTH8_S and any other value writes WIDTH8, so each mode keeps
         ' its own width under section "dgvRing" of the settings file.
-        If mdlEGRing.Environment.nchkSType = 1 Then
+        If mKankyou.nchkSType = 1 Then
             ret = WritePrivateProfileString("dgvRing", "WIDTH8_S", CStr(clm_w), mdlEGRing.sInifileName)
         Else
             ret = WritePrivateProfileString("dgvRing", "WIDTH8", CStr(clm_w), mdlEGRing.sInifileName)
@@ -117,7 +117,7 @@ Partial Public Class frmInpHari
         Dim nL, nR As Short
         tfEdit = False
         dgvRing.AllowUserToAddRows = False   'リングは「リング追加」で加える
-        If mdlEGRing.Environment.nchkSType = 1 Then
+        If mKankyou.nchkSType = 1 Then
             dgvRing.Columns(8).Width = GetPrivateProfileInt("dgvRing", "WIDTH8_S", dgvRing.Columns(8).Width, mdlEGRing.sInifileName)
         Else
             dgvRing.Columns(8).Width = GetPrivateProfileInt("dgvRing", "WIDTH8", dgvRing.Columns(8).Width, mdlEGRing.sInifileName)

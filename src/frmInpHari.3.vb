@@ -112,7 +112,7 @@ Partial Public Class frmInpHari
                 ' A special-order entry is read only when the option is on. Val takes its leading
                 ' digits as the diameter in mm.
                 ElseIf .Rows(iRows).Cells(1).Value.Contains("T") = True Then
-                    If mdlEGRing.Environment.nOptionON = 0 Then  'RING.txt を読まない
+                    If mKankyou.nOptionON = 0 Then  'RING.txt を読まない
                         isTokuKAP = 0
                         sTokuKAP = ""
                         Lh = 0
@@ -626,7 +626,7 @@ Partial Public Class frmInpHari
 
     ' 孔径セルのダブルクリック: オプション有効時は特注リングを dlgSetT で選ぶ(Get_Ring は "T" を含む名前を特注として読む)
     Private Sub dgvRing_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellDoubleClick
-        If e.RowIndex < 0 Or e.ColumnIndex <> 1 Or mdlEGRing.Environment.nOptionON = 0 Then Exit Sub
+        If e.RowIndex < 0 Or e.ColumnIndex <> 1 Or mKankyou.nOptionON = 0 Then Exit Sub
         Dim dlg As New dlgSetT
         If dlg.ShowDialog(Me) = DialogResult.OK Then Set_Cell1(e.RowIndex, CStr(dlg.lstT.SelectedItem))
         dlg.Dispose()
@@ -634,12 +634,12 @@ Partial Public Class frmInpHari
 
     ' Mono は 2 回目のクリックで編集を始め、CellDoubleClick が来ないので、その編集を閉じる
     Private Sub dgvRing_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvRing.CellMouseDown
-        If e.Clicks = 2 And e.ColumnIndex = 1 And mdlEGRing.Environment.nOptionON <> 0 Then dgvRing.EndEdit()
+        If e.Clicks = 2 And e.ColumnIndex = 1 And mKankyou.nOptionON <> 0 Then dgvRing.EndEdit()
     End Sub
 
     ' コンボボックスのセルは 1 回のクリックで編集を始める(オプション有効時の孔径はダブルクリックで特注リングを選ぶ)
     Private Sub dgvRing_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvRing.CellMouseClick
-        If e.ColumnIndex = 1 And mdlEGRing.Environment.nOptionON <> 0 Then Exit Sub
+        If e.ColumnIndex = 1 And mKankyou.nOptionON <> 0 Then Exit Sub
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf dgvRing.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then dgvRing.BeginEdit(True)
     End Sub
 

@@ -321,7 +321,7 @@ Partial Public Class frmMain
                     '******* 左添接部（断面）
                     '********** フランジ
 
-                    If mdlEGRing.Environment.nchkPinHari = 1 Then
+                    If mKankyou.nchkPinHari = 1 Then
                         ' With the pin flag set, the flange spans the joint width iLL1 (mm).
                         ' Otherwise it spans the beam width .B (m). The same choice sets the
                         ' flange start at 555.
@@ -536,7 +536,7 @@ Partial Public Class frmMain
                     '******* 右添接部（断面）
                     '********** フランジ
 
-                    If mdlEGRing.Environment.nchkPinHari = 1 Then
+                    If mKankyou.nchkPinHari = 1 Then
                         D1X = nL2X - (.inH.iLL2 / 1000 / 2 * tCMz) 'フランジ左端
                         D2X = nL2X + (.inH.iLL2 / 1000 / 2 * tCMz) 'フランジ右端
                     Else
@@ -600,7 +600,7 @@ Partial Public Class frmMain
                 Case 4 '無し
                     D1X = nL1X
                 Case 2 'コーン金物
-                    If mdlEGRing.Environment.nchkPinHari = 1 Then '腹起ピン使用区分
+                    If mKankyou.nchkPinHari = 1 Then '腹起ピン使用区分
                         D1X = nL1X + (.inH.iLL1 / 1000 / 2 + 0.01) * tCMz 'フランジ
                     Else
                         D1X = nL1X + (.B / 2 + 0.01) * tCMz 'フランジ
@@ -619,7 +619,7 @@ Partial Public Class frmMain
                 Case 4 '無し
                     D2X = nL2X
                 Case 2 'コーン金物
-                    If mdlEGRing.Environment.nchkPinHari = 1 Then '腹起ピン使用区分
+                    If mKankyou.nchkPinHari = 1 Then '腹起ピン使用区分
                         D2X = nL2X - (.inH.iLL2 / 1000 / 2 + 0.01) * tCMz 'フランジ
                     Else
                         D2X = nL2X - (.B / 2 + 0.01) * tCMz 'フランジ

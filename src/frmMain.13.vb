@@ -58,7 +58,7 @@ Partial Public Class frmMain
         Next j
 
         ' --判定
-        If Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             i_Col(38) = 7
             i_Col(39) = 7
         Else
@@ -525,7 +525,7 @@ Partial Public Class frmMain
         i_HeadName = 37
         stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 2)) / 2)
         Draw_String(g, font6, Brushes.Black, stringX, stringY2, strPrintData, 5)
-        If Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             strPrintData = "応力"
             i_HeadName = 37
             stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 1)) / 2)
@@ -638,7 +638,7 @@ Partial Public Class frmMain
         e.Graphics.DrawLine(penB, x, y, x, y2)
         ' The divider between the stress and overall verdict cells is drawn only when the option
         ' gives column 38 a width.
-        If Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             x = i_left + Pmm(i_x_Col(38))
             e.Graphics.DrawLine(penB, x, y, x, y2)
 
@@ -939,7 +939,7 @@ Partial Public Class frmMain
                             Draw_String(g, font6, Brushes.Black, stringX, stringY6, strPrintData, 5)
 
                             ' --検討オプション
-                            If Environment.nOptionON = 1 Then
+                            If mKankyou.nOptionON = 1 Then
                                 strPrintData = "-"
                                 i_HeadName = i_HeadName + 1
                                 stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 1)) / 2)
@@ -1554,7 +1554,7 @@ Partial Public Class frmMain
                             End If
 
                             ' --検討オプション
-                            If Environment.nOptionON = 1 Then
+                            If mKankyou.nOptionON = 1 Then
 
                                 ' --個別ユーザー入力応力リングの場合
                                 If .nInpStress = 1 Then
@@ -1612,7 +1612,7 @@ Partial Public Class frmMain
                                 End If
 
                                 ' --検討オプション
-                                If Environment.nOptionON = 1 Then
+                                If mKankyou.nOptionON = 1 Then
                                     i_HeadName = i_HeadName + 1
                                     stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 1)) / 2)
                                 Else
@@ -1643,7 +1643,7 @@ Partial Public Class frmMain
                                 End Select
 
                                 ' --検討オプション
-                                If Environment.nOptionON = 1 Then
+                                If mKankyou.nOptionON = 1 Then
                                     i_HeadName = i_HeadName + 1
                                     stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 1)) / 2)
                                 Else
@@ -1656,7 +1656,7 @@ Partial Public Class frmMain
                             ' --応力判定のみ
 
                             ' --検討オプション
-                            If Environment.nOptionON = 1 Then
+                            If mKankyou.nOptionON = 1 Then
                                 i_HeadName = i_HeadName + 1
                                 stringX = i_left + ((i_x_Pos(i_HeadName) + i_x_Pos(i_HeadName + 1)) / 2)
                             Else
@@ -1734,7 +1734,7 @@ Partial Public Class frmMain
         ' -------------------------------------------------------------------------------------------
         '   罫線　
         ' -------------------------------------------------------------------------------------------
-        If Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             x = i_left + Pmm(i_x_Col(38))
             e.Graphics.DrawLine(penB, x, y, x, y2)
         End If
@@ -1757,7 +1757,7 @@ Partial Public Class frmMain
         ' *****************************************************
         ' --計算による判定文字印刷
 
-        If Environment.nOptionON = 1 And Environment.nchkProviso = 0 Then
+        If mKankyou.nOptionON = 1 And mKankyou.nchkProviso = 0 Then
 
         Else
 

@@ -13,7 +13,7 @@ Partial Public Class frmMain
     ByVal e As System.EventArgs) Handles tsmOption.Click
         ' Visibility is recomputed each time the menu opens, so a changed setting shows on the
         ' next opening.
-        If mdlEGRing.Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             tsmAddItems.Visible = True
         Else
             tsmAddItems.Visible = False

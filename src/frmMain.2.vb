@@ -43,7 +43,7 @@ Partial Public Class frmMain
             tsmLogout.Visible = True    'メニュー ログアウト
         End If
 
-        If mdlEGRing.Environment.nOptionON = 1 Then      '裏オプション
+        If mKankyou.nOptionON = 1 Then      '裏オプション
             tslUraOption.Text = "裏オプションON"
             tslUraOption.Visible = True
         Else
@@ -411,7 +411,7 @@ L_ENDPROC:
         Me.MinimumSize = New System.Drawing.Size(640, 400)          '梁リストの表示範囲を優先してメニュー高さを最小640x400に設定
 
         '片持ち梁、大梁ではNSが入力できることの裏オプションチェック
-        With mdlEGRing.Environment
+        With mKankyou
             ' With this option the dialog chooses the mode. nOpt_Z = 0 starts EGRing2.exe with no
             ' arguments and ends this process.
             If .nOptionON = 1 And .fOpt_NS <> 0 Then

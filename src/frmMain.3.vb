@@ -91,7 +91,7 @@ Partial Public Class frmMain
 
         End With
 
-        With mdlEGRing.Environment
+        With mKankyou
             rtn = WritePrivateProfileString("KANKYOU", "chkKAP", CStr(.nchkKAP), sInifileName)
             rtn = WritePrivateProfileString("KANKYOU", "chkSTYPE", CStr(.nchkSType), sInifileName)
             rtn = WritePrivateProfileString("KANKYOU", "chkPINHARI", CStr(.nchkPinHari), sInifileName)
@@ -200,7 +200,7 @@ Partial Public Class frmMain
 
         ' Both conditions must hold: nOptionON must equal exactly 1 and the Excel option must be
         ' iON. Any other value hides the export commands.
-        If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_Excel = fOptMode.iON Then
+        If mKankyou.nOptionON = 1 And mKankyou.fOpt_Excel = fOptMode.iON Then
 
             ' The menu item and the toolbar button are always set together, so the two entry
             ' points to Excel export never disagree.

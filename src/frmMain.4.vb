@@ -10,14 +10,14 @@ Partial Public Class frmMain
         '* Purpose : システム設定変更時の関連メニュー表示設定
         '************************************************************
         '  KAPデータ操作の表示・非表示
-        If mdlEGRing.Environment.nchkKAP = 0 Then
+        If mKankyou.nchkKAP = 0 Then
             tsmKAP.Visible = False
         Else
             tsmKAP.Visible = True
         End If
 
         '  整理表データ操作の表示・非表示
-        If mdlEGRing.Environment.nchkbSJ = 0 Then
+        If mKankyou.nchkbSJ = 0 Then
             SjMenuItem.Visible = False
         Else
             SjMenuItem.Visible = True
@@ -32,7 +32,7 @@ Partial Public Class frmMain
                 tsmSaveAs.Enabled = False
                 tsbCSVExport.Enabled = False
 
-                If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_KAP <> 0 Then
+                If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsmEGExport.Enabled = False
                     tsmSaveKAP.Enabled = False
                     tsmEGRExport.Enabled = False
@@ -144,7 +144,7 @@ Partial Public Class frmMain
         ' nonzero), state 1 allows every export except EGR, and state 2 allows only CSV and EGR.
         Select Case mdlEGRing.KapSettings.fLoadKAP
             Case 0
-                If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_KAP <> 0 Then
+                If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsbCSVExport.Enabled = True
                     tsmEGExport.Enabled = True
                     tsmSaveKAP.Enabled = True
@@ -156,7 +156,7 @@ Partial Public Class frmMain
                     tsmEGRExport.Enabled = False
                 End If
             Case 1
-                If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_KAP <> 0 Then
+                If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsbCSVExport.Enabled = True
                     tsmEGExport.Enabled = True
                     tsmSaveKAP.Enabled = True
@@ -168,7 +168,7 @@ Partial Public Class frmMain
                     tsmEGRExport.Enabled = False
                 End If
             Case 2
-                If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_KAP <> 0 Then
+                If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsbCSVExport.Enabled = True
                     tsmEGExport.Enabled = True
                     tsmSaveKAP.Enabled = True
@@ -223,7 +223,7 @@ Partial Public Class frmMain
         ' 2), adding, copying and deleting beams are turned back off.
         Select Case mdlEGRing.KapSettings.fLoadKAP
             Case 0
-                If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.fOpt_KAP <> 0 Then
+                If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsmKAPRelease.Enabled = True
                 Else
                     tsmKAPRelease.Enabled = False

@@ -243,7 +243,7 @@ Partial Public Class frmMain
 
         'オプション標準時（※検討書結果の採用は設計者にご確認下さい。）を印字
 
-        If (mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.nchkProviso = 0) Then
+        If (mKankyou.nOptionON = 1 And mKankyou.nchkProviso = 0) Then
 
         Else
             tpy = y1 + tHei11 * 2

@@ -84,7 +84,7 @@ Partial Public Class frmMain
         ' Widths are in the units fed to Pmm and total 208 for both option values. With nOptionON
         ' 1 the 6-wide stress column comes out of the NG column (16 instead of 22), so the frame
         ' width never changes. Any other option value leaves every width at 0.
-        Select Case mdlEGRing.Environment.nOptionON
+        Select Case mKankyou.nOptionON
             Case 1
                 y01WidthA(0) = 0
                 y01WidthA(1) = 18 'No.
@@ -218,7 +218,7 @@ Partial Public Class frmMain
         End If
 
         'provisoの追加
-        If mdlEGRing.Environment.nOptionON = 1 And mdlEGRing.Environment.nchkProviso = 0 Then
+        If mKankyou.nOptionON = 1 And mKankyou.nchkProviso = 0 Then
         Else
             ' The note is left out only when the option flag is 1 and the proviso setting is 0. It
             ' sits right-aligned two 9-point lines below the top margin.
@@ -492,7 +492,7 @@ Partial Public Class frmMain
             wLeft = ky4 + Pmm(y01WidthB(6) + X1s / 2) - szString.Width / 2
             e.Graphics.DrawString(strText, f07, Brushes.Black, wLeft, wSinbouLeft_7 + y12)   'タイトルの印刷
 
-            If mdlEGRing.Environment.nOptionON = 1 Then
+            If mKankyou.nOptionON = 1 Then
                 strText = "応力"
                 X1s = y01WidthA(8)
                 szString = e.Graphics.MeasureString(strText, f07, 1000, sf)
@@ -724,7 +724,7 @@ Partial Public Class frmMain
                             wLeft = ky4 + Pmm(y01WidthB(6) + X1s / 2) - szString.Width / 2
                             e.Graphics.DrawString(strText, f07, Brushes.Black, wLeft, y23)  'Ringの印刷
 
-                            If mdlEGRing.Environment.nOptionON = 1 Then
+                            If mKankyou.nOptionON = 1 Then
                                 strText = "-" '応力
                                 X1s = y01WidthA(8)
                                 szString = e.Graphics.MeasureString(strText, f07, 1000, sf)
@@ -809,7 +809,7 @@ Partial Public Class frmMain
                             wLeft = ky4 + Pmm(y01WidthB(6) + X1s / 2) - szString.Width / 2
                             e.Graphics.DrawString(strText, f07, Brushes.Black, wLeft, y23)  'Ringの印刷
 
-                            If mdlEGRing.Environment.nOptionON = 1 Then
+                            If mKankyou.nOptionON = 1 Then
                                 ' A ★ marks a ring with its own stress input and switches on the
                                 ' footnote at the bottom of the page.
                                 If .nInpStress = 1 Then     '個別応力入力是非の印刷
@@ -1073,7 +1073,7 @@ Partial Public Class frmMain
 
         ' With the option off the stress column is 0 wide and shares its edge with the range
         ' column, so no separate line is drawn.
-        If mdlEGRing.Environment.nOptionON = 1 Then
+        If mKankyou.nOptionON = 1 Then
             ixs = ky4 + Pmm(y01WidthB(7))
             e.Graphics.DrawLine(pn07, ixs, wy + y12, ixs, wRight)
 

@@ -28,7 +28,7 @@ Partial Public Class frmShowRing
     Private Sub frmShowRing_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The button appears only when nOptionON is exactly 1 and fOpt_Kobetu is any nonzero
         ' value. VB's And evaluates both operands, unlike AndAlso.
-        If Environment.nOptionON = 1 And Environment.fOpt_Kobetu <> 0 Then
+        If mKankyou.nOptionON = 1 And mKankyou.fOpt_Kobetu <> 0 Then
             btnInpStress.Visible = True
         Else
             btnInpStress.Visible = False

@@ -53,7 +53,7 @@ Partial Module mdlEGRing
 
 
         '大梁フランジの限界サイズ 300,400系用
-        Select Case Environment.nOptionRingF
+        Select Case mKankyou.nOptionRingF
             Case 1 '半 325
                 FsValues(0) = 325
                 FsValues(1) = 325

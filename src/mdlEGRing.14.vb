@@ -136,8 +136,6 @@ Partial Module mdlEGRing
         ' Both sAppPath and sDBPath end with a backslash, so file names are appended without a
         ' separator.
         sAppPath = System.Windows.Forms.Application.StartupPath & "\"
-        ' System.Environment is written in full because the module field named Environment hides
-        ' it inside this module.
         sDocPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)
         sDBPath = sDocPath & "\EG_RING3\"
         ' The data folder is created on first run so the copies below have a target.
@@ -341,7 +339,7 @@ Partial Module mdlEGRing
         Load_Tekiyou(sInifileName)
 
         'KANKYOU
-        With Environment
+        With mKankyou
             .nchkKAP = GetPrivateProfileInt("KANKYOU", "chkKAP", 0, sInifileName)
             .nchkSType = GetPrivateProfileInt("KANKYOU", "chkSTYPE", 1, sInifileName)
             ' A stored 0 is read as 1, so nchkSType is never 0 after loading.

@@ -561,7 +561,7 @@ Partial Module mdlEGRing
         gr.TranslateTransform(cx, cy, Drawing2D.MatrixOrder.Append)
     End Sub
     Function IsSpecialOption() As Integer
-        With Environment
+        With mKankyou
             ' Both the option switch and the special-order flag must be set.
             If (.nOptionON = 1) And (.fOpt_Tokutyuu <> 0) Then
                 IsSpecialOption = 1

@@ -354,7 +354,7 @@ Partial Module mdlEGRing
                     ' Directly entered stresses are used only when the option is on and this
                     ' opening has nInpStress = 1. In every other case the computed OH_ values are
                     ' shown.
-                    If Environment.nOptionON = 1 Then
+                    If mKankyou.nOptionON = 1 Then
                         If .nInpStress = 1 Then
                             d = .inpMhl
                             e = .inpQhl

@@ -29,7 +29,7 @@ Partial Module mdlEGRing
                 tinH.iLL1 = tinH.iL1
                 ' When nchkPinHari is 0 the pinned end's iLL is stored as 0. In these cases hL on
                 ' that side is 0 either way, so the flag changes only the stored iLL.
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -42,7 +42,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 6
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -54,7 +54,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2 + tinH.iL3 + tinH.iL7
                 tinH.hL2 = tinH.iLL2 / 2
             Case 8
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -67,7 +67,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4 + tinH.iL8
             Case 10
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -80,7 +80,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4
             Case 12
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                     tinH.iLL2 = 0
                 Else
@@ -90,7 +90,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = 0.0
                 tinH.hL2 = 0.0
             Case 13
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -100,7 +100,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 14
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -163,7 +163,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4
             Case 4
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -176,7 +176,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 6
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -188,7 +188,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2 + tinH.iL3 + tinH.iL7
                 tinH.hL2 = tinH.iLL2 / 2
             Case 8
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -201,7 +201,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4 + tinH.iL8
             Case 10
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -214,7 +214,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4
             Case 12
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                     tinH.iLL2 = 0
                 Else
@@ -224,7 +224,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = 0.0
                 tinH.hL2 = 0.0
             Case 13
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -234,7 +234,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 14
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -292,7 +292,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4
             Case 4
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -305,7 +305,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 6
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2
@@ -317,7 +317,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2 + tinH.iL3 + tinH.iL7
                 tinH.hL2 = tinH.iLL2 / 2
             Case 8
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -330,7 +330,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4 + tinH.iL8
             Case 10
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -343,7 +343,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = tinH.iLL1 / 2
                 tinH.hL2 = tinH.iLL2 / 2 + tinH.iL4
             Case 12
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                     tinH.iLL2 = 0
                 Else
@@ -353,7 +353,7 @@ Partial Module mdlEGRing
                 tinH.hL1 = 0.0
                 tinH.hL2 = 0.0
             Case 13
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL1 = 0
                 Else
                     tinH.iLL1 = tinH.iL1
@@ -363,7 +363,7 @@ Partial Module mdlEGRing
                 tinH.hL2 = tinH.iLL2 / 2
             Case 14
                 tinH.iLL1 = tinH.iL1
-                If Environment.nchkPinHari = 0 Then
+                If mKankyou.nchkPinHari = 0 Then
                     tinH.iLL2 = 0
                 Else
                     tinH.iLL2 = tinH.iL2

@@ -409,7 +409,7 @@ Partial Module mdlEGRing
                     ' nKentou_W2 = 1 always takes the middle web for the shear check, and 0 takes
                     ' the web of whichever section fFind chose. Any other value leaves WP3 at its
                     ' initial 0, so dW2 comes out as 0 unless WP1 is lower.
-                    Select Case Environment.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
+                    Select Case mKankyou.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
                         Case 1
                             WP3 = 4 / 3 / System.Math.Sqrt(3.0#) / t_H.iL0 * t_H.h * t_H.tw * U * .dW2_Tairyoku / 100
                         Case 0
@@ -449,7 +449,7 @@ Partial Module mdlEGRing
                     .dW1 = Round_2mm(dW1_Yukakajyuu * dW1_Futanhaba)
 
                     WP1 = 5.333333333333333 / t_H.iL0 ^ 2 * tW1234 * .dW2_Tairyoku / 100 'Kentou_W2 = 0 のとき
-                    Select Case Environment.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
+                    Select Case mKankyou.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
                         Case 1
                             WP3 = 16 / 15 / System.Math.Sqrt(3.0#) / t_H.iL0 * t_H.h * t_H.tw * U * .dW2_Tairyoku / 100
                         Case 0
@@ -488,7 +488,7 @@ Partial Module mdlEGRing
 
                     WP1 = 5.333333333333333 / t_H.iL0 ^ 2 * tW1234 * .dW2_Tairyoku / 100 'Kentou_W2 = 0 のとき
 
-                    Select Case Environment.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
+                    Select Case mKankyou.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
                         Case 1
                             WP3 = 16 / 15 / System.Math.Sqrt(3.0#) / t_H.iL0 * t_H.h * t_H.tw * U * .dW2_Tairyoku / 100
                         Case 0
@@ -545,7 +545,7 @@ Partial Module mdlEGRing
 
                     WP1 = 1.3333333333333333 / t_H.iL0 ^ 2 * tW1234 * .dW2_Tairyoku / 100 'Kentou_W2 = 0 のとき
 
-                    Select Case Environment.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
+                    Select Case mKankyou.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
                         Case 1
                             WP3 = 2 / 3 / System.Math.Sqrt(3.0#) / t_H.iL0 * t_H.h * t_H.tw * U * .dW2_Tairyoku / 100
                         Case 0
@@ -583,7 +583,7 @@ Partial Module mdlEGRing
 
                     WP1 = 1.3333333333333333 / t_H.iL0 ^ 2 * tW1234 * .dW2_Tairyoku / 100 'Kentou_W2 = 0 のとき
 
-                    Select Case Environment.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
+                    Select Case mKankyou.nKentou_W2 'nKentou_W2  =0、①ウェブせん断強さ　②定着部　③定着部ウェブ　④定着部補剛材
                         Case 1
                             WP3 = 2 / 3 / System.Math.Sqrt(3.0#) / t_H.iL0 * t_H.h * t_H.tw * U * .dW2_Tairyoku / 100
                         Case 0

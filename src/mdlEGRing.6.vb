@@ -603,7 +603,7 @@ Partial Module mdlEGRing
 					smark_hantei = "ZE"
 					' With options off, the default strengths are used. With options on, codes 1
 					' to 4 force 325, 355, 385 or 440, and the strength is appended to sDSizeNSF.
-					Select Case Environment.nOptionON
+					Select Case mKankyou.nOptionON
 						Case 0
 							t_R.F_OpE = t_R.F_DefE
 							t_R.F_w = t_R.F_DefE
@@ -630,7 +630,7 @@ Partial Module mdlEGRing
 					End Select
 				Case 1
 					smark_hantei = "ZN"
-					Select Case Environment.nOptionON
+					Select Case mKankyou.nOptionON
 						Case 0
 							t_R.F_OpN = t_R.F_DefN
 							t_R.F_w = t_R.F_DefN
@@ -657,7 +657,7 @@ Partial Module mdlEGRing
 					End Select
 				Case 2
 					smark_hantei = "ZS"
-					Select Case Environment.nOptionON
+					Select Case mKankyou.nOptionON
 						Case 0
 							t_R.F_OpS = t_R.F_DefS
 							t_R.F_w = t_R.F_DefS
@@ -1499,7 +1499,7 @@ Get_Next_Ring:
 		End If
 		
 		'【32】NS部材の最適選定条件の追加
-		If Environment.nchkSType = 1 And t_R.n_SType <> 0 Then
+		If mKankyou.nchkSType = 1 And t_R.n_SType <> 0 Then
 			Select Case t_R.n_SType
 				Case 1
 					sKSINS = "ZS"

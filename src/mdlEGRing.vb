@@ -62,7 +62,7 @@ Partial Module mdlEGRing
     Public outH As typeH
     Public CurrentRing As typeR
     Public mTeki As typeTeki
-    Public Environment As typeKankyou
+    Public mKankyou As typeKankyou
     Public Divisions100() As Double 'R0
     Public Divisions600() As Double
 

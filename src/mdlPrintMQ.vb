@@ -637,7 +637,7 @@ Module mdlPrintMQ
         Select Case tType
             Case 2                '項目　リング情報
                 '----------------------------------
-                If mdlEGRing.Environment.nOptionON = 0 Then
+                If mKankyou.nOptionON = 0 Then
                     tKoumoku_w = tSizeW(17) + tSizeW(18) + tSizeW(19) + tSizeW(20) + tSizeW(21) + tSizeW(22) + tSizeW(23)
                 Else    'Option時は応力欄を追加
                     tKoumoku_w = tSizeW(17) + tSizeW(18) + tSizeW(19) + tSizeW(20) + tSizeW(21) + tSizeW(22) + tSizeW(23) + tSizeW(24)
@@ -690,7 +690,7 @@ Module mdlPrintMQ
                 tStartX = x0 + Pmm(tSizeL(22) + tKoumoku_w / 2) - (size.Width / 2)
                 e.Graphics.DrawString(t_msg, Fnt7, Brushes.Black, tStartX, tGyou_X_Offset7 + tRowPitch)
                 '-----------------------
-                If mdlEGRing.Environment.nOptionON = 0 Then
+                If mKankyou.nOptionON = 0 Then
                     tKoumoku_w = tSizeW(24) + tSizeW(25)
                     t_msg = "総合判定"
                     size = e.Graphics.MeasureString(t_msg, Fnt7, 1000, sf)
@@ -715,7 +715,7 @@ Module mdlPrintMQ
 
                 ' The underline of the caption row stops where the two-row verdict cell
                 ' begins.
-                If mdlEGRing.Environment.nOptionON = 0 Then
+                If mKankyou.nOptionON = 0 Then
                     RM1 = x0 + Pmm(tSizeL(23))
                 Else
                     RM1 = x0 + Pmm(tSizeL(24))
@@ -725,7 +725,7 @@ Module mdlPrintMQ
                 '-----------------------------------縦線
                 LM = y0 + tRowPitch
                 RM = y0 + tRowPitch * 2
-                If mdlEGRing.Environment.nOptionON = 0 Then
+                If mKankyou.nOptionON = 0 Then
                     LM1 = x0 + Pmm(tSizeL(17))
                     e.Graphics.DrawLine(p1, LM1, LM, LM1, RM)
                     LM1 = x0 + Pmm(tSizeL(18))
@@ -1244,7 +1244,7 @@ Module mdlPrintMQ
                                     End If
                                 End If
 
-                                If mdlEGRing.Environment.nOptionON = 0 Then
+                                If mKankyou.nOptionON = 0 Then
                                     tKoumoku_w = tSizeW(24)
                                     ' VB '/' is floating-point division, so 1 / 2 is 0.5. The
                                     ' verdict is left-aligned 0.5 mm inside its column instead
@@ -1264,7 +1264,7 @@ Module mdlPrintMQ
                                 End If
 
                             Else
-                                If mdlEGRing.Environment.nOptionON = 0 Then
+                                If mKankyou.nOptionON = 0 Then
                                     t_msg = .sMuhoZone & .sHantei
                                     ' ',JJ_AL' is appended only when both mTeki display
                                     ' switches are on and the ring's J11_JJ_AL is exactly
@@ -1311,7 +1311,7 @@ Module mdlPrintMQ
                                 End If
                             End If
                         Else
-                            If mdlEGRing.Environment.nOptionON = 0 Then
+                            If mKankyou.nOptionON = 0 Then
                                 t_msg = .sHantei
                                 If mTeki.nchkTugiteAlert = 1 And mTeki.nchkJJ_AL_Disp = 1 And .J11_JJ_AL = "JJ_AL" Then
                                     t_msg += ",JJ_AL"
@@ -1361,7 +1361,7 @@ Module mdlPrintMQ
                 ' The heavy divider at edge 23, or at edge 24 with the option, sets the
                 ' verdict column apart, as in the heading.
                 RM = y0 + tRowPitch * NRing
-                If mdlEGRing.Environment.nOptionON = 0 Then
+                If mKankyou.nOptionON = 0 Then
                     LM1 = x0 + Pmm(tSizeL(17))
                     e.Graphics.DrawLine(p1, LM1, LM, LM1, RM)
                     LM1 = x0 + Pmm(tSizeL(18))

@@ -36,7 +36,7 @@ Module mdl_IO_EGD
         Sub_Tekiyou_Load(sFilename, sFormatVer)
 
         ' The default "TTT" splits into one element (UBound 0). A missing KANKYOU key therefore
-        ' skips the block and leaves Environment unchanged.
+        ' skips the block and leaves mKankyou unchanged.
         R = GetPrivateProfileString("MAIN", "KANKYOU", "TTT", strBuff, strBuff.Capacity, sFilename)
         sBuffer = strBuff.ToString
         sSubDatas = sBuffer.Split("|"c)
@@ -44,7 +44,7 @@ Module mdl_IO_EGD
         ' At least 12 fields are needed, because field 11 is the highest one read. Write_EGD
         ' leaves fields 2-4 and 6-10 empty.
         If UBound(sSubDatas) > 10 Then
-            With Environment
+            With mKankyou
                 .nchkKAP = Val(sSubDatas(0))
                 .nchkSType = Val(sSubDatas(1))
                 ' An empty or missing field reads as 0 through Val and is taken as type 1.
@@ -663,7 +663,7 @@ Module mdl_IO_EGD
             ' globals. Returning 1 here does not undo them.
             If n_Toku > 0 Then
                 '特注リングが含まれている場合
-                With Environment
+                With mKankyou
                     ' Special-order rings load only when nOptionON is 1. Otherwise the function
                     ' returns 1 and the special-order list is left as it was.
                     If .nOptionON <> 1 Then
@@ -957,7 +957,7 @@ Module mdl_IO_EGD
         sw.Write("PROJECT=" & Input.sProject & vbCrLf)
         sw.Write("DATA_DATE=" & frmMain.DateTimePicker1.Text & vbCrLf)
         Sub_Tekiyou_Write(sw)
-        With Environment
+        With mKankyou
             sHeader1 = "KANKYOU="
             ' The field positions must match the reads in Load_EGD: 0, 1, 5 and 11. The empty
             ' fields keep those positions fixed.

@@ -214,7 +214,7 @@ Public Class PrintTests
     <Fact>
     Public Sub ExcelOutWritesTheQuantityTable()
         Dim f As frmMain = Project()
-        mdlEGRing.Environment.nOptionON = 1
+        mKankyou.nOptionON = 1
         Answer(Of dlgAddItems)(Sub(d)
                                    d.chkOpt_Excel.Checked = True
                                    d.OK_Button.PerformClick()
@@ -226,8 +226,8 @@ Public Class PrintTests
         ' Show_ExcelOut shows the status bar's progress bar; once painted, Mono's tool strip host
         ' fails in its finalizer when the test process ends, as the main window is never closed.
         GC.SuppressFinalize(f.ProgressBar1)
-        mdlEGRing.Environment.nOptionON = 0
-        mdlEGRing.Environment.fOpt_Excel = 0
+        mKankyou.nOptionON = 0
+        mKankyou.fOpt_Excel = 0
         f.Set_Btn_Excel()
 
         ' Cells that hold something, named by their column heading.

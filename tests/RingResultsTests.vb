@@ -116,7 +116,7 @@ Public Class RingResultsTests
     <Fact>
     Public Sub StressOverrideChangesTheStressesAndRechecks()
         NewBeam(1.0, 2.0)
-        Environment.nOptionON = 1 : Environment.fOpt_Kobetu = 1
+        mKankyou.nOptionON = 1 : mKankyou.fOpt_Kobetu = 1
         Try
             RingDetail(Sub(f)
                            f.clstRingNo.SelectedIndex = 1
@@ -148,7 +148,7 @@ Public Class RingResultsTests
                        End Sub)
         Finally
             mTeki.nchkMp = 1
-            Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
+            mKankyou.nOptionON = 0 : mKankyou.fOpt_Kobetu = 0
         End Try
     End Sub
 
@@ -263,7 +263,7 @@ Public Class RingResultsTests
         Dim saidai As Short = mTeki.nchkSaidaiMu
         Try
             For Each c In {New Short() {1, 1, 1}, New Short() {0, 1, 0}, New Short() {1, 0, 1}}
-                Environment.nOptionON = c(0) : Environment.fOpt_Kobetu = c(1) : mTeki.nchkSaidaiMu = c(2)
+                mKankyou.nOptionON = c(0) : mKankyou.fOpt_Kobetu = c(1) : mTeki.nchkSaidaiMu = c(2)
                 RingDetail(Sub(f)
                                Assert.Equal(c(0) = 1 And c(1) = 1, f.btnInpStress.Visible)
                                Assert.Equal(c(2) = 1, f.ReadoutMhuLabel.Visible)
@@ -276,7 +276,7 @@ Public Class RingResultsTests
                            Assert.Equal("5,600", f.lblHariLo.Text)
                        End Sub)
         Finally
-            Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0 : mTeki.nchkSaidaiMu = saidai
+            mKankyou.nOptionON = 0 : mKankyou.fOpt_Kobetu = 0 : mTeki.nchkSaidaiMu = saidai
         End Try
     End Sub
 
@@ -312,7 +312,7 @@ Public Class RingResultsTests
     <Fact>
     Public Sub StressOverrideCancelKeepsAndReleaseRestores()
         NewBeam(1.0, 2.0)
-        Environment.nOptionON = 1 : Environment.fOpt_Kobetu = 1
+        mKankyou.nOptionON = 1 : mKankyou.fOpt_Kobetu = 1
         Try
             RingDetail(Sub(f)
                            f.clstRingNo.SelectedIndex = 1
@@ -343,7 +343,7 @@ Public Class RingResultsTests
                            Assert.Equal(Format(CurrentSection.mRing(2).OH_dQhl * 1000, "0.0"), f.lbl_dQhl.Text)
                        End Sub)
         Finally
-            Environment.nOptionON = 0 : Environment.fOpt_Kobetu = 0
+            mKankyou.nOptionON = 0 : mKankyou.fOpt_Kobetu = 0
         End Try
     End Sub
 

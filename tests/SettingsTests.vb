@@ -179,20 +179,20 @@ Public Class SettingsTests
                                       d.OK_Button.PerformClick()
                                   End Sub)
             f.tsmKankyou.PerformClick()
-            Assert.Equal(1, Environment.nchkKAP)
+            Assert.Equal(1, mKankyou.nchkKAP)
             Assert.True(f.tsmKAP.Available)
             Assert.Equal("-", mHari(1).sAllHantei)
             Restart(f)
-            Assert.Equal(1, Environment.nchkKAP)
+            Assert.Equal(1, mKankyou.nchkKAP)
 
             Answer(Of dlgKankyou)(Sub(d)
                                       d.chkKAP.Checked = False
                                       d.Cancel_Button.PerformClick()
                                   End Sub)
             f.tsmKankyou.PerformClick()
-            Assert.Equal(1, Environment.nchkKAP)
+            Assert.Equal(1, mKankyou.nchkKAP)
         Finally
-            Environment.nchkKAP = 0
+            mKankyou.nchkKAP = 0
             f.Set_Btn()
             NoBeams(f)
         End Try
@@ -213,12 +213,12 @@ Public Class SettingsTests
                                       d.Cancel_Button.PerformClick()
                                   End Sub)
             f.tsmKankyou.PerformClick()
-            Assert.Equal(2, Environment.nOptionRingF)
+            Assert.Equal(2, mKankyou.nOptionRingF)
             Assert.Equal("-", mHari(1).sAllHantei)
             Load_Ini()
-            Assert.Equal(2, Environment.nOptionRingF)
+            Assert.Equal(2, mKankyou.nOptionRingF)
         Finally
-            Environment.nOptionRingF = 0
+            mKankyou.nOptionRingF = 0
             WritePrivateProfileString("OPTION", "RINGF", "0", sInifileName)
             NoBeams(f)
         End Try
@@ -377,7 +377,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub AddItemsShowExcelExportAndAreKept()
         Dim f As frmMain = Main()
-        Environment.nOptionON = 1
+        mKankyou.nOptionON = 1
         Try
             f.tsmOption.PerformClick()
             Assert.True(f.tsmAddItems.Available)
@@ -389,10 +389,10 @@ Public Class SettingsTests
             Assert.True(f.tsmExcel.Available)
             Assert.True(f.tsbExcel.Available)
             Restart(f)
-            Assert.Equal(CShort(fOptMode.iON), Environment.fOpt_Excel)
+            Assert.Equal(CShort(fOptMode.iON), mKankyou.fOpt_Excel)
         Finally
-            Environment.nOptionON = 0
-            Environment.fOpt_Excel = 0
+            mKankyou.nOptionON = 0
+            mKankyou.fOpt_Excel = 0
             f.Set_Btn_Excel()
             f.tsmOption.PerformClick()
         End Try
@@ -404,8 +404,8 @@ Public Class SettingsTests
     Public Sub SpecialOrderRingJoinsListAndIsKept()
         Dim f As frmMain = Main()
         Dim saved As typeToku = mDefToku
-        Environment.nOptionON = 1
-        Environment.fOpt_Tokutyuu = -1
+        mKankyou.nOptionON = 1
+        mKankyou.fOpt_Tokutyuu = -1
         Try
             f.tsmOption.PerformClick()
             Assert.True(f.SpecialOrderMenuItem.Available)
@@ -435,8 +435,8 @@ Public Class SettingsTests
         Finally
             mDefToku = saved
             mTokuList.n = 0
-            Environment.nOptionON = 0
-            Environment.fOpt_Tokutyuu = 0
+            mKankyou.nOptionON = 0
+            mKankyou.fOpt_Tokutyuu = 0
             m_Doc.fEdit = False
         End Try
     End Sub
@@ -460,18 +460,18 @@ Public Class SettingsTests
                                     a.OKButton.PerformClick()
                                 End Sub)
             f.tsmAbout.PerformClick()
-            Assert.Equal(1, Environment.nKentou_W2)
+            Assert.Equal(1, mKankyou.nKentou_W2)
             Assert.Equal("-", mHari(1).sAllHantei)
             Assert.Equal("裏オプションON", f.tslUraOption.Text)
             Load_Ini()
-            Assert.Equal(1, Environment.nOptionON)
-            Assert.Equal(1, Environment.nKentou_W2)
+            Assert.Equal(1, mKankyou.nOptionON)
+            Assert.Equal(1, mKankyou.nKentou_W2)
 
             WritePrivateProfileString("OPTION", "fCONF", "0", sInifileName)
             Load_Ini()
-            Assert.Equal(0, Environment.nOptionON)
+            Assert.Equal(0, mKankyou.nOptionON)
         Finally
-            Environment.nOptionON = 0 : Environment.fOptionCON = 0 : Environment.nKentou_W2 = 0
+            mKankyou.nOptionON = 0 : mKankyou.fOptionCON = 0 : mKankyou.nKentou_W2 = 0
             For Each k As String In {"nON", "fCONF", "nKentou_W2"}
                 WritePrivateProfileString("OPTION", k, "0", sInifileName)
             Next
