@@ -13,8 +13,8 @@ Module ReinforcementAssigner
                 nSKbn = .indexSyubetu
                 Dim nTgt As Short = 0
 
-                For t2 = 1 To DepthIndex.nMu
-                    With DepthIndex.mMuList(t2)
+                For t2 = 1 To mMuhokyou.nMu
+                    With mMuhokyou.mMuList(t2)
                         ' Sign and floor are compared as one joined string, and the first
                         ' table entry that matches wins.
                         If ss & sfl = .sMuSign & .sMuFL Then
@@ -29,15 +29,15 @@ Module ReinforcementAssigner
                 If nTgt > 0 Then
                     ' Stores the 1-based index of the matching table entry.
                     .nHokyouType = nTgt
-                    .sHokyouType_AK = DepthIndex.mMuList(nTgt).sMuHokyouType_AK
-                    .nR1 = DepthIndex.mMuList(nTgt).nR1
-                    .nR2 = DepthIndex.mMuList(nTgt).nR2
-                    .nR3 = DepthIndex.mMuList(nTgt).nR3
-                    .fHanch = DepthIndex.mMuList(nTgt).fHanch
+                    .sHokyouType_AK = mMuhokyou.mMuList(nTgt).sMuHokyouType_AK
+                    .nR1 = mMuhokyou.mMuList(nTgt).nR1
+                    .nR2 = mMuhokyou.mMuList(nTgt).nR2
+                    .nR3 = mMuhokyou.mMuList(nTgt).nR3
+                    .fHanch = mMuhokyou.mMuList(nTgt).fHanch
 
                     ' A full-width dash type gets code -1 instead of a derived connection
                     ' code.
-                    If DepthIndex.mMuList(nTgt).sMuHokyouType_AK = "－" Then
+                    If mMuhokyou.mMuList(nTgt).sMuHokyouType_AK = "－" Then
                         .nSetugou_6 = -1
                     Else
                         nHosetugou_6 = fn_nMuSetugou_6(nSKbn, nS)

@@ -21,7 +21,7 @@ Public Class dlgKankyou
         End With
 
         ' A set fSetMuhokyou counts as a change even when no box was toggled.
-        If DepthIndex.fSetMuhokyou = True Then bChange = True
+        If mMuhokyou.fSetMuhokyou = True Then bChange = True
 
         ' OK is returned only when something changed. Pressing OK with nothing changed still gives
         ' the caller Cancel, the same result as a real cancel.
@@ -45,7 +45,7 @@ Public Class dlgKankyou
         Else
             Me.btnLogin.Enabled = True
         End If
-        If DepthIndex.fLogin = -1 Then
+        If mMuhokyou.fLogin = -1 Then
             Me.btnLogin.Enabled = False
         Else
             Me.btnLogin.Enabled = True
@@ -120,7 +120,7 @@ Public Class dlgKankyou
         Dim dlg As New dlgLogin
 
         ' When fLogin is -1 the click does nothing.
-        If DepthIndex.fLogin = -1 Then
+        If mMuhokyou.fLogin = -1 Then
         Else
             Dim res As DialogResult = dlg.ShowDialog(Me)
             Select Case res

@@ -1,12 +1,12 @@
 ''' <summary>
 ''' Login for the additional features: the licence check takes the serial number and the release
-''' key. Only a check that answers -1 (logged in, as Check_Login reads it) sets DepthIndex.fLogin;
+''' key. Only a check that answers -1 (logged in, as Check_Login reads it) sets mMuhokyou.fLogin;
 ''' any other answer shows a message and leaves the login state as it was.
 ''' </summary>
 Public Class dlgLogin
 
     Private Sub dlgLogin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtSerial.Text = DepthIndex.sSerialNumber
+        txtSerial.Text = mMuhokyou.sSerialNumber
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -23,7 +23,7 @@ Public Class dlgLogin
             Exit Sub
         End If
 
-        DepthIndex.fLogin = -1
+        mMuhokyou.fLogin = -1
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

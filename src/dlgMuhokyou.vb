@@ -33,7 +33,7 @@ Public Class dlgMuhokyou
         Dim i As Integer
 
 
-        With DepthIndex
+        With mMuhokyou
             For i = 0 To 11
 
                 If .mHokyouType(i).fOnOff = 1 And str = .mHokyouType(i).sSign Then
@@ -65,7 +65,7 @@ Public Class dlgMuhokyou
         For i = 1 To 11
 
 
-            With DepthIndex
+            With mMuhokyou
                 .mHokyouType(i).sHoSetugou_6 = dgvHokyouType.Rows(i).Cells(1).Value
                 .mHokyouType(i).nHoSetugou_6 = fn_nHoSetugou_6(.mHokyouType(i).sHoSetugou_6)
                 .mHokyouType(i).sHoType_1 = dgvHokyouType.Rows(i).Cells(2).Value
@@ -77,7 +77,7 @@ Public Class dlgMuhokyou
 
             ' Ids 2, 5 and 6 grey the zone III cell of the type row. These are the same ids for
             ' which Calc_R1 leaves R3 out.
-            Select Case DepthIndex.mHokyouType(i).nHoSetugou_6
+            Select Case mMuhokyou.mHokyouType(i).nHoSetugou_6
                 Case 2, 5, 6
 
                     With dgvHokyouType.Rows(i).Cells(4)
@@ -100,7 +100,7 @@ Public Class dlgMuhokyou
     End Sub
 
     ''' <summary>
-    ''' Check_Setugou runs first. A mismatch keeps the dialog open and leaves DepthIndex and the INI
+    ''' Check_Setugou runs first. A mismatch keeps the dialog open and leaves mMuhokyou and the INI
     ''' file untouched.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -123,9 +123,9 @@ Public Class dlgMuhokyou
 
             Dim i As Integer
 
-            ' Everything Save_Muhokyou_Ini writes comes from DepthIndex, so the combo indices,
+            ' Everything Save_Muhokyou_Ini writes comes from mMuhokyou, so the combo indices,
             ' pitch factors and type rows must be copied in before the save.
-            With DepthIndex
+            With mMuhokyou
                 .nIndex_D1 = cmbMinD1.SelectedIndex
                 .nIndex_D2 = cmbMinD2.SelectedIndex
                 .nIndex_D3 = cmbMinD3.SelectedIndex
@@ -162,8 +162,8 @@ Public Class dlgMuhokyou
         DialogResult = Windows.Forms.DialogResult.Cancel
         ' If the settings were never applied, clearing this flag makes the next Load read the INI
         ' file again instead of reusing the in-memory list.
-        If DepthIndex.fSetMuhokyou = False Then
-            DepthIndex.fSetFirstMuList = False
+        If mMuhokyou.fSetMuhokyou = False Then
+            mMuhokyou.fSetFirstMuList = False
         End If
 
 
@@ -221,14 +221,14 @@ Public Class dlgMuhokyou
 
 
         ' The INI file is read only until the beam grid has been shown once. Show_dgv_Muhokyou
-        ' sets fSetFirstMuList, and later openings reuse DepthIndex as left by the previous
+        ' sets fSetFirstMuList, and later openings reuse mMuhokyou as left by the previous
         ' session.
-        If DepthIndex.fSetFirstMuList = False Then
+        If mMuhokyou.fSetFirstMuList = False Then
             Load_Muhokyou_Ini()
         End If
 
 
-        With DepthIndex
+        With mMuhokyou
             ' Each combo holds 13 items, indices 0–12. An index outside -1..12 from the INI file
             ' throws ArgumentOutOfRangeException.
             cmbMinD1.SelectedIndex = .nIndex_D1
@@ -256,7 +256,7 @@ Public Class dlgMuhokyou
     End Sub
 
     ''' <summary>
-    ''' Copies the beam grid back into DepthIndex.mMuList. The list is 1-based and the grid rows are
+    ''' Copies the beam grid back into mMuhokyou.mMuList. The list is 1-based and the grid rows are
     ''' 0-based. Columns are 0 sign, 1 floor, 2 joint text, 3 hidden joint id, 4 type, 5–7 zones
     ''' I–III, and 8 haunch.
     ''' </summary>
@@ -266,22 +266,22 @@ Public Class dlgMuhokyou
         Dim nID As Short
 
         With dgvMuhokyou
-            For iRow = 1 To DepthIndex.nMu
+            For iRow = 1 To mMuhokyou.nMu
 
                 With .Rows(iRow - 1)
-                    DepthIndex.mMuList(iRow).sMuSign = .Cells(0).Value
-                    DepthIndex.mMuList(iRow).sMuFL = .Cells(1).Value
-                    DepthIndex.mMuList(iRow).sMuSetugou_19 = .Cells(2).Value
-                    DepthIndex.mMuList(iRow).ret_Setugou_6 = .Cells(3).Value
-                    DepthIndex.mMuList(iRow).sMuHokyouType_AK = .Cells(4).Value
-                    DepthIndex.mMuList(iRow).nR2 = Val(.Cells(6).Value)
-                    DepthIndex.mMuList(iRow).nR3 = Val(.Cells(7).Value)
-                    DepthIndex.mMuList(iRow).fHanch = .Cells(8).Value
+                    mMuhokyou.mMuList(iRow).sMuSign = .Cells(0).Value
+                    mMuhokyou.mMuList(iRow).sMuFL = .Cells(1).Value
+                    mMuhokyou.mMuList(iRow).sMuSetugou_19 = .Cells(2).Value
+                    mMuhokyou.mMuList(iRow).ret_Setugou_6 = .Cells(3).Value
+                    mMuhokyou.mMuList(iRow).sMuHokyouType_AK = .Cells(4).Value
+                    mMuhokyou.mMuList(iRow).nR2 = Val(.Cells(6).Value)
+                    mMuhokyou.mMuList(iRow).nR3 = Val(.Cells(7).Value)
+                    mMuhokyou.mMuList(iRow).fHanch = .Cells(8).Value
 
                 End With
 
-                nID = DepthIndex.mMuList(iRow).ret_Setugou_6
-                DepthIndex.mMuList(iRow).nR1 = Calc_R1(nID, iRow)
+                nID = mMuhokyou.mMuList(iRow).ret_Setugou_6
+                mMuhokyou.mMuList(iRow).nR1 = Calc_R1(nID, iRow)
 
             Next
 
@@ -334,36 +334,36 @@ Public Class dlgMuhokyou
         ' re-enter dgvRefresh.
         fLoad = 0
         With dgvMuhokyou
-            .RowCount = DepthIndex.nMu
+            .RowCount = mMuhokyou.nMu
 
-            For iRow = 1 To DepthIndex.nMu
+            For iRow = 1 To mMuhokyou.nMu
 
-                With DepthIndex
+                With mMuhokyou
                     nID = .mHokyouType(.mMuList(iRow).nMuHokyouType).nID_nSign
 
                 End With
 
                 With .Rows(iRow - 1)
 
-                    .Cells(0).Value = DepthIndex.mMuList(iRow).sMuSign
-                    .Cells(1).Value = DepthIndex.mMuList(iRow).sMuFL
-                    .Cells(2).Value = DepthIndex.mMuList(iRow).sMuSetugou_19
-                    .Cells(3).Value = DepthIndex.mMuList(iRow).ret_Setugou_6
+                    .Cells(0).Value = mMuhokyou.mMuList(iRow).sMuSign
+                    .Cells(1).Value = mMuhokyou.mMuList(iRow).sMuFL
+                    .Cells(2).Value = mMuhokyou.mMuList(iRow).sMuSetugou_19
+                    .Cells(3).Value = mMuhokyou.mMuList(iRow).ret_Setugou_6
 
-                    If DepthIndex.fSetFirstMuList = False Then
-                        .Cells(4).Value = DepthIndex.mMuList(iRow).sMuHokyouType_AK
-                        .Cells(5).Value = DepthIndex.mMuList(iRow).nR1
-                        .Cells(6).Value = DepthIndex.mMuList(iRow).nR2
-                        .Cells(7).Value = DepthIndex.mMuList(iRow).nR3
-                        .Cells(8).Value = DepthIndex.mMuList(iRow).fHanch
+                    If mMuhokyou.fSetFirstMuList = False Then
+                        .Cells(4).Value = mMuhokyou.mMuList(iRow).sMuHokyouType_AK
+                        .Cells(5).Value = mMuhokyou.mMuList(iRow).nR1
+                        .Cells(6).Value = mMuhokyou.mMuList(iRow).nR2
+                        .Cells(7).Value = mMuhokyou.mMuList(iRow).nR3
+                        .Cells(8).Value = mMuhokyou.mMuList(iRow).fHanch
 
                     Else
 
-                        .Cells(4).Value = DepthIndex.mMuList(iRow).sMuHokyouType_AK
-                        .Cells(5).Value = DepthIndex.mMuList(iRow).nR1
-                        .Cells(6).Value = DepthIndex.mMuList(iRow).nR2
-                        .Cells(7).Value = DepthIndex.mMuList(iRow).nR3
-                        .Cells(8).Value = DepthIndex.mMuList(iRow).fHanch
+                        .Cells(4).Value = mMuhokyou.mMuList(iRow).sMuHokyouType_AK
+                        .Cells(5).Value = mMuhokyou.mMuList(iRow).nR1
+                        .Cells(6).Value = mMuhokyou.mMuList(iRow).nR2
+                        .Cells(7).Value = mMuhokyou.mMuList(iRow).nR3
+                        .Cells(8).Value = mMuhokyou.mMuList(iRow).fHanch
                     End If
 
 
@@ -375,7 +375,7 @@ Public Class dlgMuhokyou
         fLoad = 1
         ' Marks the list as shown. This both stops later INI reloads and is the flag that Cancel
         ' may clear again.
-        DepthIndex.fSetFirstMuList = True
+        mMuhokyou.fSetFirstMuList = True
 
     End Sub
 
@@ -390,19 +390,19 @@ Public Class dlgMuhokyou
 
         fLoad = 0
         With dgvMuhokyou
-            .RowCount = DepthIndex.nMu
+            .RowCount = mMuhokyou.nMu
 
-            For iRow = 1 To DepthIndex.nMu
+            For iRow = 1 To mMuhokyou.nMu
 
                 With .Rows(iRow - 1)
 
-                    .Cells(0).Value = DepthIndex.mMuList(iRow).sMuSign
-                    .Cells(1).Value = DepthIndex.mMuList(iRow).sMuFL
-                    .Cells(2).Value = DepthIndex.mMuList(iRow).sMuSetugou_19
-                    .Cells(3).Value = DepthIndex.mMuList(iRow).ret_Setugou_6
+                    .Cells(0).Value = mMuhokyou.mMuList(iRow).sMuSign
+                    .Cells(1).Value = mMuhokyou.mMuList(iRow).sMuFL
+                    .Cells(2).Value = mMuhokyou.mMuList(iRow).sMuSetugou_19
+                    .Cells(3).Value = mMuhokyou.mMuList(iRow).ret_Setugou_6
 
-                    If DepthIndex.fSetFirstMuList = False Then
-                        nID = DepthIndex.mMuList(iRow).ret_Setugou_6
+                    If mMuhokyou.fSetFirstMuList = False Then
+                        nID = mMuhokyou.mMuList(iRow).ret_Setugou_6
 
                         Select Case nID
                             Case 0, 3
@@ -484,11 +484,11 @@ Public Class dlgMuhokyou
 
                     Else
 
-                        .Cells(4).Value = DepthIndex.mMuList(iRow).sMuHokyouType_AK
-                        .Cells(5).Value = DepthIndex.mMuList(iRow).nR1
-                        .Cells(6).Value = DepthIndex.mMuList(iRow).nR2
-                        .Cells(7).Value = DepthIndex.mMuList(iRow).nR3
-                        .Cells(8).Value = DepthIndex.mMuList(iRow).fHanch
+                        .Cells(4).Value = mMuhokyou.mMuList(iRow).sMuHokyouType_AK
+                        .Cells(5).Value = mMuhokyou.mMuList(iRow).nR1
+                        .Cells(6).Value = mMuhokyou.mMuList(iRow).nR2
+                        .Cells(7).Value = mMuhokyou.mMuList(iRow).nR3
+                        .Cells(8).Value = mMuhokyou.mMuList(iRow).fHanch
                     End If
 
 
@@ -498,7 +498,7 @@ Public Class dlgMuhokyou
 
         End With
         fLoad = 1
-        DepthIndex.fSetFirstMuList = True
+        mMuhokyou.fSetFirstMuList = True
 
     End Sub
 
@@ -514,7 +514,7 @@ Public Class dlgMuhokyou
 
             For i = 1 To 11
 
-                If DepthIndex.mHokyouType(i).fOnOff = 1 Then
+                If mMuhokyou.mHokyouType(i).fOnOff = 1 Then
                     .Rows(i).Visible = True
                 Else
                     .Rows(i).Visible = False
@@ -523,10 +523,10 @@ Public Class dlgMuhokyou
 
                 With .Rows(i)
 
-                    .Cells(1).Value = DepthIndex.mHokyouType(i).sHoSetugou_6
-                    .Cells(2).Value = DepthIndex.mHokyouType(i).sHoType_1
-                    .Cells(3).Value = DepthIndex.mHokyouType(i).sHoType_2
-                    .Cells(4).Value = DepthIndex.mHokyouType(i).sHoType_3
+                    .Cells(1).Value = mMuhokyou.mHokyouType(i).sHoSetugou_6
+                    .Cells(2).Value = mMuhokyou.mHokyouType(i).sHoType_1
+                    .Cells(3).Value = mMuhokyou.mHokyouType(i).sHoType_2
+                    .Cells(4).Value = mMuhokyou.mHokyouType(i).sHoType_3
                 End With
 
             Next
@@ -544,7 +544,7 @@ Public Class dlgMuhokyou
         Dim cut As String
         Dim sSigns() As String
 
-        With DepthIndex
+        With mMuhokyou
 
             ' Each value is "sign|id|joint text|joint id|zone I|zone II|zone III|on-off" followed
             ' by empty fields. Only fields 0–7 are used. A stored value with fewer than 8 fields
@@ -746,7 +746,7 @@ Public Class dlgMuhokyou
         Dim sKey As String
         Dim sValue As String
 
-        With DepthIndex
+        With mMuhokyou
             With .mHokyouType(0)
 
                 sKey = "TYPE_-"
@@ -960,11 +960,11 @@ Public Class dlgMuhokyou
 
         fNotMatch = 0
 
-        With DepthIndex
+        With mMuhokyou
 
 
             For j = 1 To .nMu
-                With DepthIndex.mMuList(j)
+                With mMuhokyou.mMuList(j)
                     Select Case .sMuHokyouType_AK
 
                         ' "－" means no type is assigned, which is never a mismatch.
@@ -1009,7 +1009,7 @@ Public Class dlgMuhokyou
 
         retID = -1
 
-        With DepthIndex
+        With mMuhokyou
             For i = 1 To 11
 
                 With .mHokyouType(i)
@@ -1065,7 +1065,7 @@ Public Class dlgMuhokyou
         Dim fFind As Integer
 
 
-        With DepthIndex
+        With mMuhokyou
             For nType = 1 To 11
                 fFind = 0
                 With .mHokyouType(nType)
@@ -1173,7 +1173,7 @@ Public Class dlgMuhokyou
         Dim i As Integer
         Dim s As Integer
 
-        With DepthIndex
+        With mMuhokyou
 
             For i = 1 To 11
                 If .mHokyouType(i).fOnOff = 0 Then
@@ -1209,7 +1209,7 @@ Public Class dlgMuhokyou
 
         s = ""
 
-        With DepthIndex
+        With mMuhokyou
 
             For i = 11 To 2 Step -1
                 If .mHokyouType(i).fOnOff = 1 Then

@@ -118,9 +118,9 @@ Public Class dlgPrintList
             chkPageNo.CheckState = .n_chkPageNo
             chkVersion.CheckState = .n_chkVersion
         End With
-        ' 区分設定基準 is only selectable when DepthIndex.fSetMuhokyou is set, but its stored value is
+        ' 区分設定基準 is only selectable when mMuhokyou.fSetMuhokyou is set, but its stored value is
         ' loaded either way.
-        If DepthIndex.fSetMuhokyou Then
+        If mMuhokyou.fSetMuhokyou Then
             chkPKubun.Enabled = True
         Else
             chkPKubun.Enabled = False

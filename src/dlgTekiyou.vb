@@ -379,7 +379,7 @@ Public Class dlgTekiyou
             AddHandler tCtl.KeyPress, AddressOf Ctl_KeyPress
         Next
         '   ログインボタンのテキスト
-        If DepthIndex.fLogin = True Then
+        If mMuhokyou.fLogin = True Then
             btnLogin.Text = "ログアウト"
             lblLogin.Visible = False
             pnlLogin.Visible = True
@@ -997,7 +997,7 @@ Public Class dlgTekiyou
 
     Private Sub btnLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLogin.Click
 
-        If DepthIndex.fLogin = True Then
+        If mMuhokyou.fLogin = True Then
             'すでにあるときはログアウト
             Call Log_Out()
         Else
@@ -1038,11 +1038,11 @@ Public Class dlgTekiyou
     End Sub
 
     ''' <summary>
-    ''' Success is read from DepthIndex.fLogin after dlgLogin closes, not from its DialogResult.
+    ''' Success is read from mMuhokyou.fLogin after dlgLogin closes, not from its DialogResult.
     ''' </summary>
     Private Sub Log_In()
         Dim dlg As dlgLogin
-        With DepthIndex
+        With mMuhokyou
 
             If .fLogin <> True Then
                 dlg = New dlgLogin

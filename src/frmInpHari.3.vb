@@ -692,7 +692,7 @@ Partial Public Class frmInpHari
         'dgvR更新
         For iRows = 1 To CurrentSection.nRing
             With CurrentSection.mRing(iRows)
-                If DepthIndex.fSetMuhokyou And .fFusaiyou = True Then
+                If mMuhokyou.fSetMuhokyou And .fFusaiyou = True Then
                     sRing = CStr(FN_d_Φ(.d))
                 Else
                     ' For a String, = Nothing is also true for "", so both show 適用外.

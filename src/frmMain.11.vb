@@ -1155,7 +1155,7 @@ Partial Public Class frmMain
                     dLCL = dLCL + .pLh
 
                     'R:リング番号+直径の寸法表示
-                    If DepthIndex.fSetMuhokyou And .fFusaiyou Then
+                    If mMuhokyou.fSetMuhokyou And .fFusaiyou Then
                         strL = CType(FN_d_Φ(.d), String)
                         strL = "No." & .sRingNo & " " & strL
 
@@ -1234,7 +1234,7 @@ Partial Public Class frmMain
 
                     ' This label must be built exactly as in the first ring loop. Otherwise the
                     ' rotated text will not fit the box sized from the first string.
-                    If DepthIndex.fSetMuhokyou And .fFusaiyou Then
+                    If mMuhokyou.fSetMuhokyou And .fFusaiyou Then
                         strL = CType(FN_d_Φ(.d), String)
                         strL = "No." & .sRingNo & " " & strL
                     Else
@@ -1264,7 +1264,7 @@ Partial Public Class frmMain
             e.Graphics.ResetTransform()
 
             '***** 領域の作図
-            If DepthIndex.fSetMuhokyou And .inH.nSetugou_6 >= 0 Or (nKentouType <> -1) Then
+            If mMuhokyou.fSetMuhokyou And .inH.nSetugou_6 >= 0 Or (nKentouType <> -1) Then
 
                 ' VB And binds tighter than Or, so this block runs when both fSetMuhokyou and
                 ' nSetugou_6 >= 0 hold, or whenever nKentouType is not -1. Both operands of And

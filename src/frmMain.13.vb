@@ -777,7 +777,7 @@ Partial Public Class frmMain
                         ' -------------------------------------------
                         ' *** 文字印刷部 ***
                         ' -------------------------------------------
-                        If DepthIndex.fSetMuhokyou = True And .fFusaiyou = True Then
+                        If mMuhokyou.fSetMuhokyou = True And .fFusaiyou = True Then
 
                             ' --　リングNo
                             strPrintData = .sRingNo
@@ -960,7 +960,7 @@ Partial Public Class frmMain
                             Draw_String(g, font6, Brushes.Black, stringX, stringY6, strPrintData, 5)
 
                             ' --　型式
-                            If DepthIndex.fSetMuhokyou = True And .fFusaiyou = True Then
+                            If mMuhokyou.fSetMuhokyou = True And .fFusaiyou = True Then
                                 strPrintData = CStr(FN_d_Φ(.d))
                             Else
                                 ' In Visual Basic, comparing a String with Nothing treats Nothing
@@ -1574,7 +1574,7 @@ Partial Public Class frmMain
                         '              応力・無補強・総合
                         '----------------------------------
 
-                        If DepthIndex.fSetMuhokyou = True Then
+                        If mMuhokyou.fSetMuhokyou = True Then
 
                             ' --- 無補強ができる
                             If .fFusaiyou = True Then

@@ -410,7 +410,7 @@ Partial Public Class frmMain
         dgvHRing.Rows.Clear() : dgvZone.Rows.Clear()
         CurrentSection.nRing = 0
 
-        With DepthIndex
+        With mMuhokyou
             .fSetMuhokyou = False
             .fSetFirstMuList = False
         End With
@@ -502,7 +502,7 @@ Partial Public Class frmMain
     ''' KAP, and at least one beam exists.
     ''' </summary>
     Private Sub dgvHari_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgvHari.MouseDown
-        If DepthIndex.fSetMuhokyou Then
+        If mMuhokyou.fSetMuhokyou Then
             Exit Sub
         End If
         Select Case KapSettings.fLoadKAP
@@ -533,7 +533,7 @@ Partial Public Class frmMain
 
         Set_Move()
 
-        Select Case DepthIndex.fSetMuhokyou
+        Select Case mMuhokyou.fSetMuhokyou
             ' Both values are listed, so the list is redrawn whatever the flag holds.
             Case False, True
                 Show_Hari(True)
@@ -744,7 +744,7 @@ Partial Public Class frmMain
     Private Sub tsbMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim i As Integer, j As Integer, tSign As String, tFL As String, tSetugou As String, tSyubetu As Short, fSet As Integer, nSetugou As Short
-        DepthIndex.nMu = 0
+        mMuhokyou.nMu = 0
         For i = 1 To nHari
             With mHari(i).inH
                 tSign = Get_Sign(.sSign)
@@ -754,7 +754,7 @@ Partial Public Class frmMain
                 tSyubetu = .indexSyubetu
             End With
             fSet = 0
-            With DepthIndex
+            With mMuhokyou
                 For j = 1 To .nMu
                     With .mMuList(j)
                         If .sMuSign & .sMuFL = tSign & tFL Then
@@ -802,7 +802,7 @@ Partial Public Class frmMain
     Private Sub tsmMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassificationMenuItem.Click
 
         Dim Muokdlg As Boolean
-        With DepthIndex
+        With mMuhokyou
             If .fLogin <> -1 Then
                 Dim f As New dlgLogin
                 Dim ret As Windows.Forms.DialogResult
@@ -828,13 +828,13 @@ Partial Public Class frmMain
             Dim f As New dlgMuhokyou
             Dim ret As System.Windows.Forms.DialogResult
 
-            With DepthIndex
+            With mMuhokyou
                 ' Once a list exists it is merged with the current beams, so classes the user
                 ' already set are not reset to the defaults.
                 If .fSetFirstMuList Then
                     Make_MuListComp()
                 Else
-                    Make_FirstMuList(DepthIndex)
+                    Make_FirstMuList(mMuhokyou)
                 End If
                 ret = f.ShowDialog(Me)
                 Select Case ret
@@ -956,14 +956,14 @@ Partial Public Class frmMain
         Dim nomTmp As typeMU
         Dim tmpFlg() As Integer
 
-        With DepthIndex
+        With mMuhokyou
             ' The old list is copied aside first, because Make_FirstMuList overwrites
-            ' DepthIndex.mMuList.
+            ' mMuhokyou.mMuList.
             nomTmp.nMu = .nMu : ReDim nomTmp.mMuList(.nMu)
 
             For i = 1 To .nMu : nomTmp.mMuList(i) = .mMuList(i) : Next
 
-            Make_FirstMuList(DepthIndex)
+            Make_FirstMuList(mMuhokyou)
 
             ReDim tmpFlg(.nMu)
 
@@ -977,7 +977,7 @@ Partial Public Class frmMain
                     ' sMuFL included.
                     For j = 1 To .nMu
                         If strSign = .mMuList(j).sMuSign Then
-                            DepthIndex.mMuList(i) = .mMuList(j)
+                            mMuhokyou.mMuList(i) = .mMuList(j)
                             tmpFlg(i) = 1
 
                             fSet = 1 : Exit For
@@ -1002,7 +1002,7 @@ Partial Public Class frmMain
         strQ = strQ & vbCr & "よろしいですか？"
 
         ret = vb.MsgBox(strQ, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "区分設定解除")
-        With DepthIndex
+        With mMuhokyou
             If ret <> MsgBoxResult.Yes Then Exit Sub
             .fSetFirstMuList = False
             .fSetMuhokyou = False

@@ -26,7 +26,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Set_Menu_Muhokyou()
-        With DepthIndex
+        With mMuhokyou
             ' Once the classification is set, the menu offers a change and the reset item appears.
             If .fSetMuhokyou = True Then
                 ClassificationMenuItem.Text = "区分設定変更(&C)"
@@ -62,7 +62,7 @@ Partial Public Class frmMain
             oSubKey = oKey.CreateSubKey("Software\" + sLoginSection)
             ' Logout is recorded by storing an empty ReleaseKey.
             oSubKey.SetValue("ReleaseKey", strDateTime)
-            DepthIndex.fLogin = 0
+            mMuhokyou.fLogin = 0
             oSubKey.Close()
             oKey.Close()
         End If

@@ -21,7 +21,7 @@ Partial Public Class frmMain
         Divisions600 = New Double() {750, 700, 650, 600, 550, 500, 450, 400, 350, 300, 275, 250, 225, 200, 175, 150, 125, 100}
 
         'サイズが決まっていないので初期化
-        With DepthIndex
+        With mMuhokyou
             ' The array gets 12 entries, indexes 0 to 11.
             ReDim .mHokyouType(0 To 11)
         End With

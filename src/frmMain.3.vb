@@ -155,8 +155,8 @@ Partial Public Class frmMain
         End With
 
         '無孔ブロック
-        With mdlEGRing.DepthIndex
-            ' The block flag from DepthIndex has its own section, MUHOKYOU, apart from the TOKU
+        With mMuhokyou
+            ' The block flag from mMuhokyou has its own section, MUHOKYOU, apart from the TOKU
             ' defaults.
             rtn = WritePrivateProfileString("MUHOKYOU", "SETMUHOKYOU", CStr(.fSetMuhokyou), sInifileName)
         End With

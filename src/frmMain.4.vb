@@ -389,7 +389,7 @@ Partial Public Class frmMain
                 .Cells(7).Value = CStr(mHari(LrowH).Long_w)
                 ' Columns 8 to 12 are filled only when fSetMuhokyou is set. Otherwise they keep
                 ' whatever they held before.
-                If DepthIndex.fSetMuhokyou = True Then
+                If mMuhokyou.fSetMuhokyou = True Then
                     .Cells(8).Value = mHari(LrowH).inH.sHokyouType_AK
                     .Cells(9).Value = mHari(LrowH).inH.nR1
                     .Cells(10).Value = mHari(LrowH).inH.nR2
@@ -454,7 +454,7 @@ Partial Public Class frmMain
                     With mHari(n).mRing(LrowR)
                         ' Rings marked fFusaiyou under the fSetMuhokyou setting show the FN_d_Φ
                         ' value of d instead of sDSizeNSF.
-                        If DepthIndex.fSetMuhokyou = True And .fFusaiyou = True Then
+                        If mMuhokyou.fSetMuhokyou = True And .fFusaiyou = True Then
                             sHanteiA = CStr(FN_d_Φ(.d))
                         Else
                             ' For a String, "= Nothing" is also true for "", so an empty size

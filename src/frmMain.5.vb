@@ -42,7 +42,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Cursor.Current = Cursors.WaitCursor
             '-------------------------
-            With DepthIndex
+            With mMuhokyou
                 .fSetMuhokyou = False
                 .fSetFirstMuList = False
             End With
@@ -83,7 +83,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Cursor.Current = Cursors.WaitCursor
             '初期化
-            With DepthIndex
+            With mMuhokyou
                 .fSetMuhokyou = False
                 .fSetFirstMuList = False
             End With
@@ -120,7 +120,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Cursor.Current = Cursors.WaitCursor
             '初期化
-            With DepthIndex
+            With mMuhokyou
                 .fSetMuhokyou = False
                 .fSetFirstMuList = False
             End With
@@ -161,7 +161,7 @@ Partial Public Class frmMain
             Cursor.Current = Cursors.WaitCursor
 
             '初期化
-            With DepthIndex
+            With mMuhokyou
                 .fSetMuhokyou = False
                 .fSetFirstMuList = False
             End With
@@ -198,7 +198,7 @@ Partial Public Class frmMain
             Cursor.Current = Cursors.WaitCursor
 
             '初期化
-            With DepthIndex
+            With mMuhokyou
                 .fSetMuhokyou = False
                 .fSetFirstMuList = False
             End With

@@ -23,7 +23,7 @@ Partial Public Class frmMain
                 Case 1
                     ' The classification section exists only when fSetMuhokyou is set; otherwise
                     ' it is skipped straight to the quantity section.
-                    If DepthIndex.fSetMuhokyou Then GoTo PRT_KUBUN
+                    If mMuhokyou.fSetMuhokyou Then GoTo PRT_KUBUN
                     GoTo PRT_SUURYOU
                 Case 2
                     GoTo PRT_SUURYOU
@@ -62,7 +62,7 @@ PRT_HOUSIN:
                 Exit Function
             End If
 PRT_KUBUN:
-            If DepthIndex.fSetMuhokyou Then
+            If mMuhokyou.fSetMuhokyou Then
                 If .n_chkKubun = 1 Then
                     Get_PrintDocType = 2
                     mPrin.NowNo = 1
@@ -436,7 +436,7 @@ PRT_NONE:
                 End If
 
                 ' Whole-building vertical seismic intensity is shown only when fLogin is -1.
-                If .nchkEntyokuHari = 1 And DepthIndex.fLogin = -1 Then
+                If .nchkEntyokuHari = 1 And mMuhokyou.fLogin = -1 Then
                     sText = "・建物全体で鉛直震度を考慮する"
                     e.Graphics.DrawString(sText, ft75, Brushes.Black, colItiX, sp)
                     sText = ": 鉛直震度 = " & Format(.dEntyokuHariG, "0.0") & "G"

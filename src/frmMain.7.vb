@@ -172,7 +172,7 @@ Partial Public Class frmMain
         X = OrgX + Pmm(12 + 28 + 20 + 20) + Pmm(20) / 2 - fp.Width / 2
         e.Graphics.DrawString(strText, fntP7, Brushes.Black, X, row)
 
-        With DepthIndex
+        With mMuhokyou
             y1 = OrgY + Pmm(10) + h1_cnt * 2
             ' mHokyouType is read at fixed indexes 1 to 11, whatever it holds beyond that.
             For i As Short = 1 To 11
@@ -283,7 +283,7 @@ Partial Public Class frmMain
 
         y1 = y1 + h1_cnt
         row = y1 + (h1_cnt - pi7) / 2
-        With DepthIndex
+        With mMuhokyou
             strText = "D ≦250"
             fp = e.Graphics.MeasureString(strText, fntP7, 1000, sf)
             X = OrgX + Pmm(10.5)
@@ -428,7 +428,7 @@ Partial Public Class frmMain
         X = OrgX
         e.Graphics.DrawString(strText, fntP8, Brushes.Black, X, row)
 
-        With DepthIndex
+        With mMuhokyou
             y1 = y1 + h1_cnt
             ' Adding half a row lowers the text so the two formula lines sit in the middle of the
             ' 5-row box.
@@ -515,8 +515,8 @@ Partial Public Class frmMain
         row = y1 + (h1_cnt - pi7) / 2
         ' When nMu is 0, no data rows are drawn, but the header and a one-row outer box still
         ' print. mMuList is read from index 1 up to nMu.
-        For i As Short = 1 To DepthIndex.nMu
-            With DepthIndex.mMuList(i)
+        For i As Short = 1 To mMuhokyou.nMu
+            With mMuhokyou.mMuList(i)
                 row = row + h1_cnt
                 strText = .sMuSign
                 fp = e.Graphics.MeasureString(strText, fntP7, 1000, sf)
@@ -568,14 +568,14 @@ Partial Public Class frmMain
         ' These lines fall under the header and under every entry except the last; the outer box
         ' supplies the bottom edge.
         x2 = x1 + Pmm(160)
-        For i As Short = 1 To DepthIndex.nMu
+        For i As Short = 1 To mMuhokyou.nMu
             row1 = y1 + h1_cnt * i
             e.Graphics.DrawLine(penNormal, x1, row1, x2, row1)
         Next
 
 
         y1 = OrgY + Pmm(10) + h1_cnt
-        row1 = y1 + h1_cnt * (DepthIndex.nMu + 1)
+        row1 = y1 + h1_cnt * (mMuhokyou.nMu + 1)
         ' The column widths are 20, 12, 28, 20, 20, 20, 20 and a final 20 up to Pmm(160). The
         ' header and entry positions above use the same offsets.
         x1 = x1 + Pmm(20)
@@ -595,7 +595,7 @@ Partial Public Class frmMain
 
         x1 = OrgX + Pmm(105)
         x2 = Pmm(160)
-        y2 = (DepthIndex.nMu + 1) * h1_cnt
+        y2 = (mMuhokyou.nMu + 1) * h1_cnt
         e.Graphics.DrawRectangle(penThick, x1, y1, x2, y2)
 
         '区分設定適用範囲外

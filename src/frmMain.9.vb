@@ -519,7 +519,7 @@ Partial Public Class frmMain
             e.Graphics.DrawString(strText, f07, Brushes.Black, wLeft, wSinbouLeft_7 + y12)    'タイトルの印刷 20200114 開発範囲
 
             If nKentouType = -1 Then
-                If Not DepthIndex.fSetMuhokyou Then  '20200110 無補強ﾁｪｯｸなし
+                If Not mMuhokyou.fSetMuhokyou Then  '20200110 無補強ﾁｪｯｸなし
                     strText = "NG情報"
                     ' Without the unreinforced check the NG caption spans columns 11 to 13 in
                     ' correction mode. In review mode it covers column 11 only.
@@ -569,7 +569,7 @@ Partial Public Class frmMain
                     e.Graphics.DrawLine(pn07, ixs, wRight, ixs, wRight + y12)
                 End If
             Else
-                If Not DepthIndex.fSetMuhokyou Then  '20200110 無補強ﾁｪｯｸなし
+                If Not mMuhokyou.fSetMuhokyou Then  '20200110 無補強ﾁｪｯｸなし
                     strText = "NG情報"
                     X1s = y01WidthA(11) '20200114 開発範囲
 
@@ -678,7 +678,7 @@ Partial Public Class frmMain
                         ' A ring not adopted under the unreinforced check prints only FN_d_Φ of
                         ' .d, Lh' and E. The design columns show "-", and the range columns show
                         ' "-" for a zone with nNG 0 or "----" otherwise.
-                        If DepthIndex.fSetMuhokyou And .fFusaiyou Then  '20200110 No. 短縮名追加
+                        If mMuhokyou.fSetMuhokyou And .fFusaiyou Then  '20200110 No. 短縮名追加
                             strText = .sRingNo  ' No.
                             X1s = y01WidthA(1)
                             szString = e.Graphics.MeasureString(strText, f07, 1000, sf)
@@ -763,7 +763,7 @@ Partial Public Class frmMain
                             szString = e.Graphics.MeasureString(strText, f07, 1000, sf)
                             wLeft = ky4 + Pmm(y01WidthB(0) + X1s / 2) - szString.Width / 2
                             e.Graphics.DrawString(strText, f07, Brushes.Black, wLeft, y23)  'Ringの印刷
-                            If DepthIndex.fSetMuhokyou And .fFusaiyou Then
+                            If mMuhokyou.fSetMuhokyou And .fFusaiyou Then
                                 strText = CStr(FN_d_Φ(.d))
                             Else
                                 ' VB's = treats Nothing and "" as equal, so an unset size also
@@ -891,7 +891,7 @@ Partial Public Class frmMain
 
                         ' This layout applies only with the unreinforced check on and nSetugou_6
                         ' not negative. Otherwise only the NG text is written into column 11.
-                        If DepthIndex.fSetMuhokyou And mHari(mPrin_NowNo).inH.nSetugou_6 >= 0 Then
+                        If mMuhokyou.fSetMuhokyou And mHari(mPrin_NowNo).inH.nSetugou_6 >= 0 Then
                             '20200110 無補強の表示
                             strText = .sMuhoZone  '無補強・補強タイプの文字の印刷
                             X1s = y01WidthA(12)
@@ -1091,7 +1091,7 @@ Partial Public Class frmMain
 
         ' In the unreinforced layout column 11 gets a heavy edge from the top, and the
         ' zone/reinforcement divider starts below the shared caption.
-        If DepthIndex.fSetMuhokyou Then
+        If mMuhokyou.fSetMuhokyou Then
             ixs = ky4 + Pmm(y01WidthB(11))
             e.Graphics.DrawLine(pn15, ixs, wy, ixs, wRight)
             ixs = ky4 + Pmm(y01WidthB(12))

@@ -18,7 +18,7 @@ Partial Public Class frmShowRing
 
         ' Both flags must be set to take the dash path. VB's And evaluates both operands here, so
         ' reading t_R.fFusaiyou is never skipped.
-        If DepthIndex.fSetMuhokyou And t_R.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And t_R.fFusaiyou Then
             ' Each dimension is multiplied by 1000 before display, so 0.15 shows as 150. Assigning
             ' a Double to Text relies on implicit conversion, so this will not compile under
             ' Option Strict On.

@@ -80,7 +80,7 @@ Partial Module mdlEGRing
 
         ' An unadopted ring gets only this message, with no axes. Control then reaches Exit_Sub,
         ' which disposes the drawing objects.
-        If DepthIndex.fSetMuhokyou And t_R.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And t_R.fFusaiyou Then
             sMsg = "このリングは不採用です。"
             sh = g.MeasureString(sMsg, fnt_main, 1000, sf)
             g.DrawString(sMsg, fnt_main, System.Drawing.Brushes.Black, tLeft + 80, tTop + 95)

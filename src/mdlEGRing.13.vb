@@ -457,7 +457,7 @@ Partial Module mdlEGRing
                 End If
 
                 'Add 2016/11/09 Start
-                If DepthIndex.fSetMuhokyou = False Then
+                If mMuhokyou.fSetMuhokyou = False Then
                     For kk = 1 To mHari(pdam).nRing
                         If mHari(pdam).mRing(kk).sDSizeNS = "" Then
                             ' Rings with no size text are counted only in the overall nTG, never
@@ -568,7 +568,7 @@ Partial Module mdlEGRing
                 '========================
                 For pdam = 1 To nHari
                     For kk = 1 To mHari(pdam).nRing
-                        If mHari(pdam).mRing(kk).sDSizeNS <> "" AndAlso Not (DepthIndex.fSetMuhokyou AndAlso mHari(pdam).mRing(kk).fFusaiyou) Then
+                        If mHari(pdam).mRing(kk).sDSizeNS <> "" AndAlso Not (mMuhokyou.fSetMuhokyou AndAlso mHari(pdam).mRing(kk).fFusaiyou) Then
                             sRping = Microsoft.VisualBasic.Right(mHari(pdam).mRing(kk).sDSizeNS, 2)
                             sKai = mHari(pdam).inH.sFL     'Mod 2020/07/16
                             tToku = mHari(pdam).mRing(kk).sToku

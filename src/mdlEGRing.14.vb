@@ -406,7 +406,7 @@ Partial Module mdlEGRing
             .dDan4_wt_min = GetPrivateProfileDbl("TOKU", "dDan4_wt_min", 26.0#, sInifileName)
             .dDan4_wt_max = GetPrivateProfileDbl("TOKU", "dDan4_wt_max", 32.0#, sInifileName)
         End With
-        With DepthIndex
+        With mMuhokyou
         End With
         With mPrintList
             .n_chkHyousi = GetPrivateProfileInt("PRINT", "chkHYOUSI", 1, sInifileName)

@@ -360,7 +360,7 @@ Partial Module mdlEGRing
         End If
     End Function
     Function Check_Login() As Integer
-        With DepthIndex
+        With mMuhokyou
             ' The check routine must match the process bitness: 4-byte pointers mean 32-bit,
             ' 8-byte mean 64-bit.
             If IntPtr.Size = 4 Then
@@ -378,7 +378,7 @@ Partial Module mdlEGRing
                 hKy.Close()
             End If
         End With
-        Check_Login = DepthIndex.fLogin
+        Check_Login = mMuhokyou.fLogin
     End Function
     Public Sub Draw_String(ByVal g As Graphics, ByVal fnt As Font, ByVal tBrushes As Brush, ByVal x As Single, ByVal y As Single, ByVal sStr As String, ByVal nOrigin As Integer)
 
@@ -592,7 +592,7 @@ Partial Module mdlEGRing
         Dim sSubKey = key.CreateSubKey("Software\" & sLoginSection)
 
         sSubKey.SetValue("ReleaseKey", sReleaseKey)
-        DepthIndex.fLogin = 0
+        mMuhokyou.fLogin = 0
         'キーを閉じる
         sSubKey.Close()
         key.Close()

@@ -481,7 +481,7 @@ Partial Module mdlEGRing
                 With outH.mRing(mR)
                     ' With 無補強 set and the opening flagged fFusaiyou, the diameter text comes from
                     ' FN_d_Φ on the opening's d. Otherwise the stored size text is shown.
-                    If DepthIndex.fSetMuhokyou = True And .fFusaiyou = True Then
+                    If mMuhokyou.fSetMuhokyou = True And .fFusaiyou = True Then
                         csDsizeNSFtemp = FN_d_Φ(.d)
                     Else
                         ' The "=" comparison with vbNullString matches both Nothing and an empty

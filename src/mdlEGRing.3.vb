@@ -494,7 +494,7 @@ Partial Module mdlEGRing
 
         ' Here the Muhokyou setup and calculation run before the ring checks. Calc_AllHari2 runs
         ' Calc_Muhokyou2 after them.
-        If DepthIndex.fSetMuhokyou Then
+        If mMuhokyou.fSetMuhokyou Then
             Set_HariMuhokyou()
             Calc_Muhokyou2(1, nHari)
         End If
@@ -590,7 +590,7 @@ Partial Module mdlEGRing
             End With
         Next
 
-        If DepthIndex.fSetMuhokyou Then Calc_Muhokyou2(1, nHari)
+        If mMuhokyou.fSetMuhokyou Then Calc_Muhokyou2(1, nHari)
     End Sub
 
     'cal_Ring-----------------------------------------------------------------------
@@ -647,11 +647,11 @@ Partial Module mdlEGRing
                 s_Lh = .mRing(i + 1).Lh * 1000 - .mRing(i).Lh * 1000
                 s_d0 = .mRing(i).d * 1000
                 s_d1 = .mRing(i + 1).d * 1000
-                s_D150 = DepthIndex.dP_150 * (s_d0 + s_d1)
+                s_D150 = mMuhokyou.dP_150 * (s_d0 + s_d1)
                 ' The required gap is dP_150 times the sum of the two hole diameters, capped at
                 ' beam depth times dP_D. Example: holes of 150 and 200 against D 600 give a limit
                 ' of dP_150 × 350, or 600 × dP_D if that is smaller.
-                If s_D150 > D150 * DepthIndex.dP_D Then s_D150 = D150 * DepthIndex.dP_D
+                If s_D150 > D150 * mMuhokyou.dP_D Then s_D150 = D150 * mMuhokyou.dP_D
                 ' Both rings of a close pair are flagged. A ring close to both neighbours is still
                 ' marked once, because lpt is only set to 1.
                 If s_Lh < s_D150 Then lpt(i) = 1 : lpt(i + 1) = 1

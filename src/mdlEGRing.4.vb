@@ -17,86 +17,86 @@ Partial Module mdlEGRing
 
         Select Case tmuZone
             ' Returns the code for a zone and a type letter. Letters A to K index entries 1 to 11
-            ' of DepthIndex.mHokyouType, so that table needs at least 11 entries. The zone picks
+            ' of mMuhokyou.mHokyouType, so that table needs at least 11 entries. The zone picks
             ' sHoType_1, _2 or _3. An unknown zone or letter returns 0, the code for 無補強.
             Case "Ⅰ"
 
                 Select Case tMuHokyouType
                     Case "A"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(1).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(1).sHoType_1)
                     Case "B"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(2).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(2).sHoType_1)
                     Case "C"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(3).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(3).sHoType_1)
                     Case "D"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(4).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(4).sHoType_1)
                     Case "E"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(5).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(5).sHoType_1)
                     Case "F"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(6).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(6).sHoType_1)
                     Case "G"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(7).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(7).sHoType_1)
                     Case "H"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(8).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(8).sHoType_1)
                     Case "I"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(9).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(9).sHoType_1)
                     Case "J"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(10).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(10).sHoType_1)
                     Case "K"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(11).sHoType_1)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(11).sHoType_1)
                 End Select
             Case "Ⅱ"
 
                 Select Case tMuHokyouType
                     Case "A"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(1).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(1).sHoType_2)
                     Case "B"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(2).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(2).sHoType_2)
                     Case "C"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(3).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(3).sHoType_2)
                     Case "D"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(4).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(4).sHoType_2)
                     Case "E"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(5).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(5).sHoType_2)
                     Case "F"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(6).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(6).sHoType_2)
                     Case "G"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(7).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(7).sHoType_2)
                     Case "H"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(8).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(8).sHoType_2)
                     Case "I"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(9).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(9).sHoType_2)
                     Case "J"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(10).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(10).sHoType_2)
                     Case "K"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(11).sHoType_2)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(11).sHoType_2)
                 End Select
 
             Case "Ⅲ"
 
                 Select Case tMuHokyouType
                     Case "A"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(1).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(1).sHoType_3)
                     Case "B"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(2).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(2).sHoType_3)
                     Case "C"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(3).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(3).sHoType_3)
                     Case "D"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(4).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(4).sHoType_3)
                     Case "E"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(5).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(5).sHoType_3)
                     Case "F"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(6).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(6).sHoType_3)
                     Case "G"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(7).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(7).sHoType_3)
                     Case "H"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(8).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(8).sHoType_3)
                     Case "I"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(9).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(9).sHoType_3)
                     Case "J"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(10).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(10).sHoType_3)
                     Case "K"
-                        fn_nHokyouType = fn_sHoType(DepthIndex.mHokyouType(11).sHoType_3)
+                        fn_nHokyouType = fn_sHoType(mMuhokyou.mHokyouType(11).sHoType_3)
                 End Select
 
         End Select

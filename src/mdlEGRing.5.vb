@@ -11,7 +11,7 @@ Partial Module mdlEGRing
         Dim index As Short
         Check_DNG = ""
 
-        With DepthIndex
+        With mMuhokyou
             If tH <= 250 Then
                 index = .nIndex_D1
             ElseIf tH <= 300 Then

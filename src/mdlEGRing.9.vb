@@ -409,7 +409,7 @@ Partial Module mdlEGRing
 
                 Muhokyou_flag = 0
 
-                If DepthIndex.fSetMuhokyou = True Then
+                If mMuhokyou.fSetMuhokyou = True Then
                     ' With fSetMuhokyou set, a pair in which either ring has nMuhoType other than
                     ' 1 passes without a gap check.
                     If t_H.mRing(K_no - 1).nMuhoType <> 1 Or t_H.mRing(K_no).nMuhoType <> 1 Then

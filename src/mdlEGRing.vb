@@ -42,7 +42,7 @@ Partial Module mdlEGRing
     Public m___Doc As typeDOC
     Public m_Doc As typeDOCS
 
-    Public DepthIndex As typeMU
+    Public mMuhokyou As typeMU
 
     Public mTotal As typeTotal
     Public KapSettings As typeKAP

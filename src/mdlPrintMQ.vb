@@ -1110,7 +1110,7 @@ Module mdlPrintMQ
                     ' '-'. With fFusaiyou set alone, the ring prints like any other.
                     With mHari(mPrin_NowNo).mRing(i)
                         '不採用リングの判定
-                        If mdlEGRing.DepthIndex.fSetMuhokyou And .fFusaiyou Then
+                        If mMuhokyou.fSetMuhokyou And .fFusaiyou Then
                             '-----------------------RingNo
                             tKoumoku_w = tSizeW(17)
                             t_msg = .sRingNo
@@ -1163,7 +1163,7 @@ Module mdlPrintMQ
                             e.Graphics.DrawString(t_msg, Fnt7, Brushes.Black, tStartX, tStartY)
                             '-----------------------型式
                             tKoumoku_w = tSizeW(18)
-                            If mdlEGRing.DepthIndex.fSetMuhokyou And .fFusaiyou Then
+                            If mMuhokyou.fSetMuhokyou And .fFusaiyou Then
                                 t_msg = FN_d_Φ(.d)
                             Else
                                 ' A String compared with = Nothing is also true for "", so an
@@ -1214,7 +1214,7 @@ Module mdlPrintMQ
                         End If
 
                         '-----------------------総合判定
-                        If mdlEGRing.DepthIndex.fSetMuhokyou And mHari(mPrin_NowNo).inH.nSetugou_6 >= 0 Then
+                        If mMuhokyou.fSetMuhokyou And mHari(mPrin_NowNo).inH.nSetugou_6 >= 0 Then
                             ' This branch runs only when fSetMuhokyou is on and nSetugou_6 is
                             ' not negative. In all other cases the plain sHantei is shown,
                             ' with no zone prefix.
@@ -1689,7 +1689,7 @@ Module mdlPrintMQ
         ' A rejected ring needs both fSetMuhokyou on and fFusaiyou set, and it shows '-' as
         ' its overall verdict. For any other ring, every sHantei other than 'OK' is shown as
         ' 'NG'.
-        If mdlEGRing.DepthIndex.fSetMuhokyou And _Ring.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And _Ring.fFusaiyou Then
             t1 = "-"
             Row = 1
             tStartY = y0 + tRowPitch / 2 + tRowPitch * Row
@@ -1713,7 +1713,7 @@ Module mdlPrintMQ
         ' A rejected ring shows its diameter in mm followed by Φ in place of the ring type. A
         ' String compared with = Nothing is also true for "", so an empty type prints 適用外 as
         ' well.
-        If mdlEGRing.DepthIndex.fSetMuhokyou And _Ring.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And _Ring.fFusaiyou Then
             t1 = CStr(_Ring.d * 1000) & "Φ"
         Else
             If _Ring.sDSizeNSF = Nothing Then
@@ -1736,7 +1736,7 @@ Module mdlPrintMQ
         tStartY = y0 + tRowPitch / 2 + tRowPitch * Row
         mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
 
-        If mdlEGRing.DepthIndex.fSetMuhokyou And _Ring.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And _Ring.fFusaiyou Then
             t1 = "-"
         Else
             t1 = _Ring.F_w
@@ -1746,7 +1746,7 @@ Module mdlPrintMQ
         mdlEGRing.Draw_String(g, Fnt7, Brushes.Black, tStartX, tStartY, t1, 5)
 
         '------------------------------MQグラフ
-        If mdlEGRing.DepthIndex.fSetMuhokyou And _Ring.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And _Ring.fFusaiyou Then
             ' The graph fills edges 2–3 over all 12 rows and starts 0.3 mm below the block
             ' top. It gets 'RT_NG' for a rejected ring and whenever J05_RT_NG is anything
             ' other than exactly 'OK'.
@@ -2276,7 +2276,7 @@ Module mdlPrintMQ
         End If
 
         '-------------------------------------------値
-        If mdlEGRing.DepthIndex.fSetMuhokyou And _Ring.fFusaiyou Then
+        If mMuhokyou.fSetMuhokyou And _Ring.fFusaiyou Then
             '不採用リングは "-" を表示
             Row = 2
             tStartY = y0 + tRowPitch / 2 + tRowPitch * Row

@@ -374,7 +374,7 @@ Module mdl_Calc_Ouryoku
         With mdlEGRing.mTeki
             If .nchkEntyokuCanti = 1 And L >= .dEntyokuL / 1000 Then
                 Is_EntyokuCanti = 1
-            ElseIf .nchkEntyokuHari = 1 And mdlEGRing.DepthIndex.fLogin = -1 And .nchkCHari = 1 And L < .dEntyokuL / 1000 Then
+            ElseIf .nchkEntyokuHari = 1 And mMuhokyou.fLogin = -1 And .nchkCHari = 1 And L < .dEntyokuL / 1000 Then
                 Is_EntyokuCanti = 2
             Else
                 Is_EntyokuCanti = 0
@@ -457,7 +457,7 @@ Module mdl_Calc_Ouryoku
         Is_EntyokuHari = -1
 
         With mdlEGRing.mTeki
-            If .nchkEntyokuHari = 1 And mdlEGRing.DepthIndex.fLogin = -1 Then
+            If .nchkEntyokuHari = 1 And mMuhokyou.fLogin = -1 Then
                 Select Case tType
                     Case "G"
                         If .nchkGHari = 1 Then

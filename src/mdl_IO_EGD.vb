@@ -394,14 +394,14 @@ Module mdl_IO_EGD
         Next
 
         ' Write_EGD writes this section only when both fLogin and fSetMuhokyou are true. A missing
-        ' section leaves DepthIndex untouched.
+        ' section leaves mMuhokyou untouched.
         R = GetPrivateProfileString("M_KUBUN", "MUHOKYOU", "", strBuff, strBuff.Capacity, sFilename)
         sBuffer = strBuff.ToString
 
         If sBuffer <> "" Then
             sSubDatas = sBuffer.Split("|"c)
             If UBound(sSubDatas) > 10 Then
-                With DepthIndex
+                With mMuhokyou
                 ' Field 0 holds fLogin on write but is not read back; only field 1 is used.
                 .fSetMuhokyou = CBool(Val(sSubDatas(1)))
 
@@ -1016,7 +1016,7 @@ Module mdl_IO_EGD
         Next
 
 
-        With DepthIndex
+        With mMuhokyou
             ' The section is written only when both flags are set. Otherwise the file falls back
             ' to the loader's defaults.
             If .fLogin = True And .fSetMuhokyou = True Then

@@ -318,9 +318,9 @@ Public Class PrintTests
             Assert.Equal({1S, 1S, 1S, 0S}, {.mKai(2).ZS(19), .mKai(2).TC(9), .mKai(2).TC(0), .mKai(2).ZE(0)})
             Assert.Equal(1S, .nTG)
         End With
-        DepthIndex.fSetMuhokyou = True
+        mMuhokyou.fSetMuhokyou = True
         Calc_Total(1)
-        DepthIndex.fSetMuhokyou = False
+        mMuhokyou.fSetMuhokyou = False
         Assert.Equal(1S, mTotal.mKai(1).ZE(3))
     End Sub
 

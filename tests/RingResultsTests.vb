@@ -191,7 +191,7 @@ Public Class RingResultsTests
     Public Sub MQPreviewPrintsARingLeftOut()
         NewBeam(1.0)
         CurrentSection.mRing(1).fFusaiyou = True
-        DepthIndex.fSetMuhokyou = True
+        mMuhokyou.fSetMuhokyou = True
         Dim pages As Integer = 0
         Dim count As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
         AddHandler Main().PrintDocument1.PrintPage, count
@@ -205,7 +205,7 @@ Public Class RingResultsTests
                        End Sub)
         Finally
             RemoveHandler Main().PrintDocument1.PrintPage, count
-            DepthIndex.fSetMuhokyou = False
+            mMuhokyou.fSetMuhokyou = False
         End Try
     End Sub
 
@@ -353,7 +353,7 @@ Public Class RingResultsTests
     Public Sub RingLeftOutShowsDashes()
         NewBeam(1.0, 2.0)
         CurrentSection.mRing(1).fFusaiyou = True
-        DepthIndex.fSetMuhokyou = True
+        mMuhokyou.fSetMuhokyou = True
         Try
             RingDetail(Sub(f)
                            f.clstRingNo.SelectedIndex = 1
@@ -367,7 +367,7 @@ Public Class RingResultsTests
                            Assert.Equal("-", f.lblDecision15b.Text)
                        End Sub)
         Finally
-            DepthIndex.fSetMuhokyou = False
+            mMuhokyou.fSetMuhokyou = False
         End Try
     End Sub
 

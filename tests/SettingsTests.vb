@@ -127,7 +127,7 @@ Public Class SettingsTests
     Public Sub VerticalSeismicBehindLoginReachesBeams()
         Dim f As frmMain = WithBeam()
         Dim shown As Boolean
-        DepthIndex.fLogin = -1
+        mMuhokyou.fLogin = -1
         Try
             Answer(Of dlgTekiyou)(Sub(d)
                                       shown = d.pnlLogin.Visible
@@ -149,7 +149,7 @@ Public Class SettingsTests
             f.tsbTekiyou.PerformClick()
             Assert.True(m_Doc.fEdit)
             Assert.Equal("-", mHari(1).sAllHantei)
-            DepthIndex.fLogin = 0
+            mMuhokyou.fLogin = 0
             Assert.Equal(-1, Is_EntyokuHari("G"))
             Answer(Of dlgTekiyou)(Sub(d)
                                       shown = d.pnlLogin.Visible
@@ -158,7 +158,7 @@ Public Class SettingsTests
             f.tsbTekiyou.PerformClick()
             Assert.False(shown)
         Finally
-            DepthIndex.fLogin = 0
+            mMuhokyou.fLogin = 0
             mTeki.nchkEntyokuHari = 0
             mTeki.dEntyokuHariG = 0.2
             NoBeams(f)
@@ -264,7 +264,7 @@ Public Class SettingsTests
         Dim f As frmMain = WithBeam()
         Dim box(0) As String
         Dim zones, noArrow As Boolean
-        DepthIndex.fLogin = -1
+        mMuhokyou.fLogin = -1
         Try
             Answer(Of dlgMuhokyou)(Sub(d)
                                        Answer(Of dlg123)(Sub(z)
@@ -280,7 +280,7 @@ Public Class SettingsTests
             f.ClassificationMenuItem.PerformClick()
             Assert.True(zones)
             Assert.True(noArrow)
-            Assert.True(DepthIndex.fSetMuhokyou)
+            Assert.True(mMuhokyou.fSetMuhokyou)
             Assert.Equal("A", mHari(1).inH.sHokyouType_AK)
             Assert.Equal("A", f.dgvHari.Rows(0).Cells(8).Value)
             Assert.Equal("区分設定変更(&C)", f.ClassificationMenuItem.Text)
@@ -288,12 +288,12 @@ Public Class SettingsTests
 
             AnswerMessage(DialogResult.Yes, Sub(m) box(0) = MessageText(m))
             f.ClassificationResetMenuItem.PerformClick()
-            Assert.False(DepthIndex.fSetMuhokyou)
+            Assert.False(mMuhokyou.fSetMuhokyou)
             Assert.Equal("区分設定(&C)", f.ClassificationMenuItem.Text)
         Finally
-            DepthIndex.fLogin = 0
-            DepthIndex.fSetMuhokyou = False
-            DepthIndex.fSetFirstMuList = False
+            mMuhokyou.fLogin = 0
+            mMuhokyou.fSetMuhokyou = False
+            mMuhokyou.fSetFirstMuList = False
             f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
             NoBeams(f)
         End Try
@@ -305,7 +305,7 @@ Public Class SettingsTests
         Dim f As frmMain = WithBeam()
         Dim box(0) As String
         Dim stays As Boolean
-        DepthIndex.fLogin = -1
+        mMuhokyou.fLogin = -1
         Try
             Answer(Of dlgMuhokyou)(Sub(d)
                                        d.btnAdd.PerformClick()
@@ -319,10 +319,10 @@ Public Class SettingsTests
             f.ClassificationMenuItem.PerformClick()
             Assert.Equal("補強タイプの整合性が不正です。", box(0))
             Assert.True(stays)
-            Assert.False(DepthIndex.fSetMuhokyou)
+            Assert.False(mMuhokyou.fSetMuhokyou)
         Finally
-            DepthIndex.fLogin = 0
-            DepthIndex.fSetFirstMuList = False
+            mMuhokyou.fLogin = 0
+            mMuhokyou.fSetFirstMuList = False
             f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
             NoBeams(f)
         End Try
@@ -345,9 +345,9 @@ Public Class SettingsTests
                             End Sub)
         f.ClassificationMenuItem.PerformClick()
         Assert.Equal("シリアル番号または解除キーが正しくありません。", box(0))
-        Assert.Equal(0, DepthIndex.fLogin)
+        Assert.Equal(0, mMuhokyou.fLogin)
         Assert.False(opened)
-        Assert.False(DepthIndex.fSetMuhokyou)
+        Assert.False(mMuhokyou.fSetMuhokyou)
         Assert.False(f.tsmLogout.Available)
     End Sub
 
@@ -355,21 +355,21 @@ Public Class SettingsTests
     Public Sub LogoutClearsLoginAndHidesItsMenu()
         Dim f As frmMain = Main()
         Dim box(0) As String
-        DepthIndex.fLogin = -1
+        mMuhokyou.fLogin = -1
         f.tsmLogout.Visible = True : f.LogoutSeparator.Visible = True
         Try
             AnswerMessage(DialogResult.Cancel, Sub(m) box(0) = MessageText(m))
             f.tsmLogout.PerformClick()
-            Assert.Equal(-1, DepthIndex.fLogin)
+            Assert.Equal(-1, mMuhokyou.fLogin)
 
             AnswerMessage(DialogResult.OK, Sub(m) box(0) = MessageText(m))
             f.tsmLogout.PerformClick()
             Assert.Equal("ログアウトします。", box(0))
-            Assert.Equal(0, DepthIndex.fLogin)
+            Assert.Equal(0, mMuhokyou.fLogin)
             Assert.False(f.tsmLogout.Available)
             Assert.Equal("", Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & sLoginSection).GetValue("ReleaseKey"))
         Finally
-            DepthIndex.fLogin = 0
+            mMuhokyou.fLogin = 0
             f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
         End Try
     End Sub

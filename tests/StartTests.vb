@@ -7,7 +7,7 @@ Public Class StartTests
         Dim f As frmMain = Main()
         Assert.True(File.Exists(sEG_RING300_Name))
         Assert.True(File.Exists(sSummary_xltx_FullPath))
-        Assert.Equal(0, DepthIndex.fLogin)
+        Assert.Equal(0, mMuhokyou.fLogin)
         Assert.False(f.tsmLogout.Visible)
         Assert.Equal("100ZE", sKatasiki(1))
         Assert.Equal("600ZS", sKatasiki(39))
