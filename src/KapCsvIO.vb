@@ -63,7 +63,7 @@ Module KapCsvIO
         ' pRing is -1 while reading the header block, 0 after "header_end", and the index of the
         ' ring-number column once the column header has been found.
         pRing = -1 'ヘッダー部から読込む
-        KapSettings.strLoadKAP = ""
+        mKAP.strLoadKAP = ""
 
 
         'File Formatチェック
@@ -80,7 +80,7 @@ Module KapCsvIO
                 sHeader &= sRead & vbCrLf ' ヘッダーを保存
                 If arrSTR(0) = "header_end" Then
                     pRing = 0
-                    KapSettings.strLoadKAP = sHeader
+                    mKAP.strLoadKAP = sHeader
                 End If
 
             ElseIf pRing = 0 Then 'ヘッダーの終了を確認した場合、 kapdata ヘッダー行を読込む。
@@ -113,12 +113,12 @@ Module KapCsvIO
                 ' header and the next row is tested as the column header, so the ring number must
                 ' not be the first column.
                 If pRing = 0 Then
-                    KapSettings.strLoadKAP &= sRead & vbCrLf ' ヘッダーを保存
+                    mKAP.strLoadKAP &= sRead & vbCrLf ' ヘッダーを保存
                 Else
                     ' Only the titles before the ring number are kept; WriteKAP_csv writes the
                     ' ring titles again.
                     For i As Short = 0 To pRing - 1
-                        KapSettings.strLoadKAP &= arrSTR(i) & ","
+                        mKAP.strLoadKAP &= arrSTR(i) & ","
                     Next
                 End If
             Else
@@ -748,7 +748,7 @@ Module KapCsvIO
         Dim kStreamReader As StreamReader = New StreamReader(kFileStream, System.Text.Encoding.GetEncoding("shift-jis"))
         Dim ch(2) As Char
         Load_KAPRange_csv = -1 'error
-        KapSettings.strLoadKAP = ""
+        mKAP.strLoadKAP = ""
         ' nHari is reset here, but the mHari array is only cleared once the ID header is found.
         nHari = 0 'カレント梁の初期化
         ' _17_Setugou, dWL and dWR are declared outside the loop and assigned only by format 2
@@ -1266,8 +1266,8 @@ Err_KAPrange_Data:
 
         '列タイトル
         '=====================================================================
-        With KapSettings
-            ' Titles are appended to KapSettings.strLoadKAP itself, after the header block and
+        With mKAP
+            ' Titles are appended to mKAP.strLoadKAP itself, after the header block and
             ' prefix columns kept by the loader, so the prefix titles and these ring titles form
             ' one column-header row. The loaded text is put back after the write, so a later
             ' export starts again from it.
@@ -1463,7 +1463,7 @@ Err_KAPrange_Data:
 
         '列タイトル
         '=====================================================================
-        With KapSettings
+        With mKAP
             Dim sLoaded As String = .strLoadKAP
             .strLoadKAP &= "01_リングNo,"
             .strLoadKAP &= "02_リング型式," '形式

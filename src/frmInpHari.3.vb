@@ -610,7 +610,7 @@ Partial Public Class frmInpHari
     Private Sub dgvRing_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvRing.CellClick
         If e.RowIndex < 0 Then Exit Sub
         nowRing = CShort(e.RowIndex + 1)
-        btnDelRing.Enabled = (KapSettings.fLoadKAP = 0)
+        btnDelRing.Enabled = (mKAP.fLoadKAP = 0)
         btnInpStressRelease.Enabled = (dgvRing.Rows(e.RowIndex).Cells(15).Value = "★")
     End Sub
 
@@ -730,7 +730,7 @@ Partial Public Class frmInpHari
             End With
         Next
 
-        Select Case KapSettings.fLoadKAP
+        Select Case mKAP.fLoadKAP
             Case 0
                 ' With rings present, the delete button's state is left unchanged and only the
                 ' detail button is enabled.

@@ -326,7 +326,7 @@ Partial Public Class frmMain
             nowHari = 0
             dgvHari.Rows.Clear()
             dgvHRing.Rows.Clear() : dgvZone.Rows.Clear()
-            KapSettings.fLoadKAP = 0 : KapSettings.strLoadKAP = ""
+            mKAP.fLoadKAP = 0 : mKAP.strLoadKAP = ""
 
             CurrentSection.nRing = 0
             Set_Btn()
@@ -505,7 +505,7 @@ Partial Public Class frmMain
         If mMuhokyou.fSetMuhokyou Then
             Exit Sub
         End If
-        Select Case KapSettings.fLoadKAP
+        Select Case mKAP.fLoadKAP
             Case 0 'KAPから受け取っていない
                 If nHari > 0 Then dgvHari.ContextMenuStrip = ContextMenuStrip1 Else dgvHari.ContextMenuStrip = Nothing
 
@@ -608,7 +608,7 @@ Partial Public Class frmMain
     Private Sub tsmKAPRelease_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmKAPRelease.Click
         Dim strQ As String, ret As Integer
 
-        Select Case KapSettings.fLoadKAP
+        Select Case mKAP.fLoadKAP
             Case 1, 2
                 strQ = "現在KAPからのcsvを読み込んでいます。"
                 strQ = strQ & vbCr & "追加・削除を可能にするとKAPへ渡すcsvは書き出しできなくなります。"
@@ -618,7 +618,7 @@ Partial Public Class frmMain
                 ' Only a Yes answer sets fLoadKAP to 0. After that the add and delete buttons
                 ' return, and the CSV for KAP can no longer be written.
                 If ret = MsgBoxResult.Yes Then
-                    KapSettings.fLoadKAP = 0 : Set_Btn()
+                    mKAP.fLoadKAP = 0 : Set_Btn()
                 End If
         End Select
 

@@ -87,7 +87,7 @@ Partial Public Class frmMain
                 cmsDelete.Enabled = False
 
                 ' Even with no beams, a loaded KAP state blocks adding and allows only release.
-                Select Case mdlEGRing.KapSettings.fLoadKAP
+                Select Case mKAP.fLoadKAP
                     Case 0
                         tsmKAPRelease.Enabled = False
                     Case 1
@@ -142,7 +142,7 @@ Partial Public Class frmMain
 
         ' Export items depend on the KAP load state. Without the option (nOptionON 1 and fOpt_KAP
         ' nonzero), state 1 allows every export except EGR, and state 2 allows only CSV and EGR.
-        Select Case mdlEGRing.KapSettings.fLoadKAP
+        Select Case mKAP.fLoadKAP
             Case 0
                 If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsbCSVExport.Enabled = True
@@ -221,7 +221,7 @@ Partial Public Class frmMain
 
         ' This must run after the blanket enable above. When a KAP file is loaded (fLoadKAP 1 or
         ' 2), adding, copying and deleting beams are turned back off.
-        Select Case mdlEGRing.KapSettings.fLoadKAP
+        Select Case mKAP.fLoadKAP
             Case 0
                 If mKankyou.nOptionON = 1 And mKankyou.fOpt_KAP <> 0 Then
                     tsmKAPRelease.Enabled = True
@@ -276,7 +276,7 @@ Partial Public Class frmMain
             Case Else
                 ' While KAP data is loaded, the beam order is fixed and every move command stays
                 ' off.
-                Select Case mdlEGRing.KapSettings.fLoadKAP
+                Select Case mKAP.fLoadKAP
                     Case 1, 2
                         tsmMoveTop.Enabled = False
                         tsmMovePrev.Enabled = False

@@ -105,7 +105,7 @@ Partial Public Class frmMain
             txtProject.Text = Input.sProject
             nowHari = 1
             ' 1 marks a KAP.csv load, 2 a KAPRange.csv load.
-            KapSettings.fLoadKAP = 1
+            mKAP.fLoadKAP = 1
             Set_Btn()
             Show_Hari(False)
             Show_Hari(True)
@@ -140,7 +140,7 @@ Partial Public Class frmMain
             Input.sProject = m_Doc.t_KAP_CSV.sFileName
             txtProject.Text = Input.sProject
             nowHari = 1
-            KapSettings.fLoadKAP = 2
+            mKAP.fLoadKAP = 2
             Set_Btn()
             Show_Hari(False)
             ' nowHari was set above, so the change handler does not stop early. Index 1 switches

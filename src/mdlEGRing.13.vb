@@ -713,8 +713,8 @@ NextLabel:
                     .sNowType = "EGD"
 
                     ' Opening EGD or bSJ data clears the loaded-KAP state. Opening KAP keeps it.
-                    KapSettings.fLoadKAP = 0
-                    KapSettings.strLoadKAP = ""
+                    mKAP.fLoadKAP = 0
+                    mKAP.strLoadKAP = ""
                     Call mRCSV_init()   'Add 2020/02/14
 
                 Case "KAP"
@@ -729,8 +729,8 @@ NextLabel:
                     Set_DocPath_Type(.t_bSJ_CSV, tFullPath, sType)
                     .sNowType = "bSJ"
 
-                    KapSettings.fLoadKAP = 0
-                    KapSettings.strLoadKAP = ""
+                    mKAP.fLoadKAP = 0
+                    mKAP.strLoadKAP = ""
 
                 ' An unknown type leaves the paths and the title unchanged.
                 Case Else

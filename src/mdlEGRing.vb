@@ -45,7 +45,7 @@ Partial Module mdlEGRing
     Public mMuhokyou As typeMU
 
     Public mTotal As typeTotal
-    Public KapSettings As typeKAP
+    Public mKAP As typeKAP
     Public mDefToku As typeToku
     Public mTokuList As typeTokuList
 

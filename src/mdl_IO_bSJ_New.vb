@@ -135,7 +135,7 @@ Module mdl_IO_bSJ_New
         '読込開始
         Load_bSJ_CSV_New = -1  '有効なEG形式ではない
         nHari = 0
-        KapSettings.strLoadKAP = ""
+        mKAP.strLoadKAP = ""
         Dim I_MODE As Short = -1  'ファイルの最初は-1
         Call mRCSV_init()
         '-----------------------------------------------------------------------------
