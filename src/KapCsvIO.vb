@@ -1063,7 +1063,7 @@ Module KapCsvIO
                         End If
                         .nchkW0 = 0
 
-                        CurrentSection = mHari(nHari)
+                        iH = mHari(nHari)
                     End With
                     Get_Hari_Size(mHari(nHari), 0, mHari(nHari).inH.sMHariSize) '中央梁サイズ用
                     If mHari(nHari).inH.sLHariSize = "" Then

@@ -107,9 +107,9 @@ Public Class dlgInpStress
 
         ' The y fields are editable only when indexSyubetu is 0 and nSetugou is 0 to 11. Otherwise
         ' they are zeroed and disabled, and OK then saves 0 for them.
-        If CurrentSection.inH.indexSyubetu = 0 Then
+        If iH.inH.indexSyubetu = 0 Then
 
-            Select Case CurrentSection.inH.nSetugou
+            Select Case iH.inH.nSetugou
 
                 Case 0 To 11
 
@@ -170,7 +170,7 @@ Public Class dlgInpStress
 
         ' The p and u fields need indexSyubetu 0, nchkMp = 1 and nSetugou 0 to 11. Failing any of
         ' these zeroes both rows.
-        Select Case CurrentSection.inH.indexSyubetu
+        Select Case iH.inH.indexSyubetu
             Case 0
 
                 ' This branch zeroes and disables both the p and u fields.
@@ -201,7 +201,7 @@ Public Class dlgInpStress
                     nudQhu2.Enabled = False
 
                 Else
-                    Select Case CurrentSection.inH.nSetugou
+                    Select Case iH.inH.nSetugou
                         Case 0 To 11
 
                             ' The p and u rows share one switch, so an override replaces both rows

@@ -88,7 +88,7 @@ Partial Public Class frmInpHari
         Else
             ret = WritePrivateProfileString("dgvRing", "WIDTH8", CStr(clm_w), mdlEGRing.sInifileName)
         End If
-        ' Cancel (or closing the window) puts back the rings and zones the caller kept: CurrentSection
+        ' Cancel (or closing the window) puts back the rings and zones the caller kept: iH
         ' shares the ring array with mHari(nowHari), and frmShowRing's print preview writes into mHari.
         If Me.DialogResult <> DialogResult.OK Then
             mHari(nowHari).nRing = orgnRing
@@ -109,7 +109,7 @@ Partial Public Class frmInpHari
     Private Const IMG_SETUGOU As String = "GC_GC,GC_GB,GB_GC,GB_GB,GC_PB,GC_PC,GB_PB,GB_PC,PB_GC,PC_GC,PB_GB,PC_GB,PB_PB,PB_PC,PC_PB,PC_PC,GC_F,GB_F,F_GC,F_GB"
 
     ''' <summary>
-    ''' Fills the combos and controls from CurrentSection, which the caller (Hari_Add/Hari_Edit)
+    ''' Fills the combos and controls from iH, which the caller (Hari_Add/Hari_Edit)
     ''' has set. tfEdit stays False meanwhile, so the input handlers do not write half-loaded
     ''' controls back.
     ''' </summary>
@@ -126,9 +126,9 @@ Partial Public Class frmInpHari
         For Each c As ComboBox In New ComboBox() {cmbMFw, cmbMFf, cmbLFw, cmbLFf, cmbRFw, cmbRFf}
             c.Items.AddRange(New Object() {"235", "325", "355", "385", "440"})
         Next
-        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
-        Calc_iH(CurrentSection)
-        With CurrentSection.inH
+        iH.iL0 = Calc_iL0(iH.inH)
+        Calc_iH(iH)
+        With iH.inH
             txtFL.Text = .sFL : txtX.Text = .stX : txtY.Text = .stY : txtSign.Text = .sSign
             cmbSyubetu.SelectedIndex = .indexSyubetu
             Fill_cmbSetugou()
@@ -201,7 +201,7 @@ Partial Public Class frmInpHari
     ''' </summary>
     Private Sub Set_nSetugou()
         Dim n, nL, nR As Short
-        With CurrentSection.inH
+        With iH.inH
             For n = 0 To 19
                 Get_indexTan(n, nL, nR)
                 If Get_indexSetugou(.indexSyubetu, n) = cmbSetugou.SelectedIndex And nL = cmbLTan.SelectedIndex And nR = cmbRTan.SelectedIndex Then
@@ -216,13 +216,13 @@ Partial Public Class frmInpHari
     End Sub
 
     Private Sub Show_L0()
-        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
-        lblL0.Text = "L0=" & Format(CurrentSection.iL0 * 1000, "#,##0.0")
+        iH.iL0 = Calc_iL0(iH.inH)
+        lblL0.Text = "L0=" & Format(iH.iL0 * 1000, "#,##0.0")
     End Sub
 
     ' 算定した w1～w5、長期用 w と鉛直震度用 W を表示する
     Private Sub Show_W()
-        With CurrentSection
+        With iH
             lblW1.Text = Format(.inH.dW1, "0.0") : lblW2.Text = Format(.inH.dW2, "0.0") : lblW3.Text = Format(.inH.dW3, "0.0")
             lblW4.Text = Format(.inH.dW4, "0.0") : lblW5.Text = Format(.inH.dW5, "0.0")
             lblWL.Text = Format(.Long_w, "0.0") : lblWWL.Text = Format(.Entyoku_ShortW, "0.0")
@@ -230,7 +230,7 @@ Partial Public Class frmInpHari
     End Sub
 
     ''' <summary>
-    ''' Writes every plain input of the form into CurrentSection.inH and refreshes L0 and the
+    ''' Writes every plain input of the form into iH.inH and refreshes L0 and the
     ''' enabled state. Runs only once Load has filled the controls (tfEdit). cmbMFw also takes
     ''' typed values, hence its TextChanged.
     ''' </summary>
@@ -242,7 +242,7 @@ Partial Public Class frmInpHari
             chkJikuForce.CheckedChanged, chkJikuForce.Click, chkSoutai.CheckedChanged,
             cmbMFw.SelectedIndexChanged, cmbMFf.SelectedIndexChanged, cmbLFw.SelectedIndexChanged, cmbLFf.SelectedIndexChanged, cmbRFw.SelectedIndexChanged, cmbRFf.SelectedIndexChanged, cmbMFw.TextChanged
         If Not tfEdit Then Exit Sub
-        With CurrentSection.inH
+        With iH.inH
             .sFL = txtFL.Text : .stX = txtX.Text : .stY = txtY.Text : .sSign = txtSign.Text
             .iLS = nudSpanL.Value : .iL1 = nudL1.Value : .iL2 = nudL2.Value : .iL3 = nudL3.Value : .iL4 = nudL4.Value
             .iL5 = nudL5.Value : .iL6 = nudL6.Value : .iL7 = nudL7.Value : .iL8 = nudL8.Value
@@ -290,7 +290,7 @@ Partial Public Class frmInpHari
 
     Private Sub cmbSyubetu_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSyubetu.SelectedIndexChanged
         If Not tfEdit Then Exit Sub
-        CurrentSection.inH.indexSyubetu = CShort(cmbSyubetu.SelectedIndex)
+        iH.inH.indexSyubetu = CShort(cmbSyubetu.SelectedIndex)
         Fill_cmbSetugou()
         cmbSetugou.SelectedIndex = 0
     End Sub
@@ -313,8 +313,8 @@ Partial Public Class frmInpHari
         Dim sp() As String = s.Split("-"c)
         Dim f As String = ""
         If sp.Length = 2 Then f = If(sp(0) = "BH", CStr(Get_Fillet_t(Val(sp(1).Split("x"c)(2)))), CStr(Get_Fillet_Size(sp(1))))
-        Get_Hari_Size(CurrentSection, n, s)
-        With CurrentSection.inH
+        Get_Hari_Size(iH, n, s)
+        With iH.inH
             Select Case n
                 Case 0 : .sMHariSize = s : .sMFillet = f : lblMHHariSize.Text = s
                 Case 1 : .sLHariSize = s : .sLFillet = f : lblLHHariSize.Text = s
@@ -373,7 +373,7 @@ Partial Public Class frmInpHari
     End Sub
 
     Private Sub btnCheckW_Click(sender As Object, e As EventArgs) Handles btnCheckW.Click
-        Calc_iH(CurrentSection)
+        Calc_iH(iH)
         Show_W()
     End Sub
 

@@ -54,11 +54,11 @@ Partial Public Class frmInpHari
 
         If nDelRows > 0 Then dgvRing.Rows.RemoveAt(CInt(nDelRows - 1))
 
-        CurrentSection.nRing = 0
+        iH.nRing = 0
         sErrRing_No = ""
 
-        ReDim CurrentSection.mRing(0)
-        ReDim CurrentSection.mZone(39)
+        ReDim iH.mRing(0)
+        ReDim iH.mZone(39)
 
         With dgvRing
             For iRows = 0 To CShort(dgvRing.RowCount - 1)
@@ -129,7 +129,7 @@ Partial Public Class frmInpHari
 
                 ' Mode 1 reads each ring's pitch from column 2. Other modes read the position from
                 ' column 3, and the missing one is derived after sorting.
-                Select Case CurrentSection.inH.nchkSoutai
+                Select Case iH.inH.nchkSoutai
                     Case 1       'LH価格長さあり
                         If .Rows(iRows).Cells(2).Value Is Nothing Then
                             nErrStype = 1
@@ -221,11 +221,11 @@ Partial Public Class frmInpHari
                 Select Case nErr + nErrD + nErrStype + nErrOp
                     Case 0
                         '↓////////////////////↓エラーデータをセットしない↓////////////////////↓
-                        CurrentSection.nRing = CShort(CurrentSection.nRing + 1)
+                        iH.nRing = CShort(iH.nRing + 1)
                         ' The count is raised before ReDim Preserve, so rings occupy indexes 1 to
                         ' nRing and slot 0 stays unused.
-                        ReDim Preserve CurrentSection.mRing(CurrentSection.nRing)
-                        With CurrentSection.mRing(CurrentSection.nRing)
+                        ReDim Preserve iH.mRing(iH.nRing)
+                        With iH.mRing(iH.nRing)
                             .sRingNo = sRingNo           'リング番号
                             .s_RingType = sRingType              'リングタイプ
                             .n_OpE = n_OpE               '作業範囲ｵﾌﾟｼｮﾝE
@@ -236,7 +236,7 @@ Partial Public Class frmInpHari
                             .isToku = isTokuKAP          '特注フラグ
                             .sToku = sTokuKAP            '特注ﾏｽﾀ名称
                             .nTokuListNo = get_TokuListNo(sTokuKAP)
-                            Select Case CurrentSection.inH.nchkSoutai
+                            Select Case iH.inH.nchkSoutai
                                 Case 1       'LH価格長さあり
                                     .pLh = mdlEGRing.Round_2M(pLh)
                                 Case Else
@@ -270,7 +270,7 @@ Partial Public Class frmInpHari
                                 .inpQhu2 = dQhu2
                             End If
 
-                            Select Case CurrentSection.inH.MFw
+                            Select Case iH.inH.MFw
                                 Case 235
                                     ' The default force is looked up by the ring diameter in mm
                                     ' plus a zone suffix, e.g. d = 0.5 gives "500ZE". The key uses
@@ -280,14 +280,14 @@ Partial Public Class frmInpHari
                                     .F_DefE = mdlEGRing.ForceTableInstance.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZE"))
                             End Select
 
-                            Select Case CurrentSection.inH.MFw
+                            Select Case iH.inH.MFw
                                 Case 235
                                     .F_DefN = mdlEGRing.ForceTableInstance.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
                                 Case Else
                                     .F_DefN = mdlEGRing.ForceTableInstance.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
                             End Select
 
-                            Select Case CurrentSection.inH.MFw
+                            Select Case iH.inH.MFw
                                 Case 235
                                     .F_DefS = mdlEGRing.ForceTableInstance.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZS"))
                                 Case Else
@@ -310,7 +310,7 @@ Partial Public Class frmInpHari
             Return -1
         End If
 
-        If CurrentSection.nRing = 0 Then
+        If iH.nRing = 0 Then
             sErrRows = "リングが入力されていません。"
             MessageBox.Show(sErrRows)
             Return -1
@@ -318,20 +318,20 @@ Partial Public Class frmInpHari
 
         'iH,mRingに格納
         'ＫＡＰ呼び出し以外ならLhを再計算
-        If CurrentSection.inH.nchkSoutai = 1 Then
+        If iH.inH.nchkSoutai = 1 Then
             Dim p_sum As Double
             p_sum = 0
             ' In pitch mode Lh is the running sum of pitches, e.g. pitches 1.2 and 0.8 give Lh 1.2
             ' and 2.0. Ring i is written back to grid row i-1.
-            For iRows = 1 To CurrentSection.nRing
-                With CurrentSection.mRing(iRows)
+            For iRows = 1 To iH.nRing
+                With iH.mRing(iRows)
                     p_sum = p_sum + .pLh
                     .Lh = mdlEGRing.Round_2M(p_sum)
                 End With
             Next
 
-            For iRows = 1 To CurrentSection.nRing
-                With CurrentSection.mRing(iRows)
+            For iRows = 1 To iH.nRing
+                With iH.mRing(iRows)
                     dgvRing.Rows(iRows - 1).Cells(3).Value = .Lh * 1000
                 End With
             Next
@@ -341,8 +341,8 @@ Partial Public Class frmInpHari
             ' or below zero breaks that order.
             With lstSort                               'Lh_pにてソートする
                 lstSort.Items.Clear()
-                For iRows = 1 To CurrentSection.nRing
-                    .Items.Add(Format(CurrentSection.mRing(iRows).Lh * 1000, "000000") & "_" & Format(iRows, "000"))
+                For iRows = 1 To iH.nRing
+                    .Items.Add(Format(iH.mRing(iRows).Lh * 1000, "000000") & "_" & Format(iRows, "000"))
                 Next
             End With
 
@@ -355,32 +355,32 @@ Partial Public Class frmInpHari
             Dim mRingSort As typeH
             ' The rings are copied to a scratch array first because the reorder below overwrites
             ' the same slots it reads from.
-            ReDim mRingSort.mRing(CShort(CurrentSection.nRing))
-            For iRows = 1 To CurrentSection.nRing
-                Copy_mRing(mRingSort.mRing(iRows), CurrentSection.mRing(iRows))
+            ReDim mRingSort.mRing(CShort(iH.nRing))
+            For iRows = 1 To iH.nRing
+                Copy_mRing(mRingSort.mRing(iRows), iH.mRing(iRows))
             Next
 
             Dim i_Row_arr As Short
 
-            For iRows = 1 To CurrentSection.nRing
+            For iRows = 1 To iH.nRing
                 sWk = CStr(lstSort.Items.Item(iRows - 1))
                 arr = sWk.Split(CType("_", Char))
                 ' The part after the underscore is the ring's index before sorting, so ring n
                 ' takes the record that sits at the nth position in list order.
                 i_Row_arr = CShort(Val(arr(1)))
-                Copy_mRing(CurrentSection.mRing(iRows), mRingSort.mRing(i_Row_arr))
+                Copy_mRing(iH.mRing(iRows), mRingSort.mRing(i_Row_arr))
             Next
 
             ' Pitches are rebuilt as gaps between sorted positions, e.g. Lh 1.2 and 2.0 give pLh
             ' 1.2 and 0.8.
-            CurrentSection.mRing(1).pLh = mdlEGRing.Round_2M(CurrentSection.mRing(1).Lh)
+            iH.mRing(1).pLh = mdlEGRing.Round_2M(iH.mRing(1).Lh)
 
-            For iRows = 2 To CurrentSection.nRing
-                CurrentSection.mRing(iRows).pLh = mdlEGRing.Round_2M(CurrentSection.mRing(iRows).Lh - CurrentSection.mRing(iRows - 1).Lh)
+            For iRows = 2 To iH.nRing
+                iH.mRing(iRows).pLh = mdlEGRing.Round_2M(iH.mRing(iRows).Lh - iH.mRing(iRows - 1).Lh)
             Next
 
-            For iRows = 1 To CurrentSection.nRing
-                With CurrentSection.mRing(iRows)
+            For iRows = 1 To iH.nRing
+                With iH.mRing(iRows)
                     dgvRing.Rows(iRows - 1).Cells(0).Value = .sRingNo
                     dgvRing.Rows(iRows - 1).Cells(num_30_sRingType).Value = .s_RingType
                     Select Case .s_RingType
@@ -419,17 +419,17 @@ Partial Public Class frmInpHari
 
         ' Each ring is checked on its own before the section-wide checks, which read the checked
         ' rings.
-        For iRows = 1 To CurrentSection.nRing
-            Check_Ring(CurrentSection, CurrentSection.mRing(iRows))
+        For iRows = 1 To iH.nRing
+            Check_Ring(iH, iH.mRing(iRows))
         Next
 
-        Check_LHK_P(CurrentSection)
-        Check_PP(CurrentSection)
+        Check_LHK_P(iH)
+        Check_PP(iH)
 
         'D総合判定
-        For iRows = 1 To CurrentSection.nRing
-            If CurrentSection.mRing(iRows).sHantei <> "OK" Then
-                CurrentSection.sAllHantei = "NG"
+        For iRows = 1 To iH.nRing
+            If iH.mRing(iRows).sHantei <> "OK" Then
+                iH.sAllHantei = "NG"
                 Exit For
             End If
         Next
@@ -437,27 +437,27 @@ Partial Public Class frmInpHari
         ' With no deleted row, the verdict from the first pass stands and the function returns
         ' without running Do_Kentou or redrawing the grid.
         If nDelRows <= 0 Then Return 0
-        CurrentSection.sAllHantei = "-"
+        iH.sAllHantei = "-"
 
-        If CurrentSection.nRing <= 0 Then
+        If iH.nRing <= 0 Then
             Return 0
         End If
 
         ' After a deletion the overall verdict starts at OK and the checks run again, so only a
         ' ring that is not OK can set NG.
-        CurrentSection.sAllHantei = "OK"
+        iH.sAllHantei = "OK"
 
-        For iRows = 1 To CurrentSection.nRing
-            Check_Ring(CurrentSection, CurrentSection.mRing(iRows))
+        For iRows = 1 To iH.nRing
+            Check_Ring(iH, iH.mRing(iRows))
         Next
 
-        Check_LHK_P(CurrentSection)
-        Check_PP(CurrentSection)
+        Check_LHK_P(iH)
+        Check_PP(iH)
 
         'D総合判定
-        For iRows = 1 To CurrentSection.nRing
-            If CurrentSection.mRing(iRows).sHantei <> "OK" Then
-                CurrentSection.sAllHantei = "NG"
+        For iRows = 1 To iH.nRing
+            If iH.mRing(iRows).sHantei <> "OK" Then
+                iH.sAllHantei = "NG"
                 Exit For
             End If
         Next
@@ -467,15 +467,15 @@ Partial Public Class frmInpHari
     End Function
 
     ''' <summary>
-    ''' The check of CurrentSection, the same steps Calc_AllHari runs for one beam: Calc_iH, the
+    ''' The check of iH, the same steps Calc_AllHari runs for one beam: Calc_iH, the
     ''' ring checks, the beam verdict and Calc_Zone.
     ''' </summary>
     Private Sub Do_Kentou()
         Dim j As Short
-        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
-        ReDim CurrentSection.mZone(39)
-        Calc_iH(CurrentSection)
-        With CurrentSection
+        iH.iL0 = Calc_iL0(iH.inH)
+        ReDim iH.mZone(39)
+        Calc_iH(iH)
+        With iH
             .sAllHantei = "-"
             If .nRing > 0 Then
                 .sAllHantei = "OK"
@@ -485,24 +485,24 @@ Partial Public Class frmInpHari
                     .mRing(j).J08_LHK_NG = "" : .mRing(j).J09_P_NG = ""
                     ' 空または EG 以外のリングは検討せず H_NG とする
                     If .mRing(j).s_RingType = "" Or .mRing(j).s_RingType = "EG" Then
-                        Check_Ring(CurrentSection, .mRing(j))
+                        Check_Ring(iH, .mRing(j))
                     Else
                         .mRing(j).sHantei = "H_NG"
                     End If
                 Next
-                Check_LHK_P(CurrentSection)
-                Check_PP(CurrentSection)
+                Check_LHK_P(iH)
+                Check_PP(iH)
                 For j = 1 To .nRing
                     If .mRing(j).sHantei <> "OK" Then .sAllHantei = "NG" : Exit For
                 Next
             End If
         End With
-        Calc_Zone(CurrentSection)
+        Calc_Zone(iH)
         Show_W()
     End Sub
 
     ''' <summary>
-    ''' Rewrites the grid from CurrentSection.mRing: every column Get_Ring reads (0-6, 9-12, 15-30)
+    ''' Rewrites the grid from iH.mRing: every column Get_Ring reads (0-6, 9-12, 15-30)
     ''' in the same units, then the results through Show_dgvRing_Kekka.
     ''' </summary>
     Private Sub Show_dgvRing_All()
@@ -511,9 +511,9 @@ Partial Public Class frmInpHari
         Dim s1, s30 As String
         fCellValueChanged = 1
         dgvRing.Rows.Clear()
-        For i = 1 To CurrentSection.nRing
+        For i = 1 To iH.nRing
             r = dgvRing.Rows(dgvRing.Rows.Add())
-            With CurrentSection.mRing(i)
+            With iH.mRing(i)
                 ' 孔径の表示は Get_Ring の並べ替え後と同じ
                 s1 = "適用外" : s30 = .s_RingType
                 If .s_RingType = "" Or .s_RingType = "EG" Then
@@ -591,10 +591,10 @@ Partial Public Class frmInpHari
         For Each c As DataGridViewCell In dgvRing.SelectedCells
             sel.Add(c.RowIndex)
         Next
-        For i = 1 To CurrentSection.nRing
-            f.clstRingNo.Items.Add(CurrentSection.mRing(i).sRingNo, sel.Contains(i - 1))
+        For i = 1 To iH.nRing
+            f.clstRingNo.Items.Add(iH.mRing(i).sRingNo, sel.Contains(i - 1))
         Next
-        If CurrentSection.nRing > 0 Then f.clstRingNo.SelectedIndex = Math.Max(0, Math.Min(dgvRing.CurrentCellAddress.Y, CurrentSection.nRing - 1))
+        If iH.nRing > 0 Then f.clstRingNo.SelectedIndex = Math.Max(0, Math.Min(dgvRing.CurrentCellAddress.Y, iH.nRing - 1))
         f.ShowDialog(Me)
         f.Dispose()
         Show_dgvRing_All()
@@ -654,7 +654,7 @@ Partial Public Class frmInpHari
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         If dgvRing.RowCount > 0 AndAlso Get_Ring(0) <> 0 Then Exit Sub
         Do_Kentou()
-        mHari(nowHari) = CurrentSection
+        mHari(nowHari) = iH
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
@@ -690,8 +690,8 @@ Partial Public Class frmInpHari
         Dim iRows As Integer
 
         'dgvR更新
-        For iRows = 1 To CurrentSection.nRing
-            With CurrentSection.mRing(iRows)
+        For iRows = 1 To iH.nRing
+            With iH.mRing(iRows)
                 If mMuhokyou.fSetMuhokyou And .fFusaiyou = True Then
                     sRing = CStr(FN_d_Φ(.d))
                 Else
@@ -734,7 +734,7 @@ Partial Public Class frmInpHari
             Case 0
                 ' With rings present, the delete button's state is left unchanged and only the
                 ' detail button is enabled.
-                If CurrentSection.nRing = 0 Then
+                If iH.nRing = 0 Then
                     btnDelRing.Enabled = False
                     btnRingDetail.Enabled = False
                 Else
@@ -744,7 +744,7 @@ Partial Public Class frmInpHari
             ' Rings loaded in KAP mode cannot be deleted, so the delete button is always disabled
             ' here.
             Case 1, 2 'KAPモードにて読み込み
-                If CurrentSection.nRing = 0 Then
+                If iH.nRing = 0 Then
                     btnDelRing.Enabled = False
                     btnRingDetail.Enabled = False
                 Else

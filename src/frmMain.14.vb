@@ -274,7 +274,7 @@ Partial Public Class frmMain
 
         nowHari = nHari
         sInpHariMode = "ADD"
-        CurrentSection = mHari(nHari)
+        iH = mHari(nHari)
 
         'WLを別にする場合
         Input.inH.nchkW1 = 1
@@ -328,7 +328,7 @@ Partial Public Class frmMain
             dgvHRing.Rows.Clear() : dgvZone.Rows.Clear()
             mKAP.fLoadKAP = 0 : mKAP.strLoadKAP = ""
 
-            CurrentSection.nRing = 0
+            iH.nRing = 0
             Set_Btn()
             m_Doc.fEdit = False
 
@@ -408,7 +408,7 @@ Partial Public Class frmMain
         nowHari = 0
         dgvHari.Rows.Clear()
         dgvHRing.Rows.Clear() : dgvZone.Rows.Clear()
-        CurrentSection.nRing = 0
+        iH.nRing = 0
 
         With mMuhokyou
             .fSetMuhokyou = False

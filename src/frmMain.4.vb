@@ -363,7 +363,7 @@ Partial Public Class frmMain
             ' the menus are refreshed.
             ReDim mHari(0)
             nowHari = 0
-            CurrentSection.nRing = 0
+            iH.nRing = 0
             Set_Btn()
             Exit Sub
         End If
@@ -521,7 +521,7 @@ Partial Public Class frmMain
 
 
         '  ’指定の梁Noのレコード
-        CurrentSection = mHari(n)
+        iH = mHari(n)
 
 
         '  Ringデータの数調査
@@ -529,7 +529,7 @@ Partial Public Class frmMain
         ' The first pass counts the zones with nNG 0 so RowCount matches the number of rows the
         ' second pass writes. Zones with nNG not 0 get no row.
         For i = 1 To 39
-            If CurrentSection.mZone(i).nNG = 0 Then
+            If iH.mZone(i).nNG = 0 Then
                 rec_cnt += 1
             End If
         Next
@@ -545,7 +545,7 @@ Partial Public Class frmMain
         '  Zone
         With dgvZone
             For i = 1 To 39
-                qZ = CurrentSection.mZone(i)
+                qZ = iH.mZone(i)
                 If qZ.nNG = 0 Then
                     rec_cnt += 1
                     With .Rows(rec_cnt - 1)
@@ -577,7 +577,7 @@ Partial Public Class frmMain
 
         ' A negative fDiffH adds a note that the E ranges assume the central section outside the
         ' plastic zone.
-        If CurrentSection.fDiffH < 0 Then
+        If iH.fDiffH < 0 Then
             tslDiffH.Text = "※一覧表の[E]の範囲は、中央断面、塑性化領域外の場合です。端部断面および塑性化領域範囲は別途ご確認下さい。"
         Else
             tslDiffH.Text = ""
@@ -721,10 +721,10 @@ Partial Public Class frmMain
         For i = 1 To 39
             orgZone(i) = mHari(nowHari).mZone(i)
         Next
-        CurrentSection = mHari(nowHari)
+        iH = mHari(nowHari)
         ' The section being edited starts with a new, default-valued zone array. The earlier zones
         ' survive only in orgZone.
-        ReDim CurrentSection.mZone(39)
+        ReDim iH.mZone(39)
 
         '  データ入力 & 編集
         Dim fInpHari As New frmInpHari

@@ -134,7 +134,7 @@ Imaging.PixelFormat.Format32bppArgb)
     Private Sub Print_MQPreview()
         ' Writes the current section back into mHari before previewing, so the printout shows its
         ' latest values.
-        mHari(nowHari) = CurrentSection
+        mHari(nowHari) = iH
         ' StandardPrintController renders the pages without the printing-progress dialog.
         frmMain.PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
 
@@ -214,19 +214,19 @@ Imaging.PixelFormat.Format32bppArgb)
 
         k = clstRingNo.SelectedIndex
         ' The list is 0-based and mRing is 1-based, so item k shows ring k + 1.
-        CurrentRing = CurrentSection.mRing(k + 1)
+        CurrentRing = iH.mRing(k + 1)
 
         lblRingNo.Text = CurrentRing.sRingNo
 
         img_MQ = New Bitmap(picM_Q.Width, picM_Q.Height)
         g = Graphics.FromImage(img_MQ)
         g.Clear(System.Drawing.Color.White)
-        Draw_MQ_Graph2(g, CurrentSection, CurrentRing, 0, 0, picM_Q.Width, picM_Q.Height, CurrentRing.J05_RT_NG, "IMG")
+        Draw_MQ_Graph2(g, iH, CurrentRing, 0, 0, picM_Q.Width, picM_Q.Height, CurrentRing.J05_RT_NG, "IMG")
         g.Dispose()
         Dim oldImg As Image = picM_Q.Image
         picM_Q.Image = img_MQ
         If oldImg IsNot Nothing Then oldImg.Dispose()
-        Show_Ring(CurrentRing, CurrentSection)
+        Show_Ring(CurrentRing, iH)
     End Sub
 
     Private Sub BbtnClstAllOn_Click(sender As Object, e As EventArgs) Handles BbtnClstAllOn.Click
@@ -234,7 +234,7 @@ Imaging.PixelFormat.Format32bppArgb)
         With clstRingNo
             ' Checkbox k - 1 stands for ring k. These loops assume the list holds nRing items in
             ' ring order.
-            For k = 1 To CurrentSection.nRing
+            For k = 1 To iH.nRing
                 .SetItemChecked(k - 1, True)
             Next
         End With
@@ -243,7 +243,7 @@ Imaging.PixelFormat.Format32bppArgb)
     Private Sub BbtnClstRev_Click(sender As Object, e As EventArgs) Handles BbtnClstRev.Click
         Dim k As Short
         With clstRingNo
-            For k = 1 To CurrentSection.nRing
+            For k = 1 To iH.nRing
                 If .GetItemChecked(k - 1) = False Then
                     .SetItemChecked(k - 1, True)
                 Else
@@ -257,7 +257,7 @@ Imaging.PixelFormat.Format32bppArgb)
     Private Sub BbtnClstAllOff_Click(sender As Object, e As EventArgs) Handles BbtnClstAllOff.Click
         Dim k As Short
         With clstRingNo
-            For k = 1 To CurrentSection.nRing
+            For k = 1 To iH.nRing
                 .SetItemChecked(k - 1, False)
             Next
         End With
@@ -266,9 +266,9 @@ Imaging.PixelFormat.Format32bppArgb)
     Private Sub btnClstNGOn_Click(sender As Object, e As EventArgs) Handles btnClstNGOn.Click
         Dim k As Short
         With clstRingNo
-            For k = 1 To CurrentSection.nRing
+            For k = 1 To iH.nRing
                 ' Any verdict other than exactly "OK" counts as NG and gets checked.
-                If CurrentSection.mRing(k).sHantei = "OK" Then
+                If iH.mRing(k).sHantei = "OK" Then
                     .SetItemChecked(k - 1, False)
                 Else
                     .SetItemChecked(k - 1, True)
@@ -290,36 +290,36 @@ Imaging.PixelFormat.Format32bppArgb)
             kRing = clstRingNo.SelectedIndex
             ' Stores the stress values from the dialog into the section before re-checking, so
             ' that ring is checked with the new input.
-            CurrentSection.mRing(kRing + 1) = CurrentRing
+            iH.mRing(kRing + 1) = CurrentRing
             ' The overall verdict starts at OK and turns NG below if any ring is not OK.
-            CurrentSection.sAllHantei = "OK"
-            For n = 1 To CurrentSection.nRing
-                Check_Ring(CurrentSection, CurrentSection.mRing(n))
+            iH.sAllHantei = "OK"
+            For n = 1 To iH.nRing
+                Check_Ring(iH, iH.mRing(n))
             Next
             ' The section-wide checks run after every ring has been checked.
-            Check_LHK_P(CurrentSection)
-            Check_PP(CurrentSection)
+            Check_LHK_P(iH)
+            Check_PP(iH)
 
             ' The verdicts are scanned only after all three check steps, so ring-level and
             ' section-level results both count.
-            For n = 1 To CurrentSection.nRing
-                If CurrentSection.mRing(n).sHantei <> "OK" Then
-                    CurrentSection.sAllHantei = "NG"
+            For n = 1 To iH.nRing
+                If iH.mRing(n).sHantei <> "OK" Then
+                    iH.sAllHantei = "NG"
                     Exit For
                 End If
             Next
 
             ' Reloads the ring from the section after the checks, so the graph and labels come
             ' from the re-checked data.
-            CurrentRing = CurrentSection.mRing(kRing + 1)
+            CurrentRing = iH.mRing(kRing + 1)
             img_MQ = New Bitmap(picM_Q.Width, picM_Q.Height)
             g = Graphics.FromImage(img_MQ)
             g.Clear(System.Drawing.Color.White)
-            Draw_MQ_Graph2(g, CurrentSection, CurrentRing, 0, 0, picM_Q.Width, picM_Q.Height, CurrentRing.J05_RT_NG, "IMG")
+            Draw_MQ_Graph2(g, iH, CurrentRing, 0, 0, picM_Q.Width, picM_Q.Height, CurrentRing.J05_RT_NG, "IMG")
             g.Dispose()
             picM_Q.Image = img_MQ
-            Show_Ring(CurrentRing, CurrentSection)
-            CurrentSection.mRing(kRing + 1) = CurrentRing
+            Show_Ring(CurrentRing, iH)
+            iH.mRing(kRing + 1) = CurrentRing
         End If
     End Sub
 

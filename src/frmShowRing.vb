@@ -98,7 +98,7 @@ Partial Public Class frmShowRing
         End If
 
         ' 梁条件: the beam that the rings belong to, in the words of the printed sheet (Get_InfoHari).
-        With CurrentSection
+        With iH
             lblHariSyubetu.Text = Choose(.inH.indexSyubetu + 1, "大梁", "小梁", "片持ち梁")
             lblHariSign.Text = .inH.sSign
             lblHariSize.Text = .inH.sMHariSize

@@ -567,7 +567,7 @@ Exit_Sub:
         End If
 
         ' This is evaluated once for the governing Mp and then shared by every size.
-        nSuperLong = mdl_Calc_Ouryoku.Is_SuperLong(CurrentSection, dMp)
+        nSuperLong = mdl_Calc_Ouryoku.Is_SuperLong(iH, dMp)
 
         '型式ごとの検討
         For iZone = 1 To 39

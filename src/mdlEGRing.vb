@@ -55,7 +55,7 @@ Partial Module mdlEGRing
     ''' </summary>
     Public mHari() As typeH
     Public nHari As Short
-    Public CurrentSection As typeH
+    Public iH As typeH
     Public orgRing() As typeR
     Public orgnRing As Short
     Public orgZone() As typeZ
@@ -114,7 +114,7 @@ Partial Module mdlEGRing
 
                 ' Show_Check_outH has no member parameter, so the shared outH must be assigned
                 ' before each call.
-                outH = CurrentSection
+                outH = iH
                 Call Show_Check_outH(1)
                 frmCheck.Text = "検討結果（" & outH.inH.sSign & "）"
                 frmCheck.ShowDialog()

@@ -729,7 +729,7 @@ Module mdl_IO_EGD
             End If
         End If
         Load_EGD = 0
-        CurrentSection = Nothing
+        iH = Nothing
     End Function
     ''' <summary>
     ''' Fills mTeki from TEKIYOU, TEKIYOU3, TEKIYOU4 and TEKIYOU5 in the MAIN section. Each block

@@ -743,7 +743,7 @@ CSV_READ_END:
                                 sjTYPE_E = .E * 1000
                                 sjTYPE_N = .d * 1000
                                 'MODE
-                                If mMuhokyou.fSetMuhokyou = True And CurrentSection.inH.nSetugou_6 >= 0 Then
+                                If mMuhokyou.fSetMuhokyou = True And iH.inH.nSetugou_6 >= 0 Then
                                     Select Case .nMuhoType
                                         Case 0 : sjTYPE_Mode = "NO"
                                         Case 1

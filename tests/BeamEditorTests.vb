@@ -109,7 +109,7 @@ Public Class BeamEditorTests
                    rowsInEditor = f.dgvRing.RowCount
                    Click(f.dgvRing, 0)
                    f.btnDelRing.PerformClick()
-                   ringsAfterDelete = CurrentSection.nRing
+                   ringsAfterDelete = iH.nRing
                    f.Cancel_Button.PerformClick()
                End Sub)
         Assert.Equal(2, rowsInEditor)
@@ -179,8 +179,8 @@ Public Class BeamEditorTests
                     Fill(f, "H-600x200x11x17", 30, {New String() {"200", "1500", "200"}})
                     f.dgvRing.Rows(0).Cells(1).Value = "適用外"
                     f.dgvRing.Rows(0).Cells(30).Value = "500"
-                    f.btnConsider.PerformClick() : d.Add(CurrentSection.mRing(1).d)
-                    f.btnConsider.PerformClick() : d.Add(CurrentSection.mRing(1).d)
+                    f.btnConsider.PerformClick() : d.Add(iH.mRing(1).d)
+                    f.btnConsider.PerformClick() : d.Add(iH.mRing(1).d)
                     f.Cancel_Button.PerformClick()
                 End Sub)
         Assert.Equal({0.5, 0.5}, d)
@@ -195,18 +195,18 @@ Public Class BeamEditorTests
                     f.nudSpanL.Value = 6000 : f.nudL1.Value = 400 : f.nudL2.Value = 400
                     f.cmbSyubetu.SelectedIndex = 0 : f.cmbSetugou.SelectedIndex = 2          '大梁 ピン-剛
                     f.cmbLTan.SelectedIndex = 1 : f.cmbRTan.SelectedIndex = 1                '[柱] … [梁]
-                    got.Add(CurrentSection.inH.nSetugou & " " & CurrentSection.inH.sSetugou & " " & f.lblL0.Text)
+                    got.Add(iH.inH.nSetugou & " " & iH.inH.sSetugou & " " & f.lblL0.Text)
                     f.cmbSyubetu.SelectedIndex = 1                                          '小梁 → ピン-ピン [梁][梁]
-                    got.Add(CurrentSection.inH.nSetugou & " " & CurrentSection.inH.sSetugou & " " & f.lblL0.Text)
+                    got.Add(iH.inH.nSetugou & " " & iH.inH.sSetugou & " " & f.lblL0.Text)
                     f.cmbSyubetu.SelectedIndex = 2 : f.cmbLTan.SelectedIndex = 1             '片持ち（左支持）[梁]
-                    got.Add(CurrentSection.inH.nSetugou & " " & CurrentSection.inH.sSetugou & " " & f.cmbRTan.Enabled)
+                    got.Add(iH.inH.nSetugou & " " & iH.inH.sSetugou & " " & f.cmbRTan.Enabled)
                     f.Cancel_Button.PerformClick()
                 End Sub)
         Assert.Equal({"11 [柱]ピン-剛[梁] L0=5,600.0", "12 [梁]ピン-ピン[梁] L0=6,000.0", "17 片持ち（左支持）[梁] False"}, got)
     End Sub
 
     ' The ring check of a beam (as Calc_AllHari runs it for each beam) takes the axial-force
-    ' stress from that beam's section, not from whichever beam CurrentSection last held.
+    ' stress from that beam's section, not from whichever beam iH last held.
     <Fact>
     Public Sub EveryBeamIsCheckedOnItsOwnSection()
         Dim a, b As typeH
@@ -222,10 +222,10 @@ Public Class BeamEditorTests
                     f.OK_Button.PerformClick()
                     b = mHari(nHari)
                 End Sub)
-        Dim keep As typeH = CurrentSection
+        Dim keep As typeH = iH
         Try
             Dim run = Function(current As typeH) As String
-                          CurrentSection = current
+                          iH = current
                           Dim t As typeH = a
                           t.mRing = CType(a.mRing.Clone(), typeR())
                           Check_Ring(t, t.mRing(1))
@@ -233,7 +233,7 @@ Public Class BeamEditorTests
                       End Function
             Assert.Equal(run(a), run(b))
         Finally
-            CurrentSection = keep
+            iH = keep
         End Try
     End Sub
 

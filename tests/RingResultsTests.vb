@@ -22,11 +22,11 @@ Public Class RingResultsTests
         mHari(nHari).inH.nchkW1 = 1 : mHari(nHari).inH.nchkW2 = 1 : mHari(nHari).inH.nchkW3 = 1
         ReDim mHari(nHari).mZone(39)
         nowHari = nHari
-        CurrentSection = mHari(nHari)
-        CurrentSection.nRing = lh.Length
-        ReDim CurrentSection.mRing(lh.Length)
+        iH = mHari(nHari)
+        iH.nRing = lh.Length
+        ReDim iH.mRing(lh.Length)
         For i As Integer = 1 To lh.Length
-            With CurrentSection.mRing(i)
+            With iH.mRing(i)
                 .sRingNo = "R" & i : .s_RingType = "EG" : .d = 0.1 : .d_KAP = 0.1
                 .Lh = lh(i - 1) : .E = If(i = 1, 0, 0.1)
                 .F_DefE = ForceTableInstance.F_DefF(Get_DNS("100ZE"))
@@ -34,18 +34,18 @@ Public Class RingResultsTests
                 .F_DefS = ForceTableInstance.F_DefF(Get_DNS("100ZS"))
             End With
         Next
-        CurrentSection.iL0 = Calc_iL0(CurrentSection.inH)
-        Calc_iH(CurrentSection)
-        For i As Integer = 1 To CurrentSection.nRing
-            Check_Ring(CurrentSection, CurrentSection.mRing(i))
+        iH.iL0 = Calc_iL0(iH.inH)
+        Calc_iH(iH)
+        For i As Integer = 1 To iH.nRing
+            Check_Ring(iH, iH.mRing(i))
         Next
-        Check_LHK_P(CurrentSection)
-        Check_PP(CurrentSection)
-        CurrentSection.sAllHantei = "OK"
-        For i As Integer = 1 To CurrentSection.nRing
-            If CurrentSection.mRing(i).sHantei <> "OK" Then CurrentSection.sAllHantei = "NG"
+        Check_LHK_P(iH)
+        Check_PP(iH)
+        iH.sAllHantei = "OK"
+        For i As Integer = 1 To iH.nRing
+            If iH.mRing(i).sHantei <> "OK" Then iH.sAllHantei = "NG"
         Next
-        mHari(nHari) = CurrentSection
+        mHari(nHari) = iH
     End Sub
 
     ' Opens frmShowRing as the editor's btnRingDetail does (clstRingNo filled with the ring
@@ -53,8 +53,8 @@ Public Class RingResultsTests
     Private Shared Sub RingDetail(ByVal act As Action(Of frmShowRing))
         Dim f As New frmShowRing
         Dim err As Exception = Nothing
-        For i As Integer = 1 To CurrentSection.nRing
-            f.clstRingNo.Items.Add(CurrentSection.mRing(i).sRingNo)
+        For i As Integer = 1 To iH.nRing
+            f.clstRingNo.Items.Add(iH.mRing(i).sRingNo)
         Next
         Answer(Of frmShowRing)(Sub(x)
                                    Try
@@ -92,7 +92,7 @@ Public Class RingResultsTests
         NewBeam(1.0, 2.0)
         RingDetail(Sub(f)
                        f.clstRingNo.SelectedIndex = 1
-                       Dim r As typeR = CurrentSection.mRing(2)
+                       Dim r As typeR = iH.mRing(2)
                        Assert.Equal("R2", f.lblRingNo.Text)
                        Assert.Equal("100ZE", f.lblKatasiki.Text)
                        Assert.Equal(Format(r.OE_Mhl * 1000, "0.0"), f.lbl_Mhl.Text)
@@ -120,13 +120,13 @@ Public Class RingResultsTests
         Try
             RingDetail(Sub(f)
                            f.clstRingNo.SelectedIndex = 1
-                           Assert.Equal("OK", CurrentSection.mRing(2).sHantei)
+                           Assert.Equal("OK", iH.mRing(2).sHantei)
                            Answer(Of dlgInpStress)(Sub(d)
                                                        d.nudQhl.Value = 500
                                                        d.OK_Button.PerformClick()
                                                    End Sub)
                            f.btnInpStress.PerformClick()
-                           With CurrentSection.mRing(2)
+                           With iH.mRing(2)
                                Assert.Equal(1, .nInpStress)
                                Assert.Equal(0.5, .inpQhl, 6)
                                Assert.Equal("L_NG", .J13_L_NG)
@@ -190,7 +190,7 @@ Public Class RingResultsTests
     <Fact>
     Public Sub MQPreviewPrintsARingLeftOut()
         NewBeam(1.0)
-        CurrentSection.mRing(1).fFusaiyou = True
+        iH.mRing(1).fFusaiyou = True
         mMuhokyou.fSetMuhokyou = True
         Dim pages As Integer = 0
         Dim count As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
@@ -272,7 +272,7 @@ Public Class RingResultsTests
             Next
             RingDetail(Sub(f)
                            Assert.Equal("大梁", f.lblHariSyubetu.Text)
-                           Assert.Equal(CurrentSection.inH.sMHariSize, f.lblHariSize.Text)
+                           Assert.Equal(iH.inH.sMHariSize, f.lblHariSize.Text)
                            Assert.Equal("5,600", f.lblHariLo.Text)
                        End Sub)
         Finally
@@ -321,7 +321,7 @@ Public Class RingResultsTests
                                                        d.Cancel_Button.PerformClick()
                                                    End Sub)
                            f.btnInpStress.PerformClick()
-                           Assert.Equal(0, CurrentSection.mRing(2).nInpStress)
+                           Assert.Equal(0, iH.mRing(2).nInpStress)
                            Assert.Equal("孔位置応力", f.lblStress.Text)
                            Answer(Of dlgInpStress)(Sub(d)
                                                        d.nudQhl.Value = 500
@@ -337,10 +337,10 @@ Public Class RingResultsTests
                                                    End Sub)
                            f.btnInpStress.PerformClick()
                            Assert.Equal("個別応力設定", caption())
-                           Assert.Equal(0, CurrentSection.mRing(2).nInpStress)
-                           Assert.Equal("OK", CurrentSection.mRing(2).sHantei)
+                           Assert.Equal(0, iH.mRing(2).nInpStress)
+                           Assert.Equal("OK", iH.mRing(2).sHantei)
                            Assert.Equal("孔位置応力", f.lblStress.Text)
-                           Assert.Equal(Format(CurrentSection.mRing(2).OH_dQhl * 1000, "0.0"), f.lbl_dQhl.Text)
+                           Assert.Equal(Format(iH.mRing(2).OH_dQhl * 1000, "0.0"), f.lbl_dQhl.Text)
                        End Sub)
         Finally
             mKankyou.nOptionON = 0 : mKankyou.fOpt_Kobetu = 0
@@ -352,7 +352,7 @@ Public Class RingResultsTests
     <Fact>
     Public Sub RingLeftOutShowsDashes()
         NewBeam(1.0, 2.0)
-        CurrentSection.mRing(1).fFusaiyou = True
+        iH.mRing(1).fFusaiyou = True
         mMuhokyou.fSetMuhokyou = True
         Try
             RingDetail(Sub(f)
