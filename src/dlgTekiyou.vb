@@ -1028,7 +1028,7 @@ Public Class dlgTekiyou
                 btnLogin.Text = "追加機能"
                 '   メニューを不表示
                 frmMain.tsmLogout.Visible = False
-                frmMain.LogoutSeparator.Visible = False
+                frmMain.tsmSep1.Visible = False
                 lblLogin.Visible = False
                 pnlLogin.Visible = False
 
@@ -1061,7 +1061,7 @@ Public Class dlgTekiyou
                 pnlLogin.Visible = True
                 'メニューを表示
                 frmMain.tsmLogout.Visible = True
-                frmMain.LogoutSeparator.Visible = True
+                frmMain.tsmSep1.Visible = True
             Else
 
             End If

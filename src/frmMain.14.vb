@@ -799,7 +799,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' A login is asked for only while fLogin is not -1. Cancelling it leaves the menu unchanged.
     ''' </summary>
-    Private Sub tsmMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassificationMenuItem.Click
+    Private Sub tsmMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMuhokyou.Click
 
         Dim Muokdlg As Boolean
         With mMuhokyou
@@ -823,7 +823,7 @@ Partial Public Class frmMain
         End With
 
         If Muokdlg Then
-            tsmLogout.Visible = True : LogoutSeparator.Visible = True
+            tsmLogout.Visible = True : tsmSep1.Visible = True
 
             Dim f As New dlgMuhokyou
             Dim ret As System.Windows.Forms.DialogResult
@@ -850,7 +850,7 @@ Partial Public Class frmMain
                         ' After the first OK the menu switches to "change", and the reset entry
                         ' becomes available.
                         If .fSetMuhokyou Then
-                            ClassificationMenuItem.Text = "区分設定変更(&C)" : ClassificationResetMenuItem.Visible = True
+                            tsmMuhokyou.Text = "区分設定変更(&C)" : tsmDeMuhokyou.Visible = True
 
                         End If
                 End Select
@@ -994,7 +994,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Clears both list flags, so the next classification starts from a fresh default list.
     ''' </summary>
-    Private Sub tsmDeMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassificationResetMenuItem.Click
+    Private Sub tsmDeMuhokyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmDeMuhokyou.Click
         Dim strQ As String, ret As Integer
 
         strQ = "区分設定を解除します。"
@@ -1014,8 +1014,8 @@ Partial Public Class frmMain
 
             Me.Cursor = Cursors.Default
 
-            ClassificationMenuItem.Text = "区分設定(&C)"
-            ClassificationResetMenuItem.Visible = False
+            tsmMuhokyou.Text = "区分設定(&C)"
+            tsmDeMuhokyou.Visible = False
         End With
     End Sub
 End Class

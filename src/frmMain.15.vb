@@ -19,9 +19,9 @@ Partial Public Class frmMain
             tsmAddItems.Visible = False
         End If
         If IsSpecialOption() = 1 Then
-            SpecialOrderMenuItem.Visible = True
+            tsmTokutyuu.Visible = True
         Else
-            SpecialOrderMenuItem.Visible = False
+            tsmTokutyuu.Visible = False
         End If
     End Sub
 
@@ -29,11 +29,11 @@ Partial Public Class frmMain
         With mMuhokyou
             ' Once the classification is set, the menu offers a change and the reset item appears.
             If .fSetMuhokyou = True Then
-                ClassificationMenuItem.Text = "区分設定変更(&C)"
-                ClassificationResetMenuItem.Visible = True
+                tsmMuhokyou.Text = "区分設定変更(&C)"
+                tsmDeMuhokyou.Visible = True
             Else
-                ClassificationMenuItem.Text = "区分設定(&C)"
-                ClassificationResetMenuItem.Visible = False
+                tsmMuhokyou.Text = "区分設定(&C)"
+                tsmDeMuhokyou.Visible = False
             End If
         End With
     End Sub
@@ -68,7 +68,7 @@ Partial Public Class frmMain
         End If
 
         tsmLogout.Visible = False
-        LogoutSeparator.Visible = False
+        tsmSep1.Visible = False
     End Sub
 
     Private Sub Set_RingCSV_Res()
@@ -171,7 +171,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsmTokutyuu_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-    Handles SpecialOrderMenuItem.Click
+    Handles tsmTokutyuu.Click
         Dim dlgT As New dlgTokutyuu
         dlgT.ShowDialog(Me)
         dlgT.Close()
@@ -197,7 +197,7 @@ Partial Public Class frmMain
         Call SaveAs_bSJ_CSV_New()
     End Sub
 
-    Private Sub tsmbSJ_Click(sender As Object, e As EventArgs) Handles SjMenuItem.Click
+    Private Sub tsmbSJ_Click(sender As Object, e As EventArgs) Handles tsmbSJ.Click
 
     End Sub
 

@@ -23,7 +23,7 @@ Partial Class frmMain
         Me.tsmEGRExport = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmKAPRelease = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SjMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmbSJ = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmbSJ_CSV_Read = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmbSJ_CSV_Out = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
@@ -52,12 +52,12 @@ Partial Class frmMain
         Me.tsmTekiyou = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmKankyou = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ClassificationMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ClassificationResetMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmMuhokyou = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmDeMuhokyou = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmAddItems = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SpecialOrderMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.LogoutSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmTokutyuu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmSep1 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmLogout = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmTorisetu = New System.Windows.Forms.ToolStripMenuItem()
@@ -171,7 +171,7 @@ Partial Class frmMain
         '
         'tsmFile
         '
-        Me.tsmFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmNew, Me.tsmOpen, Me.tsmSave, Me.tsmSaveAs, Me.ToolStripMenuItem3, Me.tsmKAP, Me.SjMenuItem, Me.tsmWriteCSV, Me.ToolStripSeparator4, Me.tsmPrint, Me.tsmExcel, Me.tsmExit})
+        Me.tsmFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmNew, Me.tsmOpen, Me.tsmSave, Me.tsmSaveAs, Me.ToolStripMenuItem3, Me.tsmKAP, Me.tsmbSJ, Me.tsmWriteCSV, Me.ToolStripSeparator4, Me.tsmPrint, Me.tsmExcel, Me.tsmExit})
         Me.tsmFile.Name = "tsmFile"
         Me.tsmFile.Text = "ファイル(&F)"
         Me.tsmNew.Name = "tsmNew"
@@ -201,11 +201,11 @@ Partial Class frmMain
         Me.tsmKAPRelease.Name = "tsmKAPRelease"
         Me.tsmKAPRelease.Text = "KAP連携解除(&L)"
         '
-        'SjMenuItem
+        'tsmbSJ
         '
-        Me.SjMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmbSJ_CSV_Read, Me.tsmbSJ_CSV_Out, Me.ToolStripSeparator11, Me.tsm_ibSJ_CSV_Read, Me.tsm_ibSJ_CSV_Out})
-        Me.SjMenuItem.Name = "SjMenuItem"
-        Me.SjMenuItem.Text = "bSJ連携(&B)"
+        Me.tsmbSJ.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmbSJ_CSV_Read, Me.tsmbSJ_CSV_Out, Me.ToolStripSeparator11, Me.tsm_ibSJ_CSV_Read, Me.tsm_ibSJ_CSV_Out})
+        Me.tsmbSJ.Name = "tsmbSJ"
+        Me.tsmbSJ.Text = "bSJ連携(&B)"
         Me.tsmbSJ_CSV_Read.Name = "tsmbSJ_CSV_Read"
         Me.tsmbSJ_CSV_Read.Text = "bSJ CSV読み込み(&R)..."
         Me.tsmbSJ_CSV_Out.Name = "tsmbSJ_CSV_Out"
@@ -259,21 +259,21 @@ Partial Class frmMain
         '
         'tsmOption
         '
-        Me.tsmOption.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmTekiyou, Me.tsmKankyou, Me.ToolStripMenuItem6, Me.ClassificationMenuItem, Me.ClassificationResetMenuItem, Me.ToolStripSeparator10, Me.tsmAddItems, Me.SpecialOrderMenuItem, Me.LogoutSeparator, Me.tsmLogout})
+        Me.tsmOption.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmTekiyou, Me.tsmKankyou, Me.ToolStripMenuItem6, Me.tsmMuhokyou, Me.tsmDeMuhokyou, Me.ToolStripSeparator10, Me.tsmAddItems, Me.tsmTokutyuu, Me.tsmSep1, Me.tsmLogout})
         Me.tsmOption.Name = "tsmOption"
         Me.tsmOption.Text = "設定(&S)"
         Me.tsmTekiyou.Name = "tsmTekiyou"
         Me.tsmTekiyou.Text = "適用範囲(&T)..."
         Me.tsmKankyou.Name = "tsmKankyou"
         Me.tsmKankyou.Text = "環境設定(&K)..."
-        Me.ClassificationMenuItem.Name = "ClassificationMenuItem"
-        Me.ClassificationMenuItem.Text = "区分設定(&C)"
-        Me.ClassificationResetMenuItem.Name = "ClassificationResetMenuItem"
-        Me.ClassificationResetMenuItem.Text = "区分設定解除(&R)"
+        Me.tsmMuhokyou.Name = "tsmMuhokyou"
+        Me.tsmMuhokyou.Text = "区分設定(&C)"
+        Me.tsmDeMuhokyou.Name = "tsmDeMuhokyou"
+        Me.tsmDeMuhokyou.Text = "区分設定解除(&R)"
         Me.tsmAddItems.Name = "tsmAddItems"
         Me.tsmAddItems.Text = "追加項目(&I)..."
-        Me.SpecialOrderMenuItem.Name = "SpecialOrderMenuItem"
-        Me.SpecialOrderMenuItem.Text = "特注リング設定(&O)..."
+        Me.tsmTokutyuu.Name = "tsmTokutyuu"
+        Me.tsmTokutyuu.Text = "特注リング設定(&O)..."
         Me.tsmLogout.Name = "tsmLogout"
         Me.tsmLogout.Text = "ログアウト(&L)"
         '
@@ -289,8 +289,8 @@ Partial Class frmMain
         Me.tsmAbout.Name = "tsmAbout"
         Me.tsmAbout.Text = "バージョン情報(&A)..."
         Me.tsmWriteCSV.Visible = False
-        Me.ClassificationResetMenuItem.Visible = False
-        Me.LogoutSeparator.Visible = False
+        Me.tsmDeMuhokyou.Visible = False
+        Me.tsmSep1.Visible = False
         Me.tsmLogout.Visible = False
         Me.tsmExcel.Visible = False
         '

@@ -36,10 +36,10 @@ Partial Public Class frmMain
         'ログインチェック
         If Not Check_Login() = -1 Then
             ' Only a Check_Login result of -1 shows the logout menu. Any other value hides it.
-            LogoutSeparator.Visible = False
+            tsmSep1.Visible = False
             tsmLogout.Visible = False
         Else
-            LogoutSeparator.Visible = True      'メニュー セパレータ
+            tsmSep1.Visible = True      'メニュー セパレータ
             tsmLogout.Visible = True    'メニュー ログアウト
         End If
 

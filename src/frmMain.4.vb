@@ -18,9 +18,9 @@ Partial Public Class frmMain
 
         '  整理表データ操作の表示・非表示
         If mKankyou.nchkbSJ = 0 Then
-            SjMenuItem.Visible = False
+            tsmbSJ.Visible = False
         Else
-            SjMenuItem.Visible = True
+            tsmbSJ.Visible = True
         End If
 
         '  データ無し

@@ -101,8 +101,8 @@ Partial Class frmMain
     Friend WithEvents tsbCalc As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsmSaveKAP As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmOption As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ClassificationMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ClassificationResetMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmMuhokyou As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmDeMuhokyou As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn30 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn29 As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -116,7 +116,7 @@ Partial Class frmMain
     Friend WithEvents Column6 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column8 As System.Windows.Forms.DataGridViewCheckBoxColumn
-    Friend WithEvents LogoutSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmSep1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsmLogout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmWriteCSV As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
@@ -140,11 +140,11 @@ Partial Class frmMain
     Friend WithEvents PictureE As System.Windows.Forms.PictureBox
     Friend WithEvents Picture123 As System.Windows.Forms.PictureBox
     Friend WithEvents tsmAddItems As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SpecialOrderMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmTokutyuu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsbExcel As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsmExcel As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SjMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmbSJ As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmbSJ_CSV_Read As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmbSJ_CSV_Out As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator

@@ -277,24 +277,24 @@ Public Class SettingsTests
                                        d.dgvMuhokyou.Rows(0).Cells(4).Value = "A"
                                        d.OK_Button.PerformClick()
                                    End Sub)
-            f.ClassificationMenuItem.PerformClick()
+            f.tsmMuhokyou.PerformClick()
             Assert.True(zones)
             Assert.True(noArrow)
             Assert.True(mMuhokyou.fSetMuhokyou)
             Assert.Equal("A", mHari(1).inH.sHokyouType_AK)
             Assert.Equal("A", f.dgvHari.Rows(0).Cells(8).Value)
-            Assert.Equal("区分設定変更(&C)", f.ClassificationMenuItem.Text)
+            Assert.Equal("区分設定変更(&C)", f.tsmMuhokyou.Text)
             Assert.Equal(2.0, GetPrivateProfileDbl("M_KUBUN", "P150", 0, sInifileName))
 
             AnswerMessage(DialogResult.Yes, Sub(m) box(0) = MessageText(m))
-            f.ClassificationResetMenuItem.PerformClick()
+            f.tsmDeMuhokyou.PerformClick()
             Assert.False(mMuhokyou.fSetMuhokyou)
-            Assert.Equal("区分設定(&C)", f.ClassificationMenuItem.Text)
+            Assert.Equal("区分設定(&C)", f.tsmMuhokyou.Text)
         Finally
             mMuhokyou.fLogin = 0
             mMuhokyou.fSetMuhokyou = False
             mMuhokyou.fSetFirstMuList = False
-            f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
+            f.tsmLogout.Visible = False : f.tsmSep1.Visible = False
             NoBeams(f)
         End Try
     End Sub
@@ -316,14 +316,14 @@ Public Class SettingsTests
                                        stays = d.Visible
                                        d.Cancel_Button.PerformClick()
                                    End Sub)
-            f.ClassificationMenuItem.PerformClick()
+            f.tsmMuhokyou.PerformClick()
             Assert.Equal("補強タイプの整合性が不正です。", box(0))
             Assert.True(stays)
             Assert.False(mMuhokyou.fSetMuhokyou)
         Finally
             mMuhokyou.fLogin = 0
             mMuhokyou.fSetFirstMuList = False
-            f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
+            f.tsmLogout.Visible = False : f.tsmSep1.Visible = False
             NoBeams(f)
         End Try
     End Sub
@@ -343,7 +343,7 @@ Public Class SettingsTests
                                 opened = Application.OpenForms.OfType(Of dlgMuhokyou)().Any()
                                 d.Cancel_Button.PerformClick()
                             End Sub)
-        f.ClassificationMenuItem.PerformClick()
+        f.tsmMuhokyou.PerformClick()
         Assert.Equal("シリアル番号または解除キーが正しくありません。", box(0))
         Assert.Equal(0, mMuhokyou.fLogin)
         Assert.False(opened)
@@ -356,7 +356,7 @@ Public Class SettingsTests
         Dim f As frmMain = Main()
         Dim box(0) As String
         mMuhokyou.fLogin = -1
-        f.tsmLogout.Visible = True : f.LogoutSeparator.Visible = True
+        f.tsmLogout.Visible = True : f.tsmSep1.Visible = True
         Try
             AnswerMessage(DialogResult.Cancel, Sub(m) box(0) = MessageText(m))
             f.tsmLogout.PerformClick()
@@ -370,7 +370,7 @@ Public Class SettingsTests
             Assert.Equal("", Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & sLoginSection).GetValue("ReleaseKey"))
         Finally
             mMuhokyou.fLogin = 0
-            f.tsmLogout.Visible = False : f.LogoutSeparator.Visible = False
+            f.tsmLogout.Visible = False : f.tsmSep1.Visible = False
         End Try
     End Sub
 
@@ -408,7 +408,7 @@ Public Class SettingsTests
         mKankyou.fOpt_Tokutyuu = -1
         Try
             f.tsmOption.PerformClick()
-            Assert.True(f.SpecialOrderMenuItem.Available)
+            Assert.True(f.tsmTokutyuu.Available)
             For Each kei As Decimal In {650D, 660D}
                 Answer(Of dlgTokutyuu)(Sub(d)
                                            d.txtEda.Text = "2"
@@ -416,7 +416,7 @@ Public Class SettingsTests
                                            d.dgvDan.Rows(3).Cells(0).Value = True
                                            d.OK_Button.PerformClick()
                                        End Sub)
-                f.SpecialOrderMenuItem.PerformClick()
+                f.tsmTokutyuu.PerformClick()
             Next
             Assert.Equal(1, mTokuList.n)
             Assert.Equal("600T2", mTokuList.mTList(1).sKeiT & mTokuList.mTList(1).sEda)
@@ -430,7 +430,7 @@ Public Class SettingsTests
                                        d.nudKei.Value = 700D
                                        d.Cancel_Button.PerformClick()
                                    End Sub)
-            f.SpecialOrderMenuItem.PerformClick()
+            f.tsmTokutyuu.PerformClick()
             Assert.Equal(660.0, mDefToku.dKei)
         Finally
             mDefToku = saved
