@@ -29,9 +29,9 @@ Partial Module mdlEGRing
         sStr = sReadStr.Split("|"c)
         If sStr.Length >= 4 Then
             gOutSize(0) = Val(sStr(2)) / 1000
-            N1Limits(0) = Val(sStr(0))
-            N2Limits(0) = Val(sStr(1))
-            FsValues(0) = Val(sStr(3))
+            gN1(0) = Val(sStr(0))
+            gN2(0) = Val(sStr(1))
+            gFs(0) = Val(sStr(3))
         ElseIf t_iH.inH.MFw <> 235 Then
             t_iH.mZone(n).nNG = 1
             Exit Sub
@@ -43,9 +43,9 @@ Partial Module mdlEGRing
         sStr = sReadStr.Split("|"c)
         If sStr.Length >= 4 Then
             gOutSize(1) = Val(sStr(2)) / 1000
-            N1Limits(1) = Val(sStr(0))
-            N2Limits(1) = Val(sStr(1))
-            FsValues(1) = Val(sStr(3))
+            gN1(1) = Val(sStr(0))
+            gN2(1) = Val(sStr(1))
+            gFs(1) = Val(sStr(3))
         ElseIf t_iH.inH.MFw = 235 Then
             t_iH.mZone(n).nNG = 1
             Exit Sub
@@ -55,17 +55,17 @@ Partial Module mdlEGRing
         '大梁フランジの限界サイズ 300,400系用
         Select Case mKankyou.nOptionRingF
             Case 1 '半 325
-                FsValues(0) = 325
-                FsValues(1) = 325
+                gFs(0) = 325
+                gFs(1) = 325
             Case 2 '広 355
-                FsValues(0) = 355
-                FsValues(1) = 355
+                gFs(0) = 355
+                gFs(1) = 355
             Case 3 '超広 385
-                FsValues(0) = 385
-                FsValues(1) = 385
+                gFs(0) = 385
+                gFs(1) = 385
             Case 4 '特広 440
-                FsValues(0) = 440
-                FsValues(1) = 440
+                gFs(0) = 440
+                gFs(1) = 440
         End Select
 
         Dim sStr2 As String = ""
@@ -77,13 +77,13 @@ Partial Module mdlEGRing
         If t_iH.inH.MFw = 235 Then
             sStr2 = sEG_RING400300_Name
             dOS = gOutSize(1)
-            dN1 = N1Limits(1)
-            dN2 = N2Limits(1)
+            dN1 = gN1(1)
+            dN2 = gN2(1)
         Else
             sStr2 = sEG_RING300_Name
             dOS = gOutSize(0)
-            dN1 = N1Limits(0)
-            dN2 = N2Limits(0)
+            dN1 = gN1(0)
+            dN2 = gN2(0)
         End If
         ' The web thickness is converted to mm to compare with N1/N2, e.g. tw 0.009 gives 9. The
         ' range is inclusive at both ends.
@@ -106,8 +106,8 @@ Partial Module mdlEGRing
 
         sStr = sReadStr.Split("|"c)
         ' Td and Pr are module-wide and are overwritten by every call that gets this far.
-        RingDimensionTd = Val(sStr(0)) / 1000
-        RingDimensionPr = Val(sStr(1)) / 1000
+        gTd = Val(sStr(0)) / 1000
+        gPr = Val(sStr(1)) / 1000
 
         Dim oR2 As Short
         Dim oR3 As Short

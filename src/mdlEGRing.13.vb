@@ -121,14 +121,14 @@ Partial Module mdlEGRing
         '************************
         Select Case nTan
             Case 0
-                ' A web strength of exactly 235 selects the second name and FsValues(1). FsValues
+                ' A web strength of exactly 235 selects the second name and gFs(1). gFs
                 ' must hold at least two entries.
                 If t_H.inH.MFw = 235 Then
                     sKaKnM = sEG_RING400300_Name
-                    tmp = FsValues(1)
+                    tmp = gFs(1)
                 Else
                     sKaKnM = sEG_RING300_Name
-                    tmp = FsValues(0)
+                    tmp = gFs(0)
                 End If
                 t_D = t_H.D
                 tB = t_H.B
@@ -141,10 +141,10 @@ Partial Module mdlEGRing
             Case 1
                 If t_H.inH.LFw = 235 Then
                     sKaKnM = sEG_RING400300_Name
-                    tmp = FsValues(1)
+                    tmp = gFs(1)
                 Else
                     sKaKnM = sEG_RING300_Name
-                    tmp = FsValues(0)
+                    tmp = gFs(0)
                 End If
                 t_D = t_H.L_D
                 tB = t_H.L_B
@@ -157,10 +157,10 @@ Partial Module mdlEGRing
             Case 2
                 If t_H.inH.RFw = 235 Then
                     sKaKnM = sEG_RING400300_Name
-                    tmp = FsValues(1)
+                    tmp = gFs(1)
                 Else
                     sKaKnM = sEG_RING300_Name
-                    tmp = FsValues(0)
+                    tmp = gFs(0)
                 End If
                 t_D = t_H.R_D
                 tB = t_H.R_B
@@ -175,8 +175,8 @@ Partial Module mdlEGRing
         t_Ds = Val(strKata) / 1000
         Ds = t_Ds / 2#
         Fy_w = tmp
-        tdTd = RingDimensionTd
-        tdPr = RingDimensionPr
+        tdTd = gTd
+        tdPr = gPr
 
         ' xk is half of t_Ds relative to web height h. Both are in the same 1/1000-scaled units.
         xk = Ds / tPh

@@ -175,27 +175,27 @@ Partial Module mdlEGRing
         End If
         dOldversion = 0.0
         dNewVersion = 0.0
-        sJIS_H2_Name = sDBPath & JisH2DbFile
+        sJIS_H2_Name = sDBPath & sJIS_H2_edb
         If System.IO.File.Exists(sJIS_H2_Name) = True Then
             dOldversion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sJIS_H2_Name)
-            dNewVersion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sAppPath & "DB\" & JisH2DbFile)
+            dNewVersion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sAppPath & "DB\" & sJIS_H2_edb)
             If dOldversion < dNewVersion Then
-                System.IO.File.Copy(sAppPath & "DB\" & JisH2DbFile, sJIS_H2_Name, True)
+                System.IO.File.Copy(sAppPath & "DB\" & sJIS_H2_edb, sJIS_H2_Name, True)
             End If
         Else
-            System.IO.File.Copy(sAppPath & "DB\" & JisH2DbFile, sJIS_H2_Name)
+            System.IO.File.Copy(sAppPath & "DB\" & sJIS_H2_edb, sJIS_H2_Name)
         End If
         dOldversion = 0.0
         dNewVersion = 0.0
-        sOM_H2_Name = sDBPath & OmH2DbFile
+        sOM_H2_Name = sDBPath & sOM_H2_edb
         If System.IO.File.Exists(sOM_H2_Name) = True Then
             dOldversion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sOM_H2_Name)
-            dNewVersion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sAppPath & "DB\" & OmH2DbFile)
+            dNewVersion = GetPrivateProfile_Version("HEADER", "VERSION", 0.0#, sAppPath & "DB\" & sOM_H2_edb)
             If dOldversion < dNewVersion Then
-                System.IO.File.Copy(sAppPath & "DB\" & OmH2DbFile, sOM_H2_Name, True)
+                System.IO.File.Copy(sAppPath & "DB\" & sOM_H2_edb, sOM_H2_Name, True)
             End If
         Else
-            System.IO.File.Copy(sAppPath & "DB\" & OmH2DbFile, sOM_H2_Name)
+            System.IO.File.Copy(sAppPath & "DB\" & sOM_H2_edb, sOM_H2_Name)
         End If
         '集計表テンプレートファイル
         sSummary_xltx_FullPath = sDBPath & sSummary_xltx

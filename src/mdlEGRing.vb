@@ -5,8 +5,8 @@ Partial Module mdlEGRing
     Public sEG_RING400203_edb As String = "EG_RING400203.edb"
     Public sEG_RING300_edb As String = "EG_RING300.edb"
     Public sEG_RING400300_edb As String = "EG_RING400300.edb"
-    Public JisH2DbFile As String = "JIS_H2.edb"
-    Public OmH2DbFile As String = "OM_H2.edb"
+    Public sJIS_H2_edb As String = "JIS_H2.edb"
+    Public sOM_H2_edb As String = "OM_H2.edb"
 
     Public sInifile As String = "EG_Ring3.ini"
     Public sNGListfile As String = "NG_LIST.lst"
@@ -95,9 +95,9 @@ Partial Module mdlEGRing
     ''' A VB upper bound of 1 gives two elements; the (2) arrays below hold three each.
     ''' </summary>
     Public gOutSize(1) As Double
-    Public N1Limits(2) As Short, N2Limits(2) As Short, FsValues(2) As Double
+    Public gN1(2) As Short, gN2(2) As Short, gFs(2) As Double
     Public gN1_235(2) As Short, gN2_235(2) As Short, gFs_235(2) As Double 'LV.H 補間値
-    Public RingDimensionTd As Double, RingDimensionPr As Double 'R補正：下外径
+    Public gTd As Double, gPr As Double 'R補正：下外径
 
     Public Sub Show_Check(ByVal tMode As Short)
         ' This runs for every tMode. A tMode other than 0 or 1 returns after it without opening
