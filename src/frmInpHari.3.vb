@@ -3,11 +3,6 @@ Option Explicit On
 Partial Public Class frmInpHari
     Inherits System.Windows.Forms.Form
 
-    Private Const ColMhp1 As Integer = 22
-    Private Const ColQhp1 As Integer = 23
-    Private Const ColMhp2 As Integer = 24
-    Private Const ColQhp2 As Integer = 25
-
     ''' <summary>
     ''' nDelRows is a 1-based grid row to delete first, and 0 or less deletes nothing. Returns -1
     ''' when any row is incomplete or no ring was entered, otherwise 0.
@@ -197,16 +192,16 @@ Partial Public Class frmInpHari
                 ' converted from grid units by /1000 and rounded.
                 If .Rows(iRows).Cells(15).Value = "★" Then
                     nInpStress = 1
-                    dMhl = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(16).Value / 1000))
+                    dMhl = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_16_Mhl).Value / 1000))
                     dQhl = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_17_Qhl).Value / 1000))
                     dMhy1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_18_Mhy1).Value / 1000))
                     dQhy1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_19_Qhy1).Value / 1000))
                     dMhy2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_20_Mhy2).Value / 1000))
                     dQhy2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_21_Qhy2).Value / 1000))
-                    dMhp1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(ColMhp1).Value / 1000))
-                    dQhp1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(ColQhp1).Value / 1000))
-                    dMhp2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(ColMhp2).Value / 1000))
-                    dQhp2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(ColQhp2).Value / 1000))
+                    dMhp1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_22_Mhp1).Value / 1000))
+                    dQhp1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_23_Qhp1).Value / 1000))
+                    dMhp2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_24_Mhp2).Value / 1000))
+                    dQhp2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_25_Qhp2).Value / 1000))
                     dMhu1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_26_Mhu1).Value / 1000))
                     dQhu1 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_27_Qhu1).Value / 1000))
                     dMhu2 = mdlEGRing.Round_6mm(CDbl(.Rows(iRows).Cells(num_28_Mhu2).Value / 1000))
