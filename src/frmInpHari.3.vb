@@ -350,7 +350,7 @@ Partial Public Class frmInpHari
             Dim mRingSort As typeH
             ' The rings are copied to a scratch array first because the reorder below overwrites
             ' the same slots it reads from.
-            ReDim mRingSort.mRing(CShort(iH.nRing))
+            ReDim mRingSort.mRing(iH.nRing)
             For iRows = 1 To iH.nRing
                 Copy_mRing(mRingSort.mRing(iRows), iH.mRing(iRows))
             Next

@@ -130,7 +130,7 @@ Partial Module mdlEGRing
                             '   Ra
                             '==========================================================================================================
                             '{
-                            strdcm = CStr(.sDSizeNS)
+                            strdcm = .sDSizeNS
                             ' Size codes map to zone numbers 1 to 39 with each size's codes in E,
                             ' N, S order, so an N code is always followed by its S code. The _S
                             ' block depends on this when it reads mZone(nSetugou + 1). Sizes from

@@ -275,7 +275,7 @@ Partial Module mdlEGRing
             '   R1/2▲8000 - 200 x 13
             s1 = tsSize.Split(CChar("x"))
             di = Val(s1(Math.Min(2, s1.Length - 1)))
-            Get_Fillet_Size = CType(Get_Fillet_t(di), String)
+            Get_Fillet_Size = Get_Fillet_t(di)
         End If
 
     End Function
