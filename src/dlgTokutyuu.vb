@@ -45,7 +45,7 @@ Public Class dlgTokutyuu
     End Sub
 
     ''' <summary>
-    ''' The flags are stored as 1 or 0, the values the calculation tests for (mdlEGRing.8.vb).
+    ''' The flags are stored as 1 or 0, the values the calculation tests for (mdlEGRing.SpecialRingCheck.vb).
     ''' </summary>
     Private Function Cell(ByVal dgv As DataGridView, ByVal r As Integer, ByVal c As Integer) As Double
         If c = 0 Then Return If(CBool(dgv.Rows(r).Cells(0).Value), 1, 0)
