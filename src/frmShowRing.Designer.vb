@@ -131,44 +131,44 @@ Partial Class frmShowRing
     Friend WithEvents btnClstNGOn As System.Windows.Forms.Button
     Friend WithEvents lblRingNo As System.Windows.Forms.Label
     Friend WithEvents btnInpStress As System.Windows.Forms.Button
-    Friend WithEvents ReadoutP22Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutUqktLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutP21Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutUmktLabel As System.Windows.Forms.Label
+    Friend WithEvents lblP22 As System.Windows.Forms.Label
+    Friend WithEvents lbl_UQKT As System.Windows.Forms.Label
+    Friend WithEvents lblP21 As System.Windows.Forms.Label
+    Friend WithEvents lbl_UMKT As System.Windows.Forms.Label
     Friend WithEvents lblUSimbola As System.Windows.Forms.Label
     Friend WithEvents lblUSimbolb As System.Windows.Forms.Label
-    Friend WithEvents ReadoutUQLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutUMLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutDqhu2Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHr1Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutDmhu2Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHr3Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHh1aLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHr2Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHh2aLabel As System.Windows.Forms.Label
+    Friend WithEvents lblU_Q As System.Windows.Forms.Label
+    Friend WithEvents lblU_M As System.Windows.Forms.Label
+    Friend WithEvents lbl_dQhu2 As System.Windows.Forms.Label
+    Friend WithEvents lblU_HR1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_dMhu2 As System.Windows.Forms.Label
+    Friend WithEvents lblU_HR3 As System.Windows.Forms.Label
+    Friend WithEvents lblU_HH1a As System.Windows.Forms.Label
+    Friend WithEvents lblU_HR2 As System.Windows.Forms.Label
+    Friend WithEvents lblU_HH2a As System.Windows.Forms.Label
     Friend WithEvents lblDecision15b As System.Windows.Forms.Label
-    Friend WithEvents ReadoutMhuLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutMhfuLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutQhuLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHh2bLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHh1bLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutDmhu1Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutDqhu1Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutP2Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHr4Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutMhtuLabel As System.Windows.Forms.Label
+    Friend WithEvents lbl_Mhu As System.Windows.Forms.Label
+    Friend WithEvents lbl_Mhfu As System.Windows.Forms.Label
+    Friend WithEvents lbl_Qhu As System.Windows.Forms.Label
+    Friend WithEvents lblU_HH2b As System.Windows.Forms.Label
+    Friend WithEvents lblU_HH1b As System.Windows.Forms.Label
+    Friend WithEvents lbl_dMhu1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_dQhu1 As System.Windows.Forms.Label
+    Friend WithEvents lblP2 As System.Windows.Forms.Label
+    Friend WithEvents lblU_HR4 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Mhtu As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Label25 As System.Windows.Forms.Label
-    Friend WithEvents ReadoutMhtlLabel As System.Windows.Forms.Label
+    Friend WithEvents lbl_Mhtl As System.Windows.Forms.Label
     Friend WithEvents lbl_Mhty As System.Windows.Forms.Label
-    Friend WithEvents ReadoutMhtpLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutHr5Label As System.Windows.Forms.Label
-    Friend WithEvents ReadoutRqhuLabel As System.Windows.Forms.Label
+    Friend WithEvents lbl_Mhtp As System.Windows.Forms.Label
+    Friend WithEvents lblU_HR5 As System.Windows.Forms.Label
+    Friend WithEvents lbl_RQhu As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents Label30 As System.Windows.Forms.Label
-    Friend WithEvents ReadoutRqhlLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutRqhyLabel As System.Windows.Forms.Label
-    Friend WithEvents ReadoutRqhpLabel As System.Windows.Forms.Label
+    Friend WithEvents lbl_RQhl As System.Windows.Forms.Label
+    Friend WithEvents lbl_RQhy As System.Windows.Forms.Label
+    Friend WithEvents lbl_RQhp As System.Windows.Forms.Label
 End Class

@@ -8,45 +8,45 @@ Partial Class frmShowRing
     Private Sub InitializeComponent()
         Me.picM_Q = New System.Windows.Forms.PictureBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.ReadoutHr5Label = New System.Windows.Forms.Label()
-        Me.ReadoutRqhuLabel = New System.Windows.Forms.Label()
+        Me.lblU_HR5 = New System.Windows.Forms.Label()
+        Me.lbl_RQhu = New System.Windows.Forms.Label()
         Me.Label28 = New System.Windows.Forms.Label()
         Me.Label29 = New System.Windows.Forms.Label()
         Me.Label30 = New System.Windows.Forms.Label()
-        Me.ReadoutRqhlLabel = New System.Windows.Forms.Label()
-        Me.ReadoutRqhyLabel = New System.Windows.Forms.Label()
-        Me.ReadoutRqhpLabel = New System.Windows.Forms.Label()
-        Me.ReadoutHr4Label = New System.Windows.Forms.Label()
-        Me.ReadoutMhtuLabel = New System.Windows.Forms.Label()
+        Me.lbl_RQhl = New System.Windows.Forms.Label()
+        Me.lbl_RQhy = New System.Windows.Forms.Label()
+        Me.lbl_RQhp = New System.Windows.Forms.Label()
+        Me.lblU_HR4 = New System.Windows.Forms.Label()
+        Me.lbl_Mhtu = New System.Windows.Forms.Label()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Label25 = New System.Windows.Forms.Label()
-        Me.ReadoutMhtlLabel = New System.Windows.Forms.Label()
+        Me.lbl_Mhtl = New System.Windows.Forms.Label()
         Me.lbl_Mhty = New System.Windows.Forms.Label()
-        Me.ReadoutMhtpLabel = New System.Windows.Forms.Label()
-        Me.ReadoutP22Label = New System.Windows.Forms.Label()
-        Me.ReadoutUqktLabel = New System.Windows.Forms.Label()
-        Me.ReadoutP21Label = New System.Windows.Forms.Label()
-        Me.ReadoutUmktLabel = New System.Windows.Forms.Label()
+        Me.lbl_Mhtp = New System.Windows.Forms.Label()
+        Me.lblP22 = New System.Windows.Forms.Label()
+        Me.lbl_UQKT = New System.Windows.Forms.Label()
+        Me.lblP21 = New System.Windows.Forms.Label()
+        Me.lbl_UMKT = New System.Windows.Forms.Label()
         Me.lblUSimbola = New System.Windows.Forms.Label()
         Me.lblUSimbolb = New System.Windows.Forms.Label()
-        Me.ReadoutUQLabel = New System.Windows.Forms.Label()
-        Me.ReadoutUMLabel = New System.Windows.Forms.Label()
-        Me.ReadoutDqhu2Label = New System.Windows.Forms.Label()
-        Me.ReadoutHr1Label = New System.Windows.Forms.Label()
-        Me.ReadoutDmhu2Label = New System.Windows.Forms.Label()
-        Me.ReadoutHr3Label = New System.Windows.Forms.Label()
-        Me.ReadoutHh1aLabel = New System.Windows.Forms.Label()
-        Me.ReadoutHr2Label = New System.Windows.Forms.Label()
-        Me.ReadoutHh2aLabel = New System.Windows.Forms.Label()
+        Me.lblU_Q = New System.Windows.Forms.Label()
+        Me.lblU_M = New System.Windows.Forms.Label()
+        Me.lbl_dQhu2 = New System.Windows.Forms.Label()
+        Me.lblU_HR1 = New System.Windows.Forms.Label()
+        Me.lbl_dMhu2 = New System.Windows.Forms.Label()
+        Me.lblU_HR3 = New System.Windows.Forms.Label()
+        Me.lblU_HH1a = New System.Windows.Forms.Label()
+        Me.lblU_HR2 = New System.Windows.Forms.Label()
+        Me.lblU_HH2a = New System.Windows.Forms.Label()
         Me.lblDecision15b = New System.Windows.Forms.Label()
-        Me.ReadoutMhuLabel = New System.Windows.Forms.Label()
-        Me.ReadoutMhfuLabel = New System.Windows.Forms.Label()
-        Me.ReadoutQhuLabel = New System.Windows.Forms.Label()
-        Me.ReadoutHh2bLabel = New System.Windows.Forms.Label()
-        Me.ReadoutHh1bLabel = New System.Windows.Forms.Label()
-        Me.ReadoutDmhu1Label = New System.Windows.Forms.Label()
-        Me.ReadoutDqhu1Label = New System.Windows.Forms.Label()
+        Me.lbl_Mhu = New System.Windows.Forms.Label()
+        Me.lbl_Mhfu = New System.Windows.Forms.Label()
+        Me.lbl_Qhu = New System.Windows.Forms.Label()
+        Me.lblU_HH2b = New System.Windows.Forms.Label()
+        Me.lblU_HH1b = New System.Windows.Forms.Label()
+        Me.lbl_dMhu1 = New System.Windows.Forms.Label()
+        Me.lbl_dQhu1 = New System.Windows.Forms.Label()
         Me.btnInpStress = New System.Windows.Forms.Button()
         Me.lbl_EQKT = New System.Windows.Forms.Label()
         Me.lblLSimbol = New System.Windows.Forms.Label()
@@ -139,7 +139,7 @@ Partial Class frmShowRing
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblY = New System.Windows.Forms.Label()
         Me.lblL = New System.Windows.Forms.Label()
-        Me.ReadoutP2Label = New System.Windows.Forms.Label()
+        Me.lblP2 = New System.Windows.Forms.Label()
         Me.lblP = New System.Windows.Forms.Label()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.lblHariSyubetu = New System.Windows.Forms.Label()
@@ -192,45 +192,45 @@ Partial Class frmShowRing
         '
         'GroupBox3
         '
-        Me.GroupBox3.Controls.Add(Me.ReadoutHr5Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutRqhuLabel)
+        Me.GroupBox3.Controls.Add(Me.lblU_HR5)
+        Me.GroupBox3.Controls.Add(Me.lbl_RQhu)
         Me.GroupBox3.Controls.Add(Me.Label28)
         Me.GroupBox3.Controls.Add(Me.Label29)
         Me.GroupBox3.Controls.Add(Me.Label30)
-        Me.GroupBox3.Controls.Add(Me.ReadoutRqhlLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutRqhyLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutRqhpLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHr4Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutMhtuLabel)
+        Me.GroupBox3.Controls.Add(Me.lbl_RQhl)
+        Me.GroupBox3.Controls.Add(Me.lbl_RQhy)
+        Me.GroupBox3.Controls.Add(Me.lbl_RQhp)
+        Me.GroupBox3.Controls.Add(Me.lblU_HR4)
+        Me.GroupBox3.Controls.Add(Me.lbl_Mhtu)
         Me.GroupBox3.Controls.Add(Me.Label22)
         Me.GroupBox3.Controls.Add(Me.Label23)
         Me.GroupBox3.Controls.Add(Me.Label25)
-        Me.GroupBox3.Controls.Add(Me.ReadoutMhtlLabel)
+        Me.GroupBox3.Controls.Add(Me.lbl_Mhtl)
         Me.GroupBox3.Controls.Add(Me.lbl_Mhty)
-        Me.GroupBox3.Controls.Add(Me.ReadoutMhtpLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutP22Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutUqktLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutP21Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutUmktLabel)
+        Me.GroupBox3.Controls.Add(Me.lbl_Mhtp)
+        Me.GroupBox3.Controls.Add(Me.lblP22)
+        Me.GroupBox3.Controls.Add(Me.lbl_UQKT)
+        Me.GroupBox3.Controls.Add(Me.lblP21)
+        Me.GroupBox3.Controls.Add(Me.lbl_UMKT)
         Me.GroupBox3.Controls.Add(Me.lblUSimbola)
         Me.GroupBox3.Controls.Add(Me.lblUSimbolb)
-        Me.GroupBox3.Controls.Add(Me.ReadoutUQLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutUMLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutDqhu2Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHr1Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutDmhu2Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHr3Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHh1aLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHr2Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHh2aLabel)
+        Me.GroupBox3.Controls.Add(Me.lblU_Q)
+        Me.GroupBox3.Controls.Add(Me.lblU_M)
+        Me.GroupBox3.Controls.Add(Me.lbl_dQhu2)
+        Me.GroupBox3.Controls.Add(Me.lblU_HR1)
+        Me.GroupBox3.Controls.Add(Me.lbl_dMhu2)
+        Me.GroupBox3.Controls.Add(Me.lblU_HR3)
+        Me.GroupBox3.Controls.Add(Me.lblU_HH1a)
+        Me.GroupBox3.Controls.Add(Me.lblU_HR2)
+        Me.GroupBox3.Controls.Add(Me.lblU_HH2a)
         Me.GroupBox3.Controls.Add(Me.lblDecision15b)
-        Me.GroupBox3.Controls.Add(Me.ReadoutMhuLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutMhfuLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutQhuLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHh2bLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutHh1bLabel)
-        Me.GroupBox3.Controls.Add(Me.ReadoutDmhu1Label)
-        Me.GroupBox3.Controls.Add(Me.ReadoutDqhu1Label)
+        Me.GroupBox3.Controls.Add(Me.lbl_Mhu)
+        Me.GroupBox3.Controls.Add(Me.lbl_Mhfu)
+        Me.GroupBox3.Controls.Add(Me.lbl_Qhu)
+        Me.GroupBox3.Controls.Add(Me.lblU_HH2b)
+        Me.GroupBox3.Controls.Add(Me.lblU_HH1b)
+        Me.GroupBox3.Controls.Add(Me.lbl_dMhu1)
+        Me.GroupBox3.Controls.Add(Me.lbl_dQhu1)
         Me.GroupBox3.Controls.Add(Me.btnInpStress)
         Me.GroupBox3.Controls.Add(Me.lbl_EQKT)
         Me.GroupBox3.Controls.Add(Me.lblLSimbol)
@@ -324,7 +324,7 @@ Partial Class frmShowRing
         Me.GroupBox3.Controls.Add(Me.Label4)
         Me.GroupBox3.Controls.Add(Me.lblY)
         Me.GroupBox3.Controls.Add(Me.lblL)
-        Me.GroupBox3.Controls.Add(Me.ReadoutP2Label)
+        Me.GroupBox3.Controls.Add(Me.lblP2)
         Me.GroupBox3.Controls.Add(Me.lblP)
         Me.GroupBox3.Location = New System.Drawing.Point(20, 261)
         Me.GroupBox3.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
@@ -335,26 +335,26 @@ Partial Class frmShowRing
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "判定"
         '
-        'ReadoutHr5Label
+        'lblU_HR5
         '
-        Me.ReadoutHr5Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHr5Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHr5Label.Location = New System.Drawing.Point(397, 574)
-        Me.ReadoutHr5Label.Name = "ReadoutHr5Label"
-        Me.ReadoutHr5Label.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHr5Label.TabIndex = 206
-        Me.ReadoutHr5Label.Text = "λQhu"
-        Me.ReadoutHr5Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HR5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HR5.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HR5.Location = New System.Drawing.Point(397, 574)
+        Me.lblU_HR5.Name = "lblU_HR5"
+        Me.lblU_HR5.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HR5.TabIndex = 206
+        Me.lblU_HR5.Text = "λQhu"
+        Me.lblU_HR5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutRqhuLabel
+        'lbl_RQhu
         '
-        Me.ReadoutRqhuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutRqhuLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutRqhuLabel.Location = New System.Drawing.Point(397, 600)
-        Me.ReadoutRqhuLabel.Name = "ReadoutRqhuLabel"
-        Me.ReadoutRqhuLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutRqhuLabel.TabIndex = 207
-        Me.ReadoutRqhuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_RQhu.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_RQhu.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_RQhu.Location = New System.Drawing.Point(397, 600)
+        Me.lbl_RQhu.Name = "lbl_RQhu"
+        Me.lbl_RQhu.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_RQhu.TabIndex = 207
+        Me.lbl_RQhu.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label28
         '
@@ -389,56 +389,56 @@ Partial Class frmShowRing
         Me.Label30.Text = "λQhl"
         Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutRqhlLabel
+        'lbl_RQhl
         '
-        Me.ReadoutRqhlLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutRqhlLabel.ForeColor = System.Drawing.Color.Green
-        Me.ReadoutRqhlLabel.Location = New System.Drawing.Point(397, 434)
-        Me.ReadoutRqhlLabel.Name = "ReadoutRqhlLabel"
-        Me.ReadoutRqhlLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutRqhlLabel.TabIndex = 203
-        Me.ReadoutRqhlLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_RQhl.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_RQhl.ForeColor = System.Drawing.Color.Green
+        Me.lbl_RQhl.Location = New System.Drawing.Point(397, 434)
+        Me.lbl_RQhl.Name = "lbl_RQhl"
+        Me.lbl_RQhl.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_RQhl.TabIndex = 203
+        Me.lbl_RQhl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutRqhyLabel
+        'lbl_RQhy
         '
-        Me.ReadoutRqhyLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutRqhyLabel.ForeColor = System.Drawing.Color.Red
-        Me.ReadoutRqhyLabel.Location = New System.Drawing.Point(397, 489)
-        Me.ReadoutRqhyLabel.Name = "ReadoutRqhyLabel"
-        Me.ReadoutRqhyLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutRqhyLabel.TabIndex = 204
-        Me.ReadoutRqhyLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_RQhy.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_RQhy.ForeColor = System.Drawing.Color.Red
+        Me.lbl_RQhy.Location = New System.Drawing.Point(397, 489)
+        Me.lbl_RQhy.Name = "lbl_RQhy"
+        Me.lbl_RQhy.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_RQhy.TabIndex = 204
+        Me.lbl_RQhy.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutRqhpLabel
+        'lbl_RQhp
         '
-        Me.ReadoutRqhpLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutRqhpLabel.ForeColor = System.Drawing.Color.Blue
-        Me.ReadoutRqhpLabel.Location = New System.Drawing.Point(397, 544)
-        Me.ReadoutRqhpLabel.Name = "ReadoutRqhpLabel"
-        Me.ReadoutRqhpLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutRqhpLabel.TabIndex = 205
-        Me.ReadoutRqhpLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_RQhp.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_RQhp.ForeColor = System.Drawing.Color.Blue
+        Me.lbl_RQhp.Location = New System.Drawing.Point(397, 544)
+        Me.lbl_RQhp.Name = "lbl_RQhp"
+        Me.lbl_RQhp.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_RQhp.TabIndex = 205
+        Me.lbl_RQhp.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHr4Label
+        'lblU_HR4
         '
-        Me.ReadoutHr4Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHr4Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHr4Label.Location = New System.Drawing.Point(218, 574)
-        Me.ReadoutHr4Label.Name = "ReadoutHr4Label"
-        Me.ReadoutHr4Label.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHr4Label.TabIndex = 198
-        Me.ReadoutHr4Label.Text = "Mhtu"
-        Me.ReadoutHr4Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HR4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HR4.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HR4.Location = New System.Drawing.Point(218, 574)
+        Me.lblU_HR4.Name = "lblU_HR4"
+        Me.lblU_HR4.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HR4.TabIndex = 198
+        Me.lblU_HR4.Text = "Mhtu"
+        Me.lblU_HR4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutMhtuLabel
+        'lbl_Mhtu
         '
-        Me.ReadoutMhtuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutMhtuLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutMhtuLabel.Location = New System.Drawing.Point(218, 600)
-        Me.ReadoutMhtuLabel.Name = "ReadoutMhtuLabel"
-        Me.ReadoutMhtuLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutMhtuLabel.TabIndex = 199
-        Me.ReadoutMhtuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Mhtu.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Mhtu.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_Mhtu.Location = New System.Drawing.Point(218, 600)
+        Me.lbl_Mhtu.Name = "lbl_Mhtu"
+        Me.lbl_Mhtu.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Mhtu.TabIndex = 199
+        Me.lbl_Mhtu.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label22
         '
@@ -473,15 +473,15 @@ Partial Class frmShowRing
         Me.Label25.Text = "Mhtl"
         Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutMhtlLabel
+        'lbl_Mhtl
         '
-        Me.ReadoutMhtlLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutMhtlLabel.ForeColor = System.Drawing.Color.Green
-        Me.ReadoutMhtlLabel.Location = New System.Drawing.Point(218, 434)
-        Me.ReadoutMhtlLabel.Name = "ReadoutMhtlLabel"
-        Me.ReadoutMhtlLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutMhtlLabel.TabIndex = 195
-        Me.ReadoutMhtlLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Mhtl.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Mhtl.ForeColor = System.Drawing.Color.Green
+        Me.lbl_Mhtl.Location = New System.Drawing.Point(218, 434)
+        Me.lbl_Mhtl.Name = "lbl_Mhtl"
+        Me.lbl_Mhtl.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Mhtl.TabIndex = 195
+        Me.lbl_Mhtl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lbl_Mhty
         '
@@ -493,58 +493,58 @@ Partial Class frmShowRing
         Me.lbl_Mhty.TabIndex = 196
         Me.lbl_Mhty.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutMhtpLabel
+        'lbl_Mhtp
         '
-        Me.ReadoutMhtpLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutMhtpLabel.ForeColor = System.Drawing.Color.Blue
-        Me.ReadoutMhtpLabel.Location = New System.Drawing.Point(218, 544)
-        Me.ReadoutMhtpLabel.Name = "ReadoutMhtpLabel"
-        Me.ReadoutMhtpLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutMhtpLabel.TabIndex = 197
-        Me.ReadoutMhtpLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Mhtp.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Mhtp.ForeColor = System.Drawing.Color.Blue
+        Me.lbl_Mhtp.Location = New System.Drawing.Point(218, 544)
+        Me.lbl_Mhtp.Name = "lbl_Mhtp"
+        Me.lbl_Mhtp.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Mhtp.TabIndex = 197
+        Me.lbl_Mhtp.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutP22Label
+        'lblP22
         '
-        Me.ReadoutP22Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutP22Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutP22Label.Location = New System.Drawing.Point(98, 574)
-        Me.ReadoutP22Label.Name = "ReadoutP22Label"
-        Me.ReadoutP22Label.Size = New System.Drawing.Size(30, 54)
-        Me.ReadoutP22Label.TabIndex = 191
-        Me.ReadoutP22Label.Text = "最大"
-        Me.ReadoutP22Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblP22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblP22.ForeColor = System.Drawing.Color.Magenta
+        Me.lblP22.Location = New System.Drawing.Point(98, 574)
+        Me.lblP22.Name = "lblP22"
+        Me.lblP22.Size = New System.Drawing.Size(30, 54)
+        Me.lblP22.TabIndex = 191
+        Me.lblP22.Text = "最大"
+        Me.lblP22.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutUqktLabel
+        'lbl_UQKT
         '
-        Me.ReadoutUqktLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutUqktLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutUqktLabel.Location = New System.Drawing.Point(1090, 600)
-        Me.ReadoutUqktLabel.Name = "ReadoutUqktLabel"
-        Me.ReadoutUqktLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutUqktLabel.TabIndex = 188
-        Me.ReadoutUqktLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_UQKT.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_UQKT.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_UQKT.Location = New System.Drawing.Point(1090, 600)
+        Me.lbl_UQKT.Name = "lbl_UQKT"
+        Me.lbl_UQKT.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_UQKT.TabIndex = 188
+        Me.lbl_UQKT.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutP21Label
+        'lblP21
         '
-        Me.ReadoutP21Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutP21Label.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.ReadoutP21Label.ForeColor = System.Drawing.Color.Blue
-        Me.ReadoutP21Label.Location = New System.Drawing.Point(98, 519)
-        Me.ReadoutP21Label.Name = "ReadoutP21Label"
-        Me.ReadoutP21Label.Size = New System.Drawing.Size(30, 54)
-        Me.ReadoutP21Label.TabIndex = 190
-        Me.ReadoutP21Label.Text = "全塑性"
-        Me.ReadoutP21Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblP21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblP21.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblP21.ForeColor = System.Drawing.Color.Blue
+        Me.lblP21.Location = New System.Drawing.Point(98, 519)
+        Me.lblP21.Name = "lblP21"
+        Me.lblP21.Size = New System.Drawing.Size(30, 54)
+        Me.lblP21.TabIndex = 190
+        Me.lblP21.Text = "全塑性"
+        Me.lblP21.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutUmktLabel
+        'lbl_UMKT
         '
-        Me.ReadoutUmktLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutUmktLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutUmktLabel.Location = New System.Drawing.Point(1002, 600)
-        Me.ReadoutUmktLabel.Name = "ReadoutUmktLabel"
-        Me.ReadoutUmktLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutUmktLabel.TabIndex = 187
-        Me.ReadoutUmktLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_UMKT.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_UMKT.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_UMKT.Location = New System.Drawing.Point(1002, 600)
+        Me.lbl_UMKT.Name = "lbl_UMKT"
+        Me.lbl_UMKT.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_UMKT.TabIndex = 187
+        Me.lbl_UMKT.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblUSimbola
         '
@@ -568,102 +568,102 @@ Partial Class frmShowRing
         Me.lblUSimbolb.Text = "○"
         Me.lblUSimbolb.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'ReadoutUQLabel
+        'lblU_Q
         '
-        Me.ReadoutUQLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutUQLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutUQLabel.Location = New System.Drawing.Point(1090, 574)
-        Me.ReadoutUQLabel.Name = "ReadoutUQLabel"
-        Me.ReadoutUQLabel.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutUQLabel.TabIndex = 185
-        Me.ReadoutUQLabel.Text = "Q検定"
-        Me.ReadoutUQLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_Q.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_Q.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_Q.Location = New System.Drawing.Point(1090, 574)
+        Me.lblU_Q.Name = "lblU_Q"
+        Me.lblU_Q.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_Q.TabIndex = 185
+        Me.lblU_Q.Text = "Q検定"
+        Me.lblU_Q.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutUMLabel
+        'lblU_M
         '
-        Me.ReadoutUMLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutUMLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutUMLabel.Location = New System.Drawing.Point(1002, 574)
-        Me.ReadoutUMLabel.Name = "ReadoutUMLabel"
-        Me.ReadoutUMLabel.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutUMLabel.TabIndex = 183
-        Me.ReadoutUMLabel.Text = "M検定"
-        Me.ReadoutUMLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_M.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_M.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_M.Location = New System.Drawing.Point(1002, 574)
+        Me.lblU_M.Name = "lblU_M"
+        Me.lblU_M.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_M.TabIndex = 183
+        Me.lblU_M.Text = "M検定"
+        Me.lblU_M.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutDqhu2Label
+        'lbl_dQhu2
         '
-        Me.ReadoutDqhu2Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutDqhu2Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutDqhu2Label.Location = New System.Drawing.Point(912, 600)
-        Me.ReadoutDqhu2Label.Name = "ReadoutDqhu2Label"
-        Me.ReadoutDqhu2Label.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutDqhu2Label.TabIndex = 182
-        Me.ReadoutDqhu2Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_dQhu2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_dQhu2.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_dQhu2.Location = New System.Drawing.Point(912, 600)
+        Me.lbl_dQhu2.Name = "lbl_dQhu2"
+        Me.lbl_dQhu2.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_dQhu2.TabIndex = 182
+        Me.lbl_dQhu2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHr1Label
+        'lblU_HR1
         '
-        Me.ReadoutHr1Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHr1Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHr1Label.Location = New System.Drawing.Point(130, 574)
-        Me.ReadoutHr1Label.Name = "ReadoutHr1Label"
-        Me.ReadoutHr1Label.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHr1Label.TabIndex = 171
-        Me.ReadoutHr1Label.Text = "Mhu"
-        Me.ReadoutHr1Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HR1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HR1.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HR1.Location = New System.Drawing.Point(130, 574)
+        Me.lblU_HR1.Name = "lblU_HR1"
+        Me.lblU_HR1.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HR1.TabIndex = 171
+        Me.lblU_HR1.Text = "Mhu"
+        Me.lblU_HR1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutDmhu2Label
+        'lbl_dMhu2
         '
-        Me.ReadoutDmhu2Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutDmhu2Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutDmhu2Label.Location = New System.Drawing.Point(823, 600)
-        Me.ReadoutDmhu2Label.Name = "ReadoutDmhu2Label"
-        Me.ReadoutDmhu2Label.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutDmhu2Label.TabIndex = 181
-        Me.ReadoutDmhu2Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_dMhu2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_dMhu2.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_dMhu2.Location = New System.Drawing.Point(823, 600)
+        Me.lbl_dMhu2.Name = "lbl_dMhu2"
+        Me.lbl_dMhu2.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_dMhu2.TabIndex = 181
+        Me.lbl_dMhu2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHr3Label
+        'lblU_HR3
         '
-        Me.ReadoutHr3Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHr3Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHr3Label.Location = New System.Drawing.Point(485, 574)
-        Me.ReadoutHr3Label.Name = "ReadoutHr3Label"
-        Me.ReadoutHr3Label.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHr3Label.TabIndex = 172
-        Me.ReadoutHr3Label.Text = "Qhu"
-        Me.ReadoutHr3Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HR3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HR3.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HR3.Location = New System.Drawing.Point(485, 574)
+        Me.lblU_HR3.Name = "lblU_HR3"
+        Me.lblU_HR3.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HR3.TabIndex = 172
+        Me.lblU_HR3.Text = "Qhu"
+        Me.lblU_HR3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHh1aLabel
+        'lblU_HH1a
         '
-        Me.ReadoutHh1aLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHh1aLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHh1aLabel.Location = New System.Drawing.Point(575, 574)
-        Me.ReadoutHh1aLabel.Name = "ReadoutHh1aLabel"
-        Me.ReadoutHh1aLabel.Size = New System.Drawing.Size(124, 26)
-        Me.ReadoutHh1aLabel.TabIndex = 169
-        Me.ReadoutHh1aLabel.Text = "dMhu+  "
-        Me.ReadoutHh1aLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblU_HH1a.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HH1a.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HH1a.Location = New System.Drawing.Point(575, 574)
+        Me.lblU_HH1a.Name = "lblU_HH1a"
+        Me.lblU_HH1a.Size = New System.Drawing.Size(124, 26)
+        Me.lblU_HH1a.TabIndex = 169
+        Me.lblU_HH1a.Text = "dMhu+  "
+        Me.lblU_HH1a.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'ReadoutHr2Label
+        'lblU_HR2
         '
-        Me.ReadoutHr2Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHr2Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHr2Label.Location = New System.Drawing.Point(307, 574)
-        Me.ReadoutHr2Label.Name = "ReadoutHr2Label"
-        Me.ReadoutHr2Label.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHr2Label.TabIndex = 173
-        Me.ReadoutHr2Label.Text = "Mhfu"
-        Me.ReadoutHr2Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HR2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HR2.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HR2.Location = New System.Drawing.Point(307, 574)
+        Me.lblU_HR2.Name = "lblU_HR2"
+        Me.lblU_HR2.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HR2.TabIndex = 173
+        Me.lblU_HR2.Text = "Mhfu"
+        Me.lblU_HR2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHh2aLabel
+        'lblU_HH2a
         '
-        Me.ReadoutHh2aLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHh2aLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHh2aLabel.Location = New System.Drawing.Point(698, 574)
-        Me.ReadoutHh2aLabel.Name = "ReadoutHh2aLabel"
-        Me.ReadoutHh2aLabel.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHh2aLabel.TabIndex = 170
-        Me.ReadoutHh2aLabel.Text = "dQhu+"
-        Me.ReadoutHh2aLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HH2a.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HH2a.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HH2a.Location = New System.Drawing.Point(698, 574)
+        Me.lblU_HH2a.Name = "lblU_HH2a"
+        Me.lblU_HH2a.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HH2a.TabIndex = 170
+        Me.lblU_HH2a.Text = "dQhu+"
+        Me.lblU_HH2a.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblDecision15b
         '
@@ -675,77 +675,77 @@ Partial Class frmShowRing
         Me.lblDecision15b.TabIndex = 168
         Me.lblDecision15b.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutMhuLabel
+        'lbl_Mhu
         '
-        Me.ReadoutMhuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutMhuLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutMhuLabel.Location = New System.Drawing.Point(130, 600)
-        Me.ReadoutMhuLabel.Name = "ReadoutMhuLabel"
-        Me.ReadoutMhuLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutMhuLabel.TabIndex = 176
-        Me.ReadoutMhuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Mhu.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Mhu.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_Mhu.Location = New System.Drawing.Point(130, 600)
+        Me.lbl_Mhu.Name = "lbl_Mhu"
+        Me.lbl_Mhu.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Mhu.TabIndex = 176
+        Me.lbl_Mhu.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutMhfuLabel
+        'lbl_Mhfu
         '
-        Me.ReadoutMhfuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutMhfuLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutMhfuLabel.Location = New System.Drawing.Point(307, 600)
-        Me.ReadoutMhfuLabel.Name = "ReadoutMhfuLabel"
-        Me.ReadoutMhfuLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutMhfuLabel.TabIndex = 177
-        Me.ReadoutMhfuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Mhfu.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Mhfu.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_Mhfu.Location = New System.Drawing.Point(307, 600)
+        Me.lbl_Mhfu.Name = "lbl_Mhfu"
+        Me.lbl_Mhfu.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Mhfu.TabIndex = 177
+        Me.lbl_Mhfu.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutQhuLabel
+        'lbl_Qhu
         '
-        Me.ReadoutQhuLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutQhuLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutQhuLabel.Location = New System.Drawing.Point(485, 600)
-        Me.ReadoutQhuLabel.Name = "ReadoutQhuLabel"
-        Me.ReadoutQhuLabel.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutQhuLabel.TabIndex = 178
-        Me.ReadoutQhuLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_Qhu.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_Qhu.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_Qhu.Location = New System.Drawing.Point(485, 600)
+        Me.lbl_Qhu.Name = "lbl_Qhu"
+        Me.lbl_Qhu.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_Qhu.TabIndex = 178
+        Me.lbl_Qhu.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHh2bLabel
+        'lblU_HH2b
         '
-        Me.ReadoutHh2bLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHh2bLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHh2bLabel.Location = New System.Drawing.Point(912, 574)
-        Me.ReadoutHh2bLabel.Name = "ReadoutHh2bLabel"
-        Me.ReadoutHh2bLabel.Size = New System.Drawing.Size(89, 26)
-        Me.ReadoutHh2bLabel.TabIndex = 180
-        Me.ReadoutHh2bLabel.Text = "dQhu-"
-        Me.ReadoutHh2bLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblU_HH2b.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HH2b.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HH2b.Location = New System.Drawing.Point(912, 574)
+        Me.lblU_HH2b.Name = "lblU_HH2b"
+        Me.lblU_HH2b.Size = New System.Drawing.Size(89, 26)
+        Me.lblU_HH2b.TabIndex = 180
+        Me.lblU_HH2b.Text = "dQhu-"
+        Me.lblU_HH2b.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutHh1bLabel
+        'lblU_HH1b
         '
-        Me.ReadoutHh1bLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutHh1bLabel.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutHh1bLabel.Location = New System.Drawing.Point(788, 574)
-        Me.ReadoutHh1bLabel.Name = "ReadoutHh1bLabel"
-        Me.ReadoutHh1bLabel.Size = New System.Drawing.Size(124, 26)
-        Me.ReadoutHh1bLabel.TabIndex = 179
-        Me.ReadoutHh1bLabel.Text = "dMhu-  "
-        Me.ReadoutHh1bLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblU_HH1b.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblU_HH1b.ForeColor = System.Drawing.Color.Magenta
+        Me.lblU_HH1b.Location = New System.Drawing.Point(788, 574)
+        Me.lblU_HH1b.Name = "lblU_HH1b"
+        Me.lblU_HH1b.Size = New System.Drawing.Size(124, 26)
+        Me.lblU_HH1b.TabIndex = 179
+        Me.lblU_HH1b.Text = "dMhu-  "
+        Me.lblU_HH1b.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'ReadoutDmhu1Label
+        'lbl_dMhu1
         '
-        Me.ReadoutDmhu1Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutDmhu1Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutDmhu1Label.Location = New System.Drawing.Point(610, 600)
-        Me.ReadoutDmhu1Label.Name = "ReadoutDmhu1Label"
-        Me.ReadoutDmhu1Label.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutDmhu1Label.TabIndex = 174
-        Me.ReadoutDmhu1Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_dMhu1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_dMhu1.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_dMhu1.Location = New System.Drawing.Point(610, 600)
+        Me.lbl_dMhu1.Name = "lbl_dMhu1"
+        Me.lbl_dMhu1.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_dMhu1.TabIndex = 174
+        Me.lbl_dMhu1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutDqhu1Label
+        'lbl_dQhu1
         '
-        Me.ReadoutDqhu1Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutDqhu1Label.ForeColor = System.Drawing.Color.Magenta
-        Me.ReadoutDqhu1Label.Location = New System.Drawing.Point(698, 600)
-        Me.ReadoutDqhu1Label.Name = "ReadoutDqhu1Label"
-        Me.ReadoutDqhu1Label.Size = New System.Drawing.Size(89, 29)
-        Me.ReadoutDqhu1Label.TabIndex = 175
-        Me.ReadoutDqhu1Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lbl_dQhu1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbl_dQhu1.ForeColor = System.Drawing.Color.Magenta
+        Me.lbl_dQhu1.Location = New System.Drawing.Point(698, 600)
+        Me.lbl_dQhu1.Name = "lbl_dQhu1"
+        Me.lbl_dQhu1.Size = New System.Drawing.Size(89, 29)
+        Me.lbl_dQhu1.TabIndex = 175
+        Me.lbl_dQhu1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'btnInpStress
         '
@@ -1700,16 +1700,16 @@ Partial Class frmShowRing
         Me.lblL.Text = "⑬長期"
         Me.lblL.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'ReadoutP2Label
+        'lblP2
         '
-        Me.ReadoutP2Label.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ReadoutP2Label.ForeColor = System.Drawing.Color.Blue
-        Me.ReadoutP2Label.Location = New System.Drawing.Point(13, 519)
-        Me.ReadoutP2Label.Name = "ReadoutP2Label"
-        Me.ReadoutP2Label.Size = New System.Drawing.Size(85, 110)
-        Me.ReadoutP2Label.TabIndex = 189
-        Me.ReadoutP2Label.Text = "⑮終局"
-        Me.ReadoutP2Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblP2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblP2.ForeColor = System.Drawing.Color.Blue
+        Me.lblP2.Location = New System.Drawing.Point(13, 519)
+        Me.lblP2.Name = "lblP2"
+        Me.lblP2.Size = New System.Drawing.Size(85, 110)
+        Me.lblP2.TabIndex = 189
+        Me.lblP2.Text = "⑮終局"
+        Me.lblP2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblP
         '

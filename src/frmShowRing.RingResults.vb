@@ -44,25 +44,25 @@ Partial Public Class frmShowRing
             lbl_Text_BackColor(lblDecision11, "-")
             lbl_Text_BackColor(lblDecision12, "-")
             lbl_Mhl.Text = "-"
-            ReadoutMhtlLabel.Text = "-"
+            lbl_Mhtl.Text = "-"
             lbl_Mhfl.Text = "-"
             lbl_Qhl.Text = "-"
-            ReadoutRqhlLabel.Text = "-"
+            lbl_RQhl.Text = "-"
             lbl_Mhy.Text = "-"
             lbl_Mhty.Text = "-"
             lbl_Mhfy.Text = "-"
             lbl_Qhy.Text = "-"
-            ReadoutRqhyLabel.Text = "-"
+            lbl_RQhy.Text = "-"
             lbl_Mhp.Text = "-"
-            ReadoutMhtpLabel.Text = "-"
+            lbl_Mhtp.Text = "-"
             lbl_Mhfp.Text = "-"
             lbl_Qhp.Text = "-"
-            ReadoutRqhpLabel.Text = "-"
-            ReadoutMhuLabel.Text = "-"
-            ReadoutMhtuLabel.Text = "-"
-            ReadoutMhfuLabel.Text = "-"
-            ReadoutQhuLabel.Text = "-"
-            ReadoutRqhuLabel.Text = "-"
+            lbl_RQhp.Text = "-"
+            lbl_Mhu.Text = "-"
+            lbl_Mhtu.Text = "-"
+            lbl_Mhfu.Text = "-"
+            lbl_Qhu.Text = "-"
+            lbl_RQhu.Text = "-"
             ' Labels can keep an underline from an earlier display, so each one is reset to
             ' Regular before its dash is written.
             lbl_dMhl.Font = New Font(lbl_dMhl.Font, FontStyle.Regular)
@@ -91,16 +91,16 @@ Partial Public Class frmShowRing
             lbl_dQhp2.Text = "-"
             lbl_EMKT.Text = "-"
             lbl_EQKT.Text = "-"
-            ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Regular)
-            ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Regular)
-            ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Regular)
-            ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Regular)
-            ReadoutDmhu1Label.Text = "-"
-            ReadoutDmhu2Label.Text = "-"
-            ReadoutDqhu1Label.Text = "-"
-            ReadoutDqhu2Label.Text = "-"
-            ReadoutUmktLabel.Text = "-"
-            ReadoutUqktLabel.Text = "-"
+            lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Regular)
+            lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Regular)
+            lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Regular)
+            lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Regular)
+            lbl_dMhu1.Text = "-"
+            lbl_dMhu2.Text = "-"
+            lbl_dQhu1.Text = "-"
+            lbl_dQhu2.Text = "-"
+            lbl_UMKT.Text = "-"
+            lbl_UQKT.Text = "-"
             lbl_Text_BackColor(lblDecision13, "-")
             lbl_Text_BackColor(lblDecision14, "-")
             lbl_Text_BackColor(lblDecision15, "-")
@@ -145,20 +145,20 @@ Partial Public Class frmShowRing
             ' branch.
             If t_R.J13_L_NG = "-" Then
                 lbl_Mhl.Text = "-"
-                ReadoutMhtlLabel.Text = "-"
+                lbl_Mhtl.Text = "-"
                 lbl_Mhfl.Text = "-"
                 lbl_Qhl.Text = "-"
-                ReadoutRqhlLabel.Text = "-"
+                lbl_RQhl.Text = "-"
             Else
                 ' Values are scaled by 1000 and shown with one decimal. For example, 0.01234
                 ' becomes "12.3".
                 lbl_Mhl.Text = Format(t_R.OE_Mhl * 1000, "0.0")
-                ReadoutMhtlLabel.Text = Format(t_R.OE_Mhtl * 1000, "0.0")
+                lbl_Mhtl.Text = Format(t_R.OE_Mhtl * 1000, "0.0")
                 lbl_Mhfl.Text = Format(t_R.OE_Mhfl * 1000, "0.0")
                 lbl_Qhl.Text = Format(t_R.OE_Qhl * 1000, "0.0")
                 ' The R value is one tenth of the displayed Q value. For example, OE_Qhl = 0.05
                 ' shows Qhl as "50.0" and this label as "5.0".
-                ReadoutRqhlLabel.Text = Format(t_R.OE_Qhl * 0.1 * 1000, "0.0")
+                lbl_RQhl.Text = Format(t_R.OE_Qhl * 0.1 * 1000, "0.0")
             End If
 
             If t_R.J14_S_NG = "-" Then
@@ -166,43 +166,43 @@ Partial Public Class frmShowRing
                 lbl_Mhty.Text = "-"
                 lbl_Mhfy.Text = "-"
                 lbl_Qhy.Text = "-"
-                ReadoutRqhyLabel.Text = "-"
+                lbl_RQhy.Text = "-"
             Else
                 lbl_Mhy.Text = Format(t_R.OE_Mhy * 1000, "0.0")
                 lbl_Mhty.Text = Format(t_R.OE_Mhty * 1000, "0.0")
                 lbl_Mhfy.Text = Format(t_R.OE_Mhfy * 1000, "0.0")
                 lbl_Qhy.Text = Format(t_R.OE_Qhy * 1000, "0.0")
-                ReadoutRqhyLabel.Text = Format(t_R.OE_Qhy * 0.1 * 1000, "0.0")
+                lbl_RQhy.Text = Format(t_R.OE_Qhy * 0.1 * 1000, "0.0")
             End If
 
             If t_R.J15_U_NG = "-" Then
                 lbl_Mhp.Text = "-"
-                ReadoutMhtpLabel.Text = "-"
+                lbl_Mhtp.Text = "-"
                 lbl_Mhfp.Text = "-"
                 lbl_Qhp.Text = "-"
-                ReadoutRqhpLabel.Text = "-"
+                lbl_RQhp.Text = "-"
             Else
                 lbl_Mhp.Text = Format(t_R.OE_Mhp * 1000, "0.0")
-                ReadoutMhtpLabel.Text = Format(t_R.OE_Mhtp * 1000, "0.0")
+                lbl_Mhtp.Text = Format(t_R.OE_Mhtp * 1000, "0.0")
                 lbl_Mhfp.Text = Format(t_R.OE_Mhfp * 1000, "0.0")
                 lbl_Qhp.Text = Format(t_R.OE_Qhp * 1000, "0.0")
-                ReadoutRqhpLabel.Text = Format(t_R.OE_Qhp * 0.1 * 1000, "0.0")
+                lbl_RQhp.Text = Format(t_R.OE_Qhp * 0.1 * 1000, "0.0")
             End If
 
             ' This section is keyed on J15_U2_NG, not on J15_U_NG, which drives the p section
             ' above.
             If t_R.J15_U2_NG = "-" Then
-                ReadoutMhuLabel.Text = "-"
-                ReadoutMhtuLabel.Text = "-"
-                ReadoutMhfuLabel.Text = "-"
-                ReadoutQhuLabel.Text = "-"
-                ReadoutRqhuLabel.Text = "-"
+                lbl_Mhu.Text = "-"
+                lbl_Mhtu.Text = "-"
+                lbl_Mhfu.Text = "-"
+                lbl_Qhu.Text = "-"
+                lbl_RQhu.Text = "-"
             Else
-                ReadoutMhuLabel.Text = Format(t_R.OE_Mhu * 1000, "0.0")
-                ReadoutMhtuLabel.Text = Format(t_R.OE_Mhtu * 1000, "0.0")
-                ReadoutMhfuLabel.Text = Format(t_R.OE_Mhfu * 1000, "0.0")
-                ReadoutQhuLabel.Text = Format(t_R.OE_Qhu * 1000, "0.0")
-                ReadoutRqhuLabel.Text = Format(t_R.OE_Qhu * 0.1 * 1000, "0.0")
+                lbl_Mhu.Text = Format(t_R.OE_Mhu * 1000, "0.0")
+                lbl_Mhtu.Text = Format(t_R.OE_Mhtu * 1000, "0.0")
+                lbl_Mhfu.Text = Format(t_R.OE_Mhfu * 1000, "0.0")
+                lbl_Qhu.Text = Format(t_R.OE_Qhu * 1000, "0.0")
+                lbl_RQhu.Text = Format(t_R.OE_Qhu * 0.1 * 1000, "0.0")
             End If
 
             ' A ★ in the caption marks that the hole-position stresses below are the entered
@@ -468,44 +468,44 @@ Partial Public Class frmShowRing
                             ' The u-side values here follow the same conditions as the p-side, not
                             ' the J15_U2_NG check used for the u section above.
                             If sMhu1 = "★" Then
-                                ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Underline)
+                                lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Underline)
                             Else
-                                ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Regular)
+                                lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Regular)
                             End If
-                            ReadoutDmhu1Label.Text = Format(iMhu1 * 1000, "0.0")
+                            lbl_dMhu1.Text = Format(iMhu1 * 1000, "0.0")
 
                             If sMhu2 = "★" Then
-                                ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Underline)
+                                lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Underline)
                             Else
-                                ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Regular)
+                                lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Regular)
                             End If
-                            ReadoutDmhu2Label.Text = Format(iMhu2 * 1000, "0.0")
+                            lbl_dMhu2.Text = Format(iMhu2 * 1000, "0.0")
 
                             If sQhu1 = "★" Then
-                                ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Underline)
+                                lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Underline)
                             Else
-                                ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Regular)
+                                lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Regular)
                             End If
-                            ReadoutDqhu1Label.Text = Format(iQhu1 * 1000, "0.0")
+                            lbl_dQhu1.Text = Format(iQhu1 * 1000, "0.0")
 
                             If sQhu2 = "★" Then
-                                ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Underline)
+                                lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Underline)
                             Else
-                                ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Regular)
+                                lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Regular)
                             End If
-                            ReadoutDqhu2Label.Text = Format(iQhu2 * 1000, "0.0")
+                            lbl_dQhu2.Text = Format(iQhu2 * 1000, "0.0")
 
                             ' The larger of the two u-side ratios is shown. When they are equal,
                             ' side 2 is taken.
                             If t_R.duMKT1 > t_R.duMKT2 Then
-                                ReadoutUmktLabel.Text = Format(t_R.duMKT1, "0.00")
+                                lbl_UMKT.Text = Format(t_R.duMKT1, "0.00")
                             Else
-                                ReadoutUmktLabel.Text = Format(t_R.duMKT2, "0.00")
+                                lbl_UMKT.Text = Format(t_R.duMKT2, "0.00")
                             End If
                             If t_R.duQKT1 > t_R.duQKT2 Then
-                                ReadoutUqktLabel.Text = Format(t_R.duQKT1, "0.00")
+                                lbl_UQKT.Text = Format(t_R.duQKT1, "0.00")
                             Else
-                                ReadoutUqktLabel.Text = Format(t_R.duQKT2, "0.00")
+                                lbl_UQKT.Text = Format(t_R.duQKT2, "0.00")
                             End If
                         ' A nSetugou outside 0 to 11 dashes the p and u values, even when the
                         ' check is enabled.
@@ -522,17 +522,17 @@ Partial Public Class frmShowRing
                             lbl_EMKT.Text = "-"
                             lbl_EQKT.Text = "-"
 
-                            ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Regular)
-                            ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Regular)
-                            ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Regular)
-                            ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Regular)
-                            ReadoutDmhu1Label.Text = "-"
-                            ReadoutDmhu2Label.Text = "-"
-                            ReadoutDqhu1Label.Text = "-"
-                            ReadoutDqhu2Label.Text = "-"
+                            lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Regular)
+                            lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Regular)
+                            lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Regular)
+                            lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Regular)
+                            lbl_dMhu1.Text = "-"
+                            lbl_dMhu2.Text = "-"
+                            lbl_dQhu1.Text = "-"
+                            lbl_dQhu2.Text = "-"
 
-                            ReadoutUmktLabel.Text = "-"
-                            ReadoutUqktLabel.Text = "-"
+                            lbl_UMKT.Text = "-"
+                            lbl_UQKT.Text = "-"
                     End Select
 
                 Else
@@ -548,17 +548,17 @@ Partial Public Class frmShowRing
                     lbl_EMKT.Text = "-"
                     lbl_EQKT.Text = "-"
 
-                    ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Regular)
-                    ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Regular)
-                    ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Regular)
-                    ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Regular)
-                    ReadoutDmhu1Label.Text = "-"
-                    ReadoutDmhu2Label.Text = "-"
-                    ReadoutDqhu1Label.Text = "-"
-                    ReadoutDqhu2Label.Text = "-"
+                    lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Regular)
+                    lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Regular)
+                    lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Regular)
+                    lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Regular)
+                    lbl_dMhu1.Text = "-"
+                    lbl_dMhu2.Text = "-"
+                    lbl_dQhu1.Text = "-"
+                    lbl_dQhu2.Text = "-"
 
-                    ReadoutUmktLabel.Text = "-"
-                    ReadoutUqktLabel.Text = "-"
+                    lbl_UMKT.Text = "-"
+                    lbl_UQKT.Text = "-"
 
                 End If
             Else
@@ -575,17 +575,17 @@ Partial Public Class frmShowRing
                 lbl_EMKT.Text = "-"
                 lbl_EQKT.Text = "-"
 
-                ReadoutDmhu1Label.Font = New Font(ReadoutDmhu1Label.Font, FontStyle.Regular)
-                ReadoutDmhu2Label.Font = New Font(ReadoutDmhu2Label.Font, FontStyle.Regular)
-                ReadoutDqhu1Label.Font = New Font(ReadoutDqhu1Label.Font, FontStyle.Regular)
-                ReadoutDqhu2Label.Font = New Font(ReadoutDqhu2Label.Font, FontStyle.Regular)
-                ReadoutDmhu1Label.Text = "-"
-                ReadoutDmhu2Label.Text = "-"
-                ReadoutDqhu1Label.Text = "-"
-                ReadoutDqhu2Label.Text = "-"
+                lbl_dMhu1.Font = New Font(lbl_dMhu1.Font, FontStyle.Regular)
+                lbl_dMhu2.Font = New Font(lbl_dMhu2.Font, FontStyle.Regular)
+                lbl_dQhu1.Font = New Font(lbl_dQhu1.Font, FontStyle.Regular)
+                lbl_dQhu2.Font = New Font(lbl_dQhu2.Font, FontStyle.Regular)
+                lbl_dMhu1.Text = "-"
+                lbl_dMhu2.Text = "-"
+                lbl_dQhu1.Text = "-"
+                lbl_dQhu2.Text = "-"
 
-                ReadoutUmktLabel.Text = "-"
-                ReadoutUqktLabel.Text = "-"
+                lbl_UMKT.Text = "-"
+                lbl_UQKT.Text = "-"
             End If
             ' The section decisions are written last, using the same fields that decided above
             ' whether each section's values were shown.

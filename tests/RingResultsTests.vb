@@ -266,7 +266,7 @@ Public Class RingResultsTests
                 mKankyou.nOptionON = c(0) : mKankyou.fOpt_Kobetu = c(1) : mTeki.nchkSaidaiMu = c(2)
                 RingDetail(Sub(f)
                                Assert.Equal(c(0) = 1 And c(1) = 1, f.btnInpStress.Visible)
-                               Assert.Equal(c(2) = 1, f.ReadoutMhuLabel.Visible)
+                               Assert.Equal(c(2) = 1, f.lbl_Mhu.Visible)
                                Assert.Equal(c(2) = 1, f.lblDecision15b.Visible)
                            End Sub)
             Next
@@ -362,8 +362,8 @@ Public Class RingResultsTests
                            Assert.Equal("-", f.lblSouHantei.Text)
                            Assert.Equal("-", f.lblDecision13.Text)
                            Assert.Equal("-", f.lbl_dQhl.Text)
-                           Assert.Equal("-", f.ReadoutMhtlLabel.Text)
-                           Assert.Equal("-", f.ReadoutRqhlLabel.Text)
+                           Assert.Equal("-", f.lbl_Mhtl.Text)
+                           Assert.Equal("-", f.lbl_RQhl.Text)
                            Assert.Equal("-", f.lblDecision15b.Text)
                        End Sub)
         Finally
