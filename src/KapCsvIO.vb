@@ -322,10 +322,10 @@ Module KapCsvIO
                                         Else
                                             .nchkW1 = 0 : .nchkW4 = 1
                                         End If
-                                        ' W2 and W3 are taken from the current Input section, so
+                                        ' W2 and W3 are taken from the default beam in mInp.inH, so
                                         ' it must hold the wanted values before loading.
-                                        .nchkW2 = 1 : .dW2_Tairyoku = Input.inH.dW2_Tairyoku
-                                        .nchkW3 = 1 : .dW3_Tawami = Input.inH.dW3_Tawami
+                                        .nchkW2 = 1 : .dW2_Tairyoku = mInp.inH.dW2_Tairyoku
+                                        .nchkW3 = 1 : .dW3_Tawami = mInp.inH.dW3_Tawami
                                         .nchkW5_1 = 0 : .nchkW0 = 0
 
                                         ' Slot 0 is the centre. Slots 1 and 2 fall back to the
@@ -370,23 +370,23 @@ Module KapCsvIO
                                         ' plus the corner suffix, so 150 gives "150ZE" here and
                                         ' "150ZN" and "150ZS" below.
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZE"))
+                                            .F_DefE = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZE"))
                                         Else
-                                            .F_DefE = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZE")) 'リングのF値を選択
+                                            .F_DefE = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZE")) 'リングのF値を選択
                                         End If
                                         .n_OpE = 0
 
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZN"))
+                                            .F_DefN = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZN"))
                                         Else
-                                            .F_DefN = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZN")) 'リングのF値を選択
+                                            .F_DefN = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZN")) 'リングのF値を選択
                                         End If
                                         .n_OpN = 0
 
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZS"))
+                                            .F_DefS = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZS"))
                                         Else
-                                            .F_DefS = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZS"))
+                                            .F_DefS = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZS"))
                                         End If
                                         .n_OpS = 0
                                     End With
@@ -585,8 +585,8 @@ Module KapCsvIO
                                         Else
                                             .nchkW1 = 0 : .nchkW4 = 1
                                         End If
-                                        .nchkW2 = 1 : .dW2_Tairyoku = Input.inH.dW2_Tairyoku
-                                        .nchkW3 = 1 : .dW3_Tawami = Input.inH.dW3_Tawami
+                                        .nchkW2 = 1 : .dW2_Tairyoku = mInp.inH.dW2_Tairyoku
+                                        .nchkW3 = 1 : .dW3_Tawami = mInp.inH.dW3_Tawami
                                         ' W5_1 is on only for type index 0 (neither "B" nor "CG")
                                         ' combined with a joint type other than 3.
                                         If .indexSyubetu = 0 And _17_Setugou <> 3 Then
@@ -637,23 +637,23 @@ Module KapCsvIO
                                         .E = Val(arrSTR(pRing + 26)) / 1000
 
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZE"))
+                                            .F_DefE = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZE"))
                                         Else
-                                            .F_DefE = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZE")) 'リングのF値を選択
+                                            .F_DefE = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZE")) 'リングのF値を選択
                                         End If
                                         .n_OpE = 0
 
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZN"))
+                                            .F_DefN = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZN"))
                                         Else
-                                            .F_DefN = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZN")) 'リングのF値を選択
+                                            .F_DefN = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZN")) 'リングのF値を選択
                                         End If
                                         .n_OpN = 0
 
                                         If mHari(idx).inH.MFw = 235 Then '梁のF値でリングのF値を選択
-                                            .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(.d * 1000 & "ZS"))
+                                            .F_DefS = mDefF.F235_DefF(Get_DNS(.d * 1000 & "ZS"))
                                         Else
-                                            .F_DefS = ForceTableInstance.F_DefF(Get_DNS(.d * 1000 & "ZS"))
+                                            .F_DefS = mDefF.F_DefF(Get_DNS(.d * 1000 & "ZS"))
                                         End If
                                         .n_OpS = 0
                                     End With
@@ -1052,8 +1052,8 @@ Module KapCsvIO
                         Else
                             .nchkW1 = 0 : .nchkW4 = 1
                         End If
-                        .nchkW2 = 1 : .dW2_Tairyoku = Input.inH.dW2_Tairyoku
-                        .nchkW3 = 1 : .dW3_Tawami = Input.inH.dW3_Tawami
+                        .nchkW2 = 1 : .dW2_Tairyoku = mInp.inH.dW2_Tairyoku
+                        .nchkW3 = 1 : .dW3_Tawami = mInp.inH.dW3_Tawami
                         ' The same W5_1 rule as in Load_KAP_csv: on only for type index 0 and a
                         ' joint type other than 3.
                         If .indexSyubetu = 0 And _17_Setugou <> 3 Then

@@ -45,7 +45,7 @@ Partial Public Class frmMain
         ' title and the date are underlined there.
         x1 = nh : y0 = x1 : x2 = nh + h9
 
-        s = Input.sProject
+        s = mInp.sProject
         Draw_Title_Bukken(e, s, flo9, nw, nh, myPen, h9)
         s = ("EGリング　数量表")
         Dn = e.Graphics.MeasureString(s, flo9, 1000, sF)
@@ -415,7 +415,7 @@ Partial Public Class frmMain
         yA1 = y0 + (yAtai - h8) / 2
         yA2 = y0 + (yAtai - h7) / 2
         yA3 = y0 + (yAtai - h6) / 2
-        s = Input.sProject
+        s = mInp.sProject
         Draw_Title_Bukken(e, s, flo9, nW, nh, myPen, h9)
         s = "EGリング　検討書"
         Dn = e.Graphics.MeasureString(s, flo9, 1000, sF)

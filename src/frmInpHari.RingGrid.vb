@@ -270,23 +270,23 @@ Partial Public Class frmInpHari
                                     ' The default force is looked up by the ring diameter in mm
                                     ' plus a zone suffix, e.g. d = 0.5 gives "500ZE". The key uses
                                     ' .d, not d_KAP, and MFw 235 selects its own table.
-                                    .F_DefE = mdlEGRing.ForceTableInstance.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZE"))
+                                    .F_DefE = mDefF.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZE"))
                                 Case Else
-                                    .F_DefE = mdlEGRing.ForceTableInstance.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZE"))
+                                    .F_DefE = mDefF.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZE"))
                             End Select
 
                             Select Case iH.inH.MFw
                                 Case 235
-                                    .F_DefN = mdlEGRing.ForceTableInstance.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
+                                    .F_DefN = mDefF.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
                                 Case Else
-                                    .F_DefN = mdlEGRing.ForceTableInstance.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
+                                    .F_DefN = mDefF.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZN"))
                             End Select
 
                             Select Case iH.inH.MFw
                                 Case 235
-                                    .F_DefS = mdlEGRing.ForceTableInstance.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZS"))
+                                    .F_DefS = mDefF.F235_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZS"))
                                 Case Else
-                                    .F_DefS = mdlEGRing.ForceTableInstance.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZS"))
+                                    .F_DefS = mDefF.F_DefF(mdlEGRing.Get_DNS(CStr(.d * 1000) & "ZS"))
                             End Select
 
                         End With

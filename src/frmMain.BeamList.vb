@@ -415,7 +415,7 @@ Partial Public Class frmMain
             Case True  '	１覧表を表示する場合
                 ' indexKentouType 0 shows the ring list and 1 shows the zone list. Any other value
                 ' leaves both detail tables unchanged.
-                Select Case mdlEGRing.Input.indexKentouType
+                Select Case mInp.indexKentouType
                     Case 0
                         Show_HRing(nowHari)
                     Case 1

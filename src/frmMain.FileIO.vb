@@ -60,7 +60,7 @@ Partial Public Class frmMain
 
             '仮設定
             nowHari = 1
-            txtProject.Text = Input.sProject
+            txtProject.Text = mInp.sProject
             Set_Btn()
             '表示
             Show_Hari(False)
@@ -101,8 +101,8 @@ Partial Public Class frmMain
             Calc_AllHari2()
 
             Set_DocPath_New(OpenFileDialog1.FileName, "KAP")   '呼び出し
-            Input.sProject = m_Doc.t_KAP_CSV.sFileName
-            txtProject.Text = Input.sProject
+            mInp.sProject = m_Doc.t_KAP_CSV.sFileName
+            txtProject.Text = mInp.sProject
             nowHari = 1
             ' 1 marks a KAP.csv load, 2 a KAPRange.csv load.
             mKAP.fLoadKAP = 1
@@ -137,8 +137,8 @@ Partial Public Class frmMain
             Calc_AllHari2()
 
             Set_DocPath_New(OpenFileDialog1.FileName, "KAP")   '呼び出し
-            Input.sProject = m_Doc.t_KAP_CSV.sFileName
-            txtProject.Text = Input.sProject
+            mInp.sProject = m_Doc.t_KAP_CSV.sFileName
+            txtProject.Text = mInp.sProject
             nowHari = 1
             mKAP.fLoadKAP = 2
             Set_Btn()
@@ -175,8 +175,8 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             Set_DocPath_New(OpenFileDialog1.FileName, "bSJ")   '呼び出し
-            Input.sProject = m_Doc.t_bSJ_CSV.sFileName
-            txtProject.Text = Input.sProject
+            mInp.sProject = m_Doc.t_bSJ_CSV.sFileName
+            txtProject.Text = mInp.sProject
             nowHari = 1
 
             Set_Btn()
@@ -210,8 +210,8 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             Set_DocPath_New(OpenFileDialog1.FileName, "bSJ")   '呼び出し
-            Input.sProject = m_Doc.t_bSJ_CSV.sFileName
-            txtProject.Text = Input.sProject
+            mInp.sProject = m_Doc.t_bSJ_CSV.sFileName
+            txtProject.Text = mInp.sProject
             nowHari = 1
 
             Set_Btn()
@@ -608,8 +608,8 @@ Partial Public Class frmMain
     Private Sub cmbKentou_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbKentou.SelectedIndexChanged
         ' The choice is stored before the nowHari check, so it is kept even with no beam loaded.
         ' Index 0 shows dgvHRing and 1 shows dgvZone; any other index leaves both as they are.
-        Input.indexKentouType = cmbKentou.SelectedIndex
-        Select Case Input.indexKentouType
+        mInp.indexKentouType = cmbKentou.SelectedIndex
+        Select Case mInp.indexKentouType
             Case 0
                 dgvZone.Visible = False
                 dgvHRing.Visible = True
@@ -619,7 +619,7 @@ Partial Public Class frmMain
             Case Else
         End Select
         If nowHari = 0 Then Exit Sub
-        Select Case Input.indexKentouType
+        Select Case mInp.indexKentouType
             Case 0
                 Show_HRing(nowHari)
                 ' The status label is blanked only when switching to dgvHRing; the zone view

@@ -12,7 +12,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub txtProject_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtProject.TextChanged
-        Input.sProject = txtProject.Text
+        mInp.sProject = txtProject.Text
 
     End Sub
 
@@ -196,7 +196,7 @@ Partial Public Class frmMain
             ' StandardPrintController prints without the page-progress dialog.
             doc.PrintController = New Printing.StandardPrintController()
             ' The print job is named after the project.
-            doc.DocumentName = Input.sProject '印刷されるドキュメント名を指定
+            doc.DocumentName = mInp.sProject '印刷されるドキュメント名を指定
 
             fpp.ExPrintPreviewControl.Document = dig.Document
 
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         nHari = nHari + 1
         ReDim Preserve mHari(nHari)
 
-        mHari(nHari).inH = Input.inH
+        mHari(nHari).inH = mInp.inH
         mHari(nHari).inH.dEntyokuHari_G = mTeki.dEntyokuHariG
         mHari(nHari).nRing = 0
         ReDim mHari(nHari).mRing(mHari(nHari).nRing)
@@ -277,9 +277,9 @@ Partial Public Class frmMain
         iH = mHari(nHari)
 
         'WLを別にする場合
-        Input.inH.nchkW1 = 1
-        Input.inH.nchkW2 = 1
-        Input.inH.nchkW3 = 1
+        mInp.inH.nchkW1 = 1
+        mInp.inH.nchkW2 = 1
+        mInp.inH.nchkW3 = 1
 
         Dim f As New frmInpHari
         If f.ShowDialog(Me) = DialogResult.OK Then

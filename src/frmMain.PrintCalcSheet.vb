@@ -188,7 +188,7 @@ Partial Public Class frmMain
         stringY6 = stringY + (i_height_2 - stringheight6) / 2
 
         ' --　物件名 print 
-        strPrintData = Input.sProject
+        strPrintData = mInp.sProject
         Draw_Title_Bukken(e, strPrintData, font9, i_left, i_top, penB, stringheight9)
 
         ' --　表題 print 

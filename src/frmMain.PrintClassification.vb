@@ -105,7 +105,7 @@ Partial Public Class frmMain
         y1 = OrgY + pi9
         row1 = Y
 
-        strText = Input.sProject
+        strText = mInp.sProject
 
         Call Draw_Title_Bukken(e, strText, fntP9, OrgX, OrgY, penNormal, pi9)
 

@@ -184,7 +184,7 @@ PRT_NONE:
         y = CSng(nowy + 30 / 0.254)
         e.Graphics.DrawString(sText, fnt1, Brushes.Black, x, y)
 
-        sText = "物件名：" & Input.sProject
+        sText = "物件名：" & mInp.sProject
         strSIZ = e.Graphics.MeasureString(sText, fnt1, 1000, sf)
         x = CSng(nowx + pwid1 / 2 - strSIZ.Width / 2)
         y = CSng(nowy + 40 / 0.254)
@@ -258,7 +258,7 @@ PRT_NONE:
 
         scaleX = 1
 
-        sText = Input.sProject
+        sText = mInp.sProject
         ' The project title goes on the top line. The section heading and the date share that
         ' line, centred and right-aligned.
         Call Draw_Title_Bukken(e, sText, f1, nowx, nowy, p1, hft9)

@@ -129,8 +129,8 @@ Partial Public Class frmMain
         '------------------------------------------------------------------------------
         'タイトル行
         '------------------------------------------------------------------------------
-        '　プロジェクト名　（Input.sProject)
-        strDraw = Input.sProject
+        '　プロジェクト名　（mInp.sProject)
+        strDraw = mInp.sProject
         Call Draw_Title_Bukken(e, strDraw, FontGothic9, mX, mY, myPen, FHeight)
 
         '------------------------------------------------------------------------------

@@ -75,7 +75,7 @@ Partial Public Class frmMain
 
         '案件名
 
-        tStr = Input.sProject
+        tStr = mInp.sProject
         Draw_Title_Bukken(e, tStr, tFont11, x1, y1, tPen, tHei11)
 
         'タイトル

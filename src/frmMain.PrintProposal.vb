@@ -179,7 +179,7 @@ Partial Public Class frmMain
 
         Dim strText As String
 
-        strText = Input.sProject   '表題用の工事件名
+        strText = mInp.sProject   '表題用の工事件名
         '' 20200107 表題と文字サイズの見直し
         Draw_Title_Bukken(e, strText, f09, ky4, ky5, pn07, f09ht)
 

@@ -251,7 +251,7 @@ Partial Public Class frmMain
 
                 ' In batch mode the project name is the input file name with its extension. The
                 ' placeholder set further down is never reached, because batch mode ends first.
-                mdlEGRing.Input.sProject = System.IO.Path.GetFileName(.sOpen_csv_FileNmame)        '物件名_反映
+                mInp.sProject = System.IO.Path.GetFileName(.sOpen_csv_FileNmame)        '物件名_反映
                 Select Case .nType
                     Case 0                          '' KAP.csv読み込み、 EGRing3.csv 書き込み
                         ' A nonzero return skips calculation and output. This branch does not set
@@ -495,7 +495,7 @@ L_ENDPROC:
             .Items.Add("設置可否ゾーンによる確認")
             ' Only two items exist, so indexKentouType must be 0 or 1. Any other value throws
             ' ArgumentOutOfRangeException.
-            .SelectedIndex = mdlEGRing.Input.indexKentouType  'フォームが開いた時最初に表示されるアイテム
+            .SelectedIndex = mInp.indexKentouType  'フォームが開いた時最初に表示されるアイテム
         End With
 
         ' 無補強検討項目の設定
@@ -505,10 +505,10 @@ L_ENDPROC:
         Call Set_Btn()
 
         ' 物件名の初期設定
-        With mdlEGRing.Input
+        With mInp
             ' Overwrites any project name, so a new session always starts with the placeholder.
             .sProject = "物件名を入力してください"
-            txtProject.Text = mdlEGRing.Input.sProject
+            txtProject.Text = mInp.sProject
         End With
 
         ' Docの初期化

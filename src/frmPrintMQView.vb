@@ -152,7 +152,7 @@ Public Class frmPrintMQView
             .nTotalMQ = CShort(Math.Ceiling(.nCheckNum / 3))
         End With
 
-        frmMain.PrintDocument1.DocumentName = Input.sProject
+        frmMain.PrintDocument1.DocumentName = mInp.sProject
         frmMain.PrintDocument1.Print()
 
         strMessage = "印刷が終了しました。"

@@ -72,7 +72,7 @@ Public Class frmPrintPreview
         mPrin.NowPrintPage = 0
         mPrin.MaxPageNo = 0
         mPrin.NowPageNo = 1
-        docToPrint.DocumentName = mdlEGRing.Input.sProject
+        docToPrint.DocumentName = mInp.sProject
         ' Print returns only after the pages have been sent, so the message below follows the job.
         docToPrint.Print()
         docToPrint = Nothing

@@ -262,7 +262,7 @@ Partial Module mdlEGRing
             End If
         End With
         ' INPの情報を読みとります
-        With Input
+        With mInp
             ' Every key below falls back to the default in its call when the key or the ini file
             ' is missing, so a fresh installation starts from these values.
             .indexKentouType = GetPrivateProfileInt("INP", "KENTOUTYPE", 0, sInifileName)

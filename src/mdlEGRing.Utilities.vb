@@ -60,7 +60,7 @@ Partial Module mdlEGRing
         Dim s1 As String
         Dim s2() As String
 
-        With ForceTableInstance
+        With mDefF
             ' Tables hold positions 1 to 39, the range Get_DNS returns; element 0 stays 0.
             ' sKatasiki must hold at least 40 entries.
             ReDim .F_DefF(39)

@@ -38,7 +38,7 @@ Partial Module mdlEGRing
     Public sKatasiki(39) As String
     Public fMainLoad As Short
     Public frm_MQView As frmPrintMQView
-    Public ForceTableInstance As typeDEFF
+    Public mDefF As typeDEFF
     Public m___Doc As typeDOC
     Public m_Doc As typeDOCS
 
@@ -49,7 +49,7 @@ Partial Module mdlEGRing
     Public mDefToku As typeToku
     Public mTokuList As typeTokuList
 
-    Public Input As typeINP
+    Public mInp As typeINP
     ''' <summary>
     ''' Show_Check reads only indexes 1 to nHari, so index 0 is never shown.
     ''' </summary>

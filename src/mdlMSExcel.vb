@@ -16,7 +16,7 @@ Module mdlMSExcel
         Dim sHead() As String = {"階", "型式", "100Φ", "125Φ", "150Φ", "175Φ", "200Φ", "225Φ", "250Φ", "275Φ", "300Φ", "350Φ", "400Φ", "450Φ", "500Φ", "550Φ", "600Φ", "650Φ", "700Φ", "750Φ"}
         Dim r As Integer = 5, i As Integer, s1 As String = "", sFile As String
 
-        xlSheet.Cells(2, 2).Value = Input.sProject
+        xlSheet.Cells(2, 2).Value = mInp.sProject
         xlSheet.Cells(3, 2).Value = frmMain.DateTimePicker1.Text
         For i = 0 To 19
             xlSheet.Cells(r, i + 1).Value = If(i < 2, sHead(i), frmMain.max_Kei(sHead(i)))
@@ -57,7 +57,7 @@ Module mdlMSExcel
         Dim tDoc As type_DOC = m_Doc.t_EGD
         If m_Doc.sNowType = "KAP" Then tDoc = m_Doc.t_KAP_CSV
         If m_Doc.sNowType = "bSJ" Then tDoc = m_Doc.t_bSJ_CSV
-        sFile = tDoc.sDirectoryName & "\" & If(tDoc.sWithourExt = "", Input.sProject, tDoc.sWithourExt) & "_数量表.xlsx"
+        sFile = tDoc.sDirectoryName & "\" & If(tDoc.sWithourExt = "", mInp.sProject, tDoc.sWithourExt) & "_数量表.xlsx"
         xlBook.SaveAs(sFile)
         xlBook.Close(False)
         xlApp.Quit()

@@ -121,7 +121,7 @@ Module mdlPrintMQ
         Dim tStr As String
 
         '物件名の印刷
-        tStr = mdlEGRing.Input.sProject
+        tStr = mInp.sProject
         Draw_Title_Bukken(e, tStr, Fnt9, OrgPrnX, OrgPrnY, p1, tMojiH9)
 
         ''タイトルの表示
@@ -3200,7 +3200,7 @@ Module mdlPrintMQ
                                  ByVal tMojiH9 As Single)
 
         ' Prints '物件名：' and the project name above a 100 mm underline starting at the top-left
-        ' margin. The name text is read from mdlEGRing.Input.sProject.
+        ' margin. The name text is read from mInp.sProject.
         Dim msg As String = "物件名："
 
         '原点座標
@@ -3219,7 +3219,7 @@ Module mdlPrintMQ
         Dim t1 As Single = tStartY
         e.Graphics.DrawString(msg, fnt9, Brushes.Black, L, t1)
 
-        msg = mdlEGRing.Input.sProject
+        msg = mInp.sProject
         If Not msg = "" Then
             ' The name starts 11.45 mm right of the origin and may use 88.55 mm, so it ends at
             ' most at 100 mm, the end of the underline.

@@ -25,7 +25,7 @@ Module mdl_IO_EGD
 
 
         R = GetPrivateProfileString("MAIN", "PROJECT", "", strBuff, strBuff.Capacity, sFilename)
-        With Input
+        With mInp
             .sProject = strBuff.ToString
 
 
@@ -201,13 +201,13 @@ Module mdl_IO_EGD
                             '応力検定なし
                             Select Case mHari(i).inH.MFw
                                 Case 235
-                                    .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
-                                    .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
-                                    .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                    .F_DefE = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                    .F_DefN = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                    .F_DefS = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                 Case Else
-                                    .F_DefE = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
-                                    .F_DefN = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
-                                    .F_DefS = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                    .F_DefE = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                    .F_DefN = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                    .F_DefS = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                             End Select
                             .n_OpE = 0
                             .n_OpN = 0
@@ -238,18 +238,18 @@ Module mdl_IO_EGD
                             If .F_DefN = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                     Case Else
-                                        .F_DefN = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                 End Select
                                 .n_OpN = 0
                             End If
                             If .F_DefS = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                     Case Else
-                                        .F_DefS = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                 End Select
                                 .n_OpS = 0
                             End If
@@ -274,27 +274,27 @@ Module mdl_IO_EGD
                             If .F_DefE = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                        .F_DefE = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                     Case Else
-                                        .F_DefE = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                        .F_DefE = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                 End Select
                                 .n_OpE = 0
                             End If
                             If .F_DefN = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                     Case Else
-                                        .F_DefN = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                 End Select
                                 .n_OpN = 0
                             End If
                             If .F_DefS = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                     Case Else
-                                        .F_DefS = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                 End Select
                                 .n_OpS = 0
                             End If
@@ -322,27 +322,27 @@ Module mdl_IO_EGD
                             If .F_DefE = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                        .F_DefE = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                     Case Else
-                                        .F_DefE = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                        .F_DefE = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                 End Select
                                 .n_OpE = 0
                             End If
                             If .F_DefN = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                     Case Else
-                                        .F_DefN = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                        .F_DefN = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                 End Select
                                 .n_OpN = 0
                             End If
                             If .F_DefS = 0 Then
                                 Select Case mHari(i).inH.MFw
                                     Case 235
-                                        .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                     Case Else
-                                        .F_DefS = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                        .F_DefS = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                 End Select
                                 .n_OpS = 0
                             End If
@@ -954,7 +954,7 @@ Module mdl_IO_EGD
         sw.Write("APP_VERSION=" & String.Format("{0}", System.Windows.Forms.Application.ProductVersion.ToString) & vbCrLf)
         sw.Write("CREATED_DATE=" & dtimNow.ToString & vbCrLf)
         sw.Write("[MAIN]" & vbCrLf)
-        sw.Write("PROJECT=" & Input.sProject & vbCrLf)
+        sw.Write("PROJECT=" & mInp.sProject & vbCrLf)
         sw.Write("DATA_DATE=" & frmMain.DateTimePicker1.Text & vbCrLf)
         Sub_Tekiyou_Write(sw)
         With mKankyou

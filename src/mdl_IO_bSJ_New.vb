@@ -518,23 +518,23 @@ Module mdl_IO_bSJ_New
                                         ' or ZS, e.g. 20ZE when d * 1000 is 20.
                                         Select Case mHari(i_H).inH.MFw
                                             Case 235
-                                                .F_DefE = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                                .F_DefE = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                             Case Else
-                                                .F_DefE = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
+                                                .F_DefE = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZE"))
                                         End Select
                                         .n_OpE = 0
                                         Select Case mHari(i_H).inH.MFw
                                             Case 235
-                                                .F_DefN = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                                .F_DefN = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                             Case Else
-                                                .F_DefN = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
+                                                .F_DefN = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZN"))
                                         End Select
                                         .n_OpN = 0
                                         Select Case mHari(i_H).inH.MFw
                                             Case 235
-                                                .F_DefS = ForceTableInstance.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                                .F_DefS = mDefF.F235_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                             Case Else
-                                                .F_DefS = ForceTableInstance.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
+                                                .F_DefS = mDefF.F_DefF(Get_DNS(CStr(.d * 1000) & "ZS"))
                                         End Select
                                         .n_OpS = 0
                                         '-------------------------------------------------------

@@ -23,7 +23,7 @@ Public Class PrintTests
         Assert.Equal(0S, Load_KAP_csv(file))
         Calc_AllHari2()
         Set_DocPath_New(file, "KAP")
-        Input.sProject = m_Doc.t_KAP_CSV.sFileName
+        mInp.sProject = m_Doc.t_KAP_CSV.sFileName
         nowHari = 1
         f.Set_Btn()
         Static hooked As Boolean

@@ -11,13 +11,13 @@ Public Class RingResultsTests
         nowHari = nHari
     End Sub
 
-    ' A beam as Hari_Add starts it (the ini defaults in Input.inH, loads w1-w3 ticked), with
+    ' A beam as Hari_Add starts it (the ini defaults in mInp.inH, loads w1-w3 ticked), with
     ' rings of 100ZE stored as the editor's Get_Ring stores them, then checked as Calc_AllHari
     ' checks one beam. Ring 1 sits at level E 0 (E_NG), the others at 100 (OK).
     Private Shared Sub NewBeam(ByVal ParamArray lh() As Double)
         Main()
         nHari += 1 : ReDim Preserve mHari(nHari)
-        mHari(nHari).inH = Input.inH
+        mHari(nHari).inH = mInp.inH
         mHari(nHari).inH.dEntyokuHari_G = mTeki.dEntyokuHariG
         mHari(nHari).inH.nchkW1 = 1 : mHari(nHari).inH.nchkW2 = 1 : mHari(nHari).inH.nchkW3 = 1
         ReDim mHari(nHari).mZone(39)
@@ -29,9 +29,9 @@ Public Class RingResultsTests
             With iH.mRing(i)
                 .sRingNo = "R" & i : .s_RingType = "EG" : .d = 0.1 : .d_KAP = 0.1
                 .Lh = lh(i - 1) : .E = If(i = 1, 0, 0.1)
-                .F_DefE = ForceTableInstance.F_DefF(Get_DNS("100ZE"))
-                .F_DefN = ForceTableInstance.F_DefF(Get_DNS("100ZN"))
-                .F_DefS = ForceTableInstance.F_DefF(Get_DNS("100ZS"))
+                .F_DefE = mDefF.F_DefF(Get_DNS("100ZE"))
+                .F_DefN = mDefF.F_DefF(Get_DNS("100ZN"))
+                .F_DefS = mDefF.F_DefF(Get_DNS("100ZS"))
             End With
         Next
         iH.iL0 = Calc_iL0(iH.inH)

@@ -22,7 +22,7 @@ Public Class SettingsTests
         Dim f As frmMain = Main()
         nHari = 1
         ReDim mHari(1)
-        mHari(1).inH = Input.inH
+        mHari(1).inH = mInp.inH
         mHari(1).inH.dEntyokuHari_G = mTeki.dEntyokuHariG
         ReDim mHari(1).mRing(0)
         ReDim mHari(1).mZone(39)

@@ -11,7 +11,7 @@ Public Class StartTests
         Assert.False(f.tsmLogout.Visible)
         Assert.Equal("100ZE", sKatasiki(1))
         Assert.Equal("600ZS", sKatasiki(39))
-        Assert.Equal(325.0, ForceTableInstance.F_DefF(1))
+        Assert.Equal(325.0, mDefF.F_DefF(1))
         Assert.True(nNGList > 0)
         Assert.Equal(2, f.cmbKentou.Items.Count)
         Assert.Equal(0, f.dgvHari.RowCount)
