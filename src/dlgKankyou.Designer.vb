@@ -38,7 +38,7 @@ Partial Class dlgKankyou
         Me.Label3 = New System.Windows.Forms.Label()
         Me.picLogo = New System.Windows.Forms.PictureBox()
         Me.btnLogin = New System.Windows.Forms.Button()
-        Me.cmbZonePitch = New EGRing3.ComboBoxForm()
+        Me.cmbZonePitch = New EGRing3.ComboBoxEx()
         Me.chkProviso = New System.Windows.Forms.CheckBox()
         Me.chkbSJ = New System.Windows.Forms.CheckBox()
         CType(Me.picLogo, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -288,7 +288,7 @@ Partial Class dlgKankyou
     Friend WithEvents chkSType As System.Windows.Forms.CheckBox
     Friend WithEvents chkPinHari As System.Windows.Forms.CheckBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cmbZonePitch As EGRing3.ComboBoxForm
+    Friend WithEvents cmbZonePitch As EGRing3.ComboBoxEx
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents PasswordTextBox As System.Windows.Forms.TextBox
     Friend WithEvents UsernameTextBox As System.Windows.Forms.TextBox

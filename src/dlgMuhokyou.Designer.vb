@@ -81,12 +81,12 @@ Partial Class dlgMuhokyou
         Me.clmHoZone3 = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.cmbMinD1 = New EGRing3.ComboBoxForm()
-        Me.cmbMinD6 = New EGRing3.ComboBoxForm()
-        Me.cmbMinD5 = New EGRing3.ComboBoxForm()
-        Me.cmbMinD4 = New EGRing3.ComboBoxForm()
-        Me.cmbMinD3 = New EGRing3.ComboBoxForm()
-        Me.cmbMinD2 = New EGRing3.ComboBoxForm()
+        Me.cmbMinD1 = New EGRing3.ComboBoxEx()
+        Me.cmbMinD6 = New EGRing3.ComboBoxEx()
+        Me.cmbMinD5 = New EGRing3.ComboBoxEx()
+        Me.cmbMinD4 = New EGRing3.ComboBoxEx()
+        Me.cmbMinD3 = New EGRing3.ComboBoxEx()
+        Me.cmbMinD2 = New EGRing3.ComboBoxEx()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.btnDel = New System.Windows.Forms.Button()
@@ -881,14 +881,14 @@ Partial Class dlgMuhokyou
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents cmbMinD6 As EGRing3.ComboBoxForm
+    Friend WithEvents cmbMinD6 As EGRing3.ComboBoxEx
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents cmbMinD5 As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMinD4 As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMinD3 As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMinD2 As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMinD1 As EGRing3.ComboBoxForm
+    Friend WithEvents cmbMinD5 As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMinD4 As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMinD3 As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMinD2 As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMinD1 As EGRing3.ComboBoxEx
     Friend WithEvents btnRefresh As System.Windows.Forms.Button
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents dgvHokyouType As System.Windows.Forms.DataGridView

@@ -98,8 +98,8 @@ Partial Class dlgTekiyou
         Me.btnLogin = New System.Windows.Forms.Button()
         Me.lblLogin = New System.Windows.Forms.Label()
         Me.pnlLogin = New System.Windows.Forms.Panel()
-        Me.cmbMaxd = New EGRing3.ComboBoxForm()
-        Me.cmbMind = New EGRing3.ComboBoxForm()
+        Me.cmbMaxd = New EGRing3.ComboBoxEx()
+        Me.cmbMind = New EGRing3.ComboBoxEx()
         CType(Me.nudD1500, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudD3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nud2D, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1089,8 +1089,8 @@ Partial Class dlgTekiyou
     Friend WithEvents nudSoseiL As NumericUpDown
     Friend WithEvents chkSoseiL As CheckBox
     Friend WithEvents chkSoseiD As CheckBox
-    Friend WithEvents cmbMind As ComboBoxForm
-    Friend WithEvents cmbMaxd As ComboBoxForm
+    Friend WithEvents cmbMind As ComboBoxEx
+    Friend WithEvents cmbMaxd As ComboBoxEx
     Friend WithEvents lblSoseiL As Label
     Friend WithEvents lblSoseiD As Label
     Friend WithEvents nudPP30 As NumericUpDown

@@ -46,11 +46,11 @@ Partial Class frmInpHari
     Friend WithEvents lblW_1 As System.Windows.Forms.Label
     Friend WithEvents btnConsider As System.Windows.Forms.Button
     Friend WithEvents picHariSyubetu As System.Windows.Forms.PictureBox
-    Friend WithEvents cmbSyubetu As EGRing3.ComboBoxForm
-    Friend WithEvents cmbSetugou As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMFf As EGRing3.ComboBoxForm
+    Friend WithEvents cmbSyubetu As EGRing3.ComboBoxEx
+    Friend WithEvents cmbSetugou As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMFf As EGRing3.ComboBoxEx
     Friend WithEvents chkSoutai As System.Windows.Forms.CheckBox
     Friend WithEvents btnAddRing As System.Windows.Forms.Button
-    Friend WithEvents cmbRFf As EGRing3.ComboBoxForm
+    Friend WithEvents cmbRFf As EGRing3.ComboBoxEx
 
 End Class

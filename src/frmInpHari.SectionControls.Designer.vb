@@ -8,8 +8,8 @@ Partial Class frmInpHari
     Friend WithEvents img_PB_GB As System.Windows.Forms.PictureBox
     Friend WithEvents img_GB_F As System.Windows.Forms.PictureBox
     Friend WithEvents img_F_GB As System.Windows.Forms.PictureBox
-    Friend WithEvents cmbRTan As EGRing3.ComboBoxForm
-    Friend WithEvents cmbLTan As EGRing3.ComboBoxForm
+    Friend WithEvents cmbRTan As EGRing3.ComboBoxEx
+    Friend WithEvents cmbLTan As EGRing3.ComboBoxEx
     Friend WithEvents lblTan As System.Windows.Forms.Label
     Friend WithEvents img_GC_PC As System.Windows.Forms.PictureBox
     Friend WithEvents img_GB_PC As System.Windows.Forms.PictureBox
@@ -23,10 +23,10 @@ Partial Class frmInpHari
     Friend WithEvents lblW5 As System.Windows.Forms.Label
     Friend WithEvents chkW5 As System.Windows.Forms.CheckBox
     Friend WithEvents lblW5_1 As System.Windows.Forms.Label
-    Friend WithEvents cmbLFw As EGRing3.ComboBoxForm
+    Friend WithEvents cmbLFw As EGRing3.ComboBoxEx
     Friend WithEvents lblLHF2 As System.Windows.Forms.Label
-    Friend WithEvents cmbRFw As EGRing3.ComboBoxForm
-    Friend WithEvents cmbMFw As EGRing3.ComboBoxForm
+    Friend WithEvents cmbRFw As EGRing3.ComboBoxEx
+    Friend WithEvents cmbMFw As EGRing3.ComboBoxEx
     Friend WithEvents lblRHF2 As System.Windows.Forms.Label
     Friend WithEvents lblMHF2 As System.Windows.Forms.Label
     Friend WithEvents chkHybrid As System.Windows.Forms.CheckBox

@@ -2,7 +2,7 @@ Partial Class frmInpHari
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents lblRHHariSize As System.Windows.Forms.Label
-    Friend WithEvents cmbLFf As EGRing3.ComboBoxForm
+    Friend WithEvents cmbLFf As EGRing3.ComboBoxEx
     Friend WithEvents lblLHHariSize As System.Windows.Forms.Label
     Friend WithEvents btnRSel As System.Windows.Forms.Button
     Friend WithEvents btnLSel As System.Windows.Forms.Button

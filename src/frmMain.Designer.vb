@@ -51,7 +51,7 @@ Partial Class frmMain
     Friend WithEvents cmsDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmTekiyou As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents cmbKentou As ComboBoxForm
+    Friend WithEvents cmbKentou As ComboBoxEx
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog

@@ -142,7 +142,7 @@ Partial Class frmMain
         Me.lstSort = New System.Windows.Forms.ListBox()
         Me.PictureE = New System.Windows.Forms.PictureBox()
         Me.Picture123 = New System.Windows.Forms.PictureBox()
-        Me.cmbKentou = New ComboBoxForm()
+        Me.cmbKentou = New ComboBoxEx()
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
         Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
         Me.PageSetupDialog1 = New System.Windows.Forms.PageSetupDialog()

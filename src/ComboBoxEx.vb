@@ -2,7 +2,7 @@
 ''' Draws one border over the combo box after each paint, with the same color, width and style on
 ''' all four sides.
 ''' </summary>
-Public Class ComboBoxForm
+Public Class ComboBoxEx
     Inherits System.Windows.Forms.ComboBox
 
     Private Const WM_PAINT As Integer = 15
