@@ -95,7 +95,6 @@ Partial Public Class frmInpHari
                     ' Only an empty or non-numeric ring type gives Val = 0, so this test is
                     ' reliable. Type "500" gives Lh = 0.5, which also becomes d.
                     If Lh = 0 Then
-                        Lh = 0
                         d = 0
                         isTokuKAP = 0
                         sTokuKAP = ""
