@@ -133,7 +133,7 @@ Module mdl_IO_bSJ_New
         Dim s___Comment() As String
         '=============================================================================
         '読込開始
-        Load_bSJ_CSV_New = -1  '有効なEG形式ではない
+        Load_bSJ_CSV_New = ci_CSV_Load_NG  '有効なEG形式ではない
         nHari = 0
         mKAP.strLoadKAP = ""
         Dim I_MODE As Short = -1  'ファイルの最初は-1
