@@ -751,8 +751,9 @@ Module KapCsvIO
         mKAP.strLoadKAP = ""
         ' nHari is reset here, but the mHari array is only cleared once the ID header is found.
         nHari = 0 'カレント梁の初期化
-        ' _17_Setugou, dWL and dWR are declared outside the loop and assigned only by format 2
-        ' rows, so each row sees the values left by the last format 2 row that set them.
+        ' _17_Setugou is set by each row's joint type. dWL and dWR are declared outside the loop
+        ' and assigned only by format 2 rows, so each row sees the values left by the last format
+        ' 2 row that set them.
         Dim _17_Setugou As Integer = 0 '17_setugou 8,0:1,4:2,8:3,12
 
         'File Formatチェック
@@ -866,6 +867,7 @@ Module KapCsvIO
                                             .LFw = Val(arrSTR(i))
                                             .RFw = Val(arrSTR(i))
                                         Case 10 '接合部形式
+                                            _17_Setugou = (Val(arrSTR(i)) - 1)
                                             Select Case (Val(arrSTR(i)) - 1)
                                                 Case 0 : .nSetugou = 0
                                                 Case 1 : .nSetugou = 4
@@ -1379,14 +1381,14 @@ Err_KAPrange_Data:
                         strKAP &= "," & sRHariSize
                         strKAP &= "," & sRFf
                         strKAP &= "," & sRFw
-                        '接合部形式 (0～5)
+                        '接合部形式 (1～6)
                         Select Case iSetugou
-                            Case 0, 1, 2, 3 : strKAP &= ",0"
-                            Case 4, 5, 6, 7 : strKAP &= ",1"
-                            Case 8, 9, 10, 11 : strKAP &= ",2"
-                            Case 12, 13, 14, 15 : strKAP &= ",3"
-                            Case 16, 17 : strKAP &= ",4"
-                            Case 18, 19 : strKAP &= ",5"
+                            Case 0, 1, 2, 3 : strKAP &= ",1"
+                            Case 4, 5, 6, 7 : strKAP &= ",2"
+                            Case 8, 9, 10, 11 : strKAP &= ",3"
+                            Case 12, 13, 14, 15 : strKAP &= ",4"
+                            Case 16, 17 : strKAP &= ",5"
+                            Case 18, 19 : strKAP &= ",6"
                         End Select
                         strKAP &= "," & sLS
                         ' Ring values are multiplied by 1000 to return them to file units.
@@ -1436,14 +1438,14 @@ Err_KAPrange_Data:
         '---------------------------------------------------------------------
         'ファイルが、すでに開かれていればエラーを表示して終了する。
         Dim fs As System.IO.FileStream = Nothing
-        ' The probe opens the existing file for read and write. IOException, which covers a
-        ' missing file and a sharing conflict, is caught and ignored, so the write below still
-        ' runs. Any other exception is reported (message box in manual mode, log line in automatic
-        ' mode) and returns -1; on success the function returns the default 0.
+        ' The probe opens the existing file for read and write. A missing file is ignored, so the
+        ' write below still runs. Any other exception, a sharing conflict included, is reported
+        ' (message box in manual mode, log line in automatic mode) and returns -1; on success the
+        ' function returns the default 0.
         Try
             fs = New System.IO.FileStream(sCSVFilaname, System.IO.FileMode.Open, IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite)
             fs.Close()
-        Catch ex As System.IO.IOException
+        Catch ex As System.IO.FileNotFoundException
         Catch ex As Exception
             With mAuto
                 If .bExecution = False Then
@@ -1632,7 +1634,7 @@ Err_KAPrange_Data:
         Try
             fs = New System.IO.FileStream(sCSVFilaname, System.IO.FileMode.Open, IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite)
             fs.Close()
-        Catch ex As System.IO.IOException
+        Catch ex As System.IO.FileNotFoundException
         Catch ex As Exception
             With mAuto
                 If .bExecution = False Then

@@ -680,9 +680,11 @@ Partial Public Class frmMain
 
     Private Sub tsbHariCopy_Click(sender As Object, e As EventArgs) Handles tsbHariCopy.Click
 
-        ' The beam to copy comes from the grid selection, not from the current cell.
+        ' The beam to copy comes from the grid selection, or from the current cell when no row is
+        ' selected.
         nowHari = CShort(Get_SelRow())
-        Call Hari_Copy()
+        If nowHari = 0 Then nowHari = dgvHari.CurrentCellAddress.Y + 1
+        If nowHari > 0 Then Call Hari_Copy()
 
     End Sub
 
