@@ -1022,8 +1022,8 @@ Partial Module mdlEGRing
                         End If
 
                         '肉厚判定
-                        If x < nWt_Min(t_hai) Or nWt_Max(t_hai) < x Then
-                            ' This repeats the thickness test from before the strength block.
+                        If x < nWt_Min(t_hai) Or nWt_Max(t_hai) < x Or x < nTWt_Min(t_han) Or nTWt_Max(t_han) < x Then
+                            ' This repeats both thickness tests from before the strength block.
                             ' The force checks run only on a pass, so on a failure MLE and the
                             ' other force locals keep their last values, or 0 if never set.
                             t_R.J05_RT_NG = "RT_NG"

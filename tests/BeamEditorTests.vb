@@ -186,6 +186,37 @@ Public Class BeamEditorTests
         Assert.Equal({0.5, 0.5}, d)
     End Sub
 
+    ' A special-order ring picked by a double-click on 孔径 fails its thickness (RT_NG) on a
+    ' web inside the ring's range but outside every hole stage's range.
+    <Fact>
+    Public Sub SpecialRingOffItsStageWebRangeFailsItsThickness()
+        Dim verdict As String = Nothing
+        mKankyou.nOptionON = 1
+        mTokuList.n = 1 : ReDim mTokuList.mTList(1)
+        With mTokuList.mTList(1)
+            .sKeiT = "300T" : .sEda = "1" : .dKei = 300 : .dOutSize = 420 : .dRing_Fw = 325
+            .dRing1_t = 19 : .dRing1_w = 60 : .dRing1_wt_min = 6 : .dRing1_wt_max = 25
+            .dDan1_Kei = 300 : .dDan1_wt_min = 6 : .dDan1_wt_max = 9
+            .dDan2_Kei = 300 : .dDan2_wt_min = 6 : .dDan2_wt_max = 9
+        End With
+        Try
+            AddBeam(Sub(f)
+                        Fill(f, "H-600x200x11x17", 30, {New String() {"200", "1500", "200"}})
+                        Answer(Of dlgSetT)(Sub(d)
+                                               d.lstT.SelectedItem = "300T1"
+                                               d.OK_Button.PerformClick()
+                                           End Sub)
+                        Raise(f.dgvRing, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 0))
+                        f.btnConsider.PerformClick()
+                        verdict = CStr(f.dgvRing.Rows(0).Cells(8).Value)
+                        f.Cancel_Button.PerformClick()
+                    End Sub)
+        Finally
+            mTokuList.n = 0 : mKankyou.nOptionON = 0
+        End Try
+        Assert.Contains("RT_NG", verdict)
+    End Sub
+
     ' 種別/接合部/元端部 give the joint number whose name Get_sSetugou gives, and the clear span
     ' L0 drops half the end width at a column end (柱) but nothing at a pinned beam end.
     <Fact>
