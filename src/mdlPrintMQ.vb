@@ -2641,7 +2641,7 @@ Module mdlPrintMQ
                 t18 = "-"
             Else
                 t14 = Format(_Ring.OE_Mhp * 1000, "0.0")
-                t15 = Format(_Ring.OE_Mhfp * 1000, "0.0")
+                t15 = Format(_Ring.OE_Mhtp * 1000, "0.0")
                 t16 = Format(_Ring.OE_Mhfp * 1000, "0.0")
                 t17 = Format(_Ring.OE_Qhp * 1000 / 10.0, "0.0")
                 t18 = Format(_Ring.OE_Qhp * 1000, "0.0")
@@ -2685,7 +2685,7 @@ Module mdlPrintMQ
                     t24 = "-"
                 Else
                     t20 = Format(_Ring.OE_Mhu * 1000, "0.0")
-                    t21 = Format(_Ring.OE_Mhfu * 1000, "0.0")
+                    t21 = Format(_Ring.OE_Mhtu * 1000, "0.0")
                     t22 = Format(_Ring.OE_Mhfu * 1000, "0.0")
                     t23 = Format(_Ring.OE_Qhu * 1000 / 10.0, "0.0")
                     t24 = Format(_Ring.OE_Qhu * 1000, "0.0")

@@ -209,6 +209,33 @@ Public Class RingResultsTests
         End Try
     End Sub
 
+    ' The M/Q sheet's p and u rows print Mhtp and Mhtu: the table (right of the graph, from 120
+    ' mm) changes with each of them.
+    <Fact>
+    Public Sub MQSheetPrintsMhtpAndMhtu()
+        NewBeam(1.0, 2.0)
+        Dim saidai As Short = mTeki.nchkSaidaiMu
+        mTeki.nchkSaidaiMu = 1
+        Dim table = Function() As Integer()
+                        Using bmp As New Drawing.Bitmap(1100, 260), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), p As New Drawing.Pen(Drawing.Color.Black)
+                            g.Clear(Drawing.Color.White)
+                            Dim r As New Drawing.Rectangle(0, 0, 1100, 260)
+                            Print_MQ_Ring(New Drawing.Printing.PrintPageEventArgs(g, r, r, New Drawing.Printing.PageSettings()), CShort(nHari), 2, p, p, p, 0, 0, 20)
+                            Return (From x In Enumerable.Range(CInt(Pmm(120)), 1100 - CInt(Pmm(120))) From y In Enumerable.Range(0, 260) Select bmp.GetPixel(x, y).ToArgb()).ToArray()
+                        End Using
+                    End Function
+        Try
+            Dim before As Integer() = table()
+            mHari(nHari).mRing(2).OE_Mhtp /= 2
+            Dim p As Integer() = table()
+            Assert.NotEqual(before, p)
+            mHari(nHari).mRing(2).OE_Mhtu /= 2
+            Assert.NotEqual(p, table())
+        Finally
+            mTeki.nchkSaidaiMu = saidai
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PrinterChoiceListsTheInstalledPrinters()
         NewBeam(1.0)
