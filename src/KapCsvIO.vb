@@ -152,13 +152,15 @@ Module KapCsvIO
                                     ' must have at least as many fields as the column header row.
                                     ' Offsets past 28 are ignored.
                                     For j As Short = pRing To KAPtmp
-                                        ' In format 1 the centre web strength comes from offset 7,
-                                        ' and the single value at offset 10 is used for both end
-                                        ' webs. Flange strengths are not read and keep their
-                                        ' starting values.
+                                        ' In format 1 the single centre strength at offset 7 is
+                                        ' both its web and flange strength, as for a beam that is
+                                        ' not hybrid, and the single value at offset 10 is used for
+                                        ' both end webs. End flange strengths are not read and keep
+                                        ' their starting values.
                                         Select Case j - pRing
                                             Case 7
                                                 .inH.MFw = Val(arrSTR(j))
+                                                .inH.MFf = .inH.MFw
                                             Case 10
                                                 .inH.LFw = Val(arrSTR(j))
                                                 .inH.RFw = Val(arrSTR(j))
