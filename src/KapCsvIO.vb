@@ -753,9 +753,7 @@ Module KapCsvIO
         mKAP.strLoadKAP = ""
         ' nHari is reset here, but the mHari array is only cleared once the ID header is found.
         nHari = 0 'カレント梁の初期化
-        ' _17_Setugou is set by each row's joint type. dWL and dWR are declared outside the loop
-        ' and assigned only by format 2 rows, so each row sees the values left by the last format
-        ' 2 row that set them.
+        ' _17_Setugou, dWL and dWR are set by each row's joint type and end beam widths.
         Dim _17_Setugou As Integer = 0 '17_setugou 8,0:1,4:2,8:3,12
 
         'File Formatチェック
@@ -890,8 +888,8 @@ Module KapCsvIO
                                         Case 19 : .dW1_Futanhaba = Round_1M(Val(arrSTR(i)) / 1000)     '負担幅
                                         Case 20 : .dW4_LQL = Round_2mm(Val(arrSTR(i)))
                                         Case 21 : .dW4_RQL = Round_2mm(Val(arrSTR(i)))
-                                        Case 22 : .dLHariHaba = Round_2mm(Val(arrSTR(i)))
-                                        Case 23 : .dRHariHaba = Round_2mm(Val(arrSTR(i)))
+                                        Case 22 : .dLHariHaba = Round_2mm(Val(arrSTR(i))) : dWL = .dLHariHaba
+                                        Case 23 : .dRHariHaba = Round_2mm(Val(arrSTR(i))) : dWR = .dRHariHaba
                                         Case 24
                                             '梁軸力、圧縮
                                             If arrSTR(i) <> "" Then
