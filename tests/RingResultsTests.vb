@@ -217,10 +217,10 @@ Public Class RingResultsTests
         Dim saidai As Short = mTeki.nchkSaidaiMu
         mTeki.nchkSaidaiMu = 1
         Dim table = Function() As Integer()
-                        Using bmp As New Drawing.Bitmap(1100, 260), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), p As New Drawing.Pen(Drawing.Color.Black)
+                        Using bmp As New Drawing.Bitmap(1100, 260), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), pen As New Drawing.Pen(Drawing.Color.Black)
                             g.Clear(Drawing.Color.White)
                             Dim r As New Drawing.Rectangle(0, 0, 1100, 260)
-                            Print_MQ_Ring(New Drawing.Printing.PrintPageEventArgs(g, r, r, New Drawing.Printing.PageSettings()), CShort(nHari), 2, p, p, p, 0, 0, 20)
+                            Print_MQ_Ring(New Drawing.Printing.PrintPageEventArgs(g, r, r, New Drawing.Printing.PageSettings()), CShort(nHari), 2, pen, pen, pen, 0, 0, 20)
                             Return (From x In Enumerable.Range(CInt(Pmm(120)), 1100 - CInt(Pmm(120))) From y In Enumerable.Range(0, 260) Select bmp.GetPixel(x, y).ToArgb()).ToArray()
                         End Using
                     End Function
